@@ -1,0 +1,53 @@
+Partial Class CM_Frm
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Main_Pnl As System.Windows.Forms.Panel
+    Friend WithEvents Memo_Pnl As System.Windows.Forms.Panel
+    Friend WithEvents CompanyZipCode_Lbl As System.Windows.Forms.Label
+    Friend WithEvents CustomerCity_Lbl As System.Windows.Forms.Label
+    Friend WithEvents CustomerStreetNo_Lbl As System.Windows.Forms.Label
+    Friend WithEvents CustomerName_Lbl As System.Windows.Forms.Label
+    Friend WithEvents CompanyCity_Lbl As System.Windows.Forms.Label
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents CompanyStreet_Lbl As System.Windows.Forms.Label
+    Friend WithEvents CompanyName_Lbl As System.Windows.Forms.Label
+    Friend WithEvents Total_Pnl As System.Windows.Forms.Panel
+    Friend WithEvents Total_Lbl As System.Windows.Forms.Label
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents Tax_Txt As System.Windows.Forms.TextBox
+    Friend WithEvents Subtotal_Lbl As System.Windows.Forms.Label
+    Friend WithEvents Subtotal As System.Windows.Forms.Label
+    Friend WithEvents CustomerID_Txt As System.Windows.Forms.TextBox
+    Friend WithEvents CustomerID_Lbl As System.Windows.Forms.Label
+    Friend WithEvents MemoDate_Dtp As System.Windows.Forms.DateTimePicker
+    Friend WithEvents memoDate_Lbl As System.Windows.Forms.Label
+    Friend WithEvents MemoNo_Txt As System.Windows.Forms.TextBox
+    Friend WithEvents MemoNo_Lbl As System.Windows.Forms.Label
+    Friend WithEvents Seperator_Pnl As System.Windows.Forms.Panel
+    Friend WithEvents txtEdit As System.Windows.Forms.TextBox
+    Friend WithEvents DG_Entry As System.Windows.Forms.DataGridView
+    Friend WithEvents Trans_Pnl As System.Windows.Forms.Panel
+    Friend WithEvents TransID_Txt As System.Windows.Forms.Label
+    Friend WithEvents Transaction_ID As System.Windows.Forms.Label
+    Friend WithEvents FiscalYear_Cbx As System.Windows.Forms.ComboBox
+    Friend WithEvents FiscalYear_Lbl As System.Windows.Forms.Label
+    Friend WithEvents TransNavigation_Pnl As System.Windows.Forms.Panel
+    Friend WithEvents TransNext_Btm As System.Windows.Forms.Button
+    Friend WithEvents TransLast_Btm As System.Windows.Forms.Button
+    Friend WithEvents TransFirst_Btm As System.Windows.Forms.Button
+    Friend WithEvents TransPrevious_Btm As System.Windows.Forms.Button
+    Friend WithEvents TransNo_Txt As System.Windows.Forms.TextBox
+    Friend WithEvents TransDesc_Txt As System.Windows.Forms.TextBox
+    Friend WithEvents TransDesc_Lbl As System.Windows.Forms.Label
+    Friend WithEvents Customer_Cbx As System.Windows.Forms.ComboBox
+    Friend WithEvents TransNo_Lbl As System.Windows.Forms.Label
+    Friend WithEvents Customer_Lbl As System.Windows.Forms.Label
+    Friend WithEvents SalesAcc_Lbl As System.Windows.Forms.Label
+    Friend WithEvents SalesAcc_Cbx As System.Windows.Forms.ComboBox
+    Friend WithEvents TransDate_Lbl As System.Windows.Forms.Label
+    Friend WithEvents TransDate_Dtp As System.Windows.Forms.DateTimePicker
+    Friend WithEvents Info_Pnl As System.Windows.Forms.Panel
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents Status_Lbl As System.Windows.Forms.Label
+    Friend WithEvents Control_Stp As System.Windows.Forms.ToolStrip
+End Class

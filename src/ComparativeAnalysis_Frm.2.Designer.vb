@@ -1,0 +1,51 @@
+Partial Class ComparativeAnalysis_Frm
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Main_Pnl As System.Windows.Forms.Panel
+    Friend WithEvents Control_Pnl As System.Windows.Forms.Panel
+    Friend WithEvents Print_Btm2 As System.Windows.Forms.Button
+    Friend WithEvents ExcludeZeros_Chx As System.Windows.Forms.CheckBox
+    Friend WithEvents MonthP1_Cbx As System.Windows.Forms.ComboBox
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents FiscalYearP1_Cbx As System.Windows.Forms.ComboBox
+    Friend WithEvents PredefinedDateP1_Rbt As System.Windows.Forms.RadioButton
+    Friend WithEvents MonthP1_Rbt As System.Windows.Forms.RadioButton
+    Friend WithEvents PredefinedP1_Cbx As System.Windows.Forms.ComboBox
+    Friend WithEvents YTD_Chx As System.Windows.Forms.CheckBox
+    Friend WithEvents DG_Report As System.Windows.Forms.DataGridView
+    Friend WithEvents DG_Details As System.Windows.Forms.DataGridView
+    Friend WithEvents Filter_Tsp As System.Windows.Forms.ToolStrip
+    Friend WithEvents FilterAccounts_Btm As System.Windows.Forms.ToolStripSplitButton
+    Friend WithEvents KeepOnlySelectedItemsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents HideSelectedItemsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AdvanceFilterToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ImageList1 As System.Windows.Forms.ImageList
+    Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ClearFilterToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents Financials_Lst As System.Windows.Forms.ToolStripComboBox
+    Friend WithEvents ToolTip1 As System.Windows.Forms.ToolTip
+    Friend WithEvents PrintDocument1 As System.Drawing.Printing.PrintDocument
+    Friend WithEvents PrintForm1 As Microsoft.VisualBasic.PowerPacks.Printing.PrintForm
+    Friend WithEvents ColorDialog1 As System.Windows.Forms.ColorDialog
+    Friend WithEvents ShowAccountID_Chx As System.Windows.Forms.CheckBox
+    Friend WithEvents DG_Filter As System.Windows.Forms.DataGridView
+    Friend WithEvents ExpandLevel_Btm As System.Windows.Forms.ToolStripDropDownButton
+    Friend WithEvents ExpandLevel1_Btm As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ExpandLevel2_Btm As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ExpandLevel3_Btm As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ExpandLevel4_Btm As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AccountsOnly_Mitem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ContextMenuStrip1 As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents Hideselecteditems_CMItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents KeepOnlySelectedItemsCMItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AccountsOnly_CMItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents DataGridViewTextBoxColumn1 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn2 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn3 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn4 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn5 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn6 As System.Windows.Forms.DataGridViewTextBoxColumn
+End Class

@@ -1,0 +1,178 @@
+Partial Public Class GE_Frm
+    Inherits System.Windows.Forms.Form
+
+    Private Sub Upload_Btm_Click(sender As System.Object, e As System.EventArgs) Handles Upload_Btm.Click
+        On Error GoTo Catch_Err
+
+        Dim PathStr As String, LRow As Integer
+
+        If InitialSettings.Validated = False Then Exit Sub
+
+        If Dr_Entry.RowCount > 1 Or Cr_Entry.RowCount > 1 Then
+            ' Only Yes continues. No and Cancel both leave the grids untouched.
+            If (MsgBox("Uploading an entry will clear any data that was already entered! Are you sure you want to proceed?" & vbNewLine & "Click yes to clear the grids and upload the entry from the upload file.", MsgBoxStyle.YesNoCancel, Me.Text) <> MsgBoxResult.Yes) Then Exit Sub
+        End If
+
+        OpenFileDialog1.Title = "Locate the upload file"
+        If OpenFileDialog1.ShowDialog() = Windows.Forms.DialogResult.OK Then PathStr = OpenFileDialog1.FileName
+
+        ' A cancelled dialog leaves PathStr unset, and this existence check catches it.
+        If FileIO.FileSystem.FileExists(PathStr) = False Then
+            MsgBox("Please enter a valid path for the upload file", MsgBoxStyle.Critical, Me.Text)
+            Exit Sub
+        End If
+
+        CheckExcelProccess()
+        If ExcelSubs.ExcelProcess.HasExited = False Then
+            ' Workbooks.Add opens a new workbook built from the file, so the upload file itself is
+            ' not edited.
+            ExcelWorkbook = ExcelApplication.Workbooks.Add(PathStr)
+        Else
+            ExcelApplication = New Microsoft.Office.Interop.Excel.ApplicationClass
+            ExcelWorkbook = ExcelApplication.Workbooks.Add(PathStr)
+        End If
+
+        If ExcelWorkbook.Worksheets(1).cells(1, 2).value <> "Account ID" Then
+            MsgBox("Invalid upload file format!" & vbNewLine & vbNewLine & "Please click on the U.File button to open the upload file that should be used to upload the entry details!", MsgBoxStyle.Critical, Me.Text)
+            Exit Sub
+        End If
+
+        ' The grids are cleared only after the header check, so a wrong file leaves the current
+        ' lines in place.
+        Dr_Entry.Rows.Clear()
+        Cr_Entry.Rows.Clear()
+
+        ' The data ends at the first row whose column 2 is not numeric and whose column 1 is
+        ' empty. LRow is the row above it, so it is the last data row.
+        For Ln = 2 To 50000
+            If IsNumeric(ExcelWorkbook.Worksheets(1).cells(Ln, 2).value) = False Then
+                If ExcelWorkbook.Worksheets(1).cells(Ln, 1).value = "" Then
+                    LRow = Ln - 1
+                    GoTo 10
+                End If
+            End If
+        Next Ln
+10:
+        ' An LRow of 1 means row 2 already ends the data. An LRow of 2 means a single row, which
+        ' can fill only one side of the entry.
+        If LRow = 1 Or LRow = 2 Then
+            MsgBox("Please use the Entry Upload file and populate it with the account IDs and amounts needed for this entry!", MsgBoxStyle.Critical, Me.Text)
+            Exit Sub
+        End If
+
+        For Ln = 2 To LRow
+            Dim AccID As New DataGridViewComboBoxCell
+            Dim RefID As New DataGridViewComboBoxCell
+            Dim swapID As New DataGridViewComboBoxCell
+            Dim refDo As New DataGridViewComboBoxCell
+            Dim Contact As New DataGridViewTextBoxCell
+            Dim Account_name As New DataGridViewTextBoxCell
+            Dim Reference As New DataGridViewTextBoxCell
+            Dim amount As New DataGridViewTextBoxCell
+            Dim Desc As New DataGridViewTextBoxCell
+            Dim swap As New DataGridViewTextBoxCell
+            Dim Date1 As New DataGridViewTextBoxCell
+            Dim Amount_Dr As New DataGridViewTextBoxCell
+            Dim Dr_Entries As New DataGridViewRow
+            Dim Cr_Entries As New DataGridViewRow
+
+            Main_Frm.Updates_PB.Visible = True
+            Main_Frm.Status_Lbl.Text = "Uploading..."
+
+            ' The percentage is Ln/LRow*100. For example, row 5 of 20 gives 25. The guard keeps
+            ' the bar at 100 or below.
+            If ((Ln / LRow) * 100) <= 100 Then Main_Frm.Updates_PB.Value = (Ln / LRow) * 100
+            Main_Frm.Updates_PB.PerformStep()
+
+            AccID.FlatStyle = FlatStyle.Flat
+            RefID.FlatStyle = FlatStyle.Flat
+            swapID.FlatStyle = FlatStyle.Flat
+            refDo.FlatStyle = FlatStyle.Flat
+            Contact.Style.Format = "C"
+            Account_name.Style.Format = "C"
+            amount.Style.Format = "C"
+            Amount_Dr.Style.Format = "C"
+
+            ' The cells are added in the grid's column order. Values set on them afterwards still
+            ' show, because the row holds these same cell objects.
+            Dr_Entries.Cells.Add(AccID)
+            Dr_Entries.Cells.Add(RefID)
+            Dr_Entries.Cells.Add(swap)
+            Dr_Entries.Cells.Add(Contact)
+            Dr_Entries.Cells.Add(Reference)
+            Dr_Entries.Cells.Add(Account_name)
+            Dr_Entries.Cells.Add(Amount_Dr)
+
+            Cr_Entries.Cells.Add(swapID)
+            Cr_Entries.Cells.Add(refDo)
+            Cr_Entries.Cells.Add(Date1)
+            Cr_Entries.Cells.Add(amount)
+            Cr_Entries.Cells.Add(Desc)
+            Dr_Entries.DefaultCellStyle.BackColor = Color.White
+            Cr_Entries.DefaultCellStyle.BackColor = Color.White
+
+            ' Column 2 and column 3 numeric make a debit line. Column 2 numeric, column 3 not, and
+            ' column 4 numeric make a credit line. Any other row inside the range is skipped
+            ' without a message.
+            If IsNumeric(ExcelWorkbook.Worksheets(1).cells(Ln, 2).value) = True Then
+                If IsNumeric(ExcelWorkbook.Worksheets(1).cells(Ln, 3).value) = True Then
+
+                    ' A combo box cell's value has to be among its items, so the item is added
+                    ' before the value is set.
+                    AccID.Items.Add(ExcelWorkbook.Worksheets(1).cells(Ln, 1).value)
+                    AccID.Value = ExcelWorkbook.Worksheets(1).cells(Ln, 1).value
+                    RefID.Items.Add(ExcelWorkbook.Worksheets(1).cells(Ln, 2).value)
+                    RefID.Value = ExcelWorkbook.Worksheets(1).cells(Ln, 2).value
+                    swap.Value = "Dr"
+                    Contact.Value = ExcelWorkbook.Worksheets(1).cells(Ln, 3).value
+                    Reference.Value = ExcelWorkbook.Worksheets(1).cells(Ln, 5).value
+                    Account_name.Value = ExcelWorkbook.Worksheets(1).cells(Ln, 6).value
+                    ' The debit total is column 3 plus column 6. For example, 100 and 15 give 115.
+                    Amount_Dr.Value = Contact.Value + Account_name.Value
+
+                    Dr_Entry.Rows.Add(Dr_Entries)
+
+                Else
+
+                    If IsNumeric(ExcelWorkbook.Worksheets(1).cells(Ln, 4).value) = True Then
+                        swapID.Items.Add(ExcelWorkbook.Worksheets(1).cells(Ln, 1).value)
+                        swapID.Value = ExcelWorkbook.Worksheets(1).cells(Ln, 1).value
+                        refDo.Items.Add(ExcelWorkbook.Worksheets(1).cells(Ln, 2).value)
+                        refDo.Value = ExcelWorkbook.Worksheets(1).cells(Ln, 2).value
+                        Date1.Value = "Cr"
+
+                        amount.Value = ExcelWorkbook.Worksheets(1).cells(Ln, 4).value
+                        Desc.Value = ExcelWorkbook.Worksheets(1).cells(Ln, 5).value
+
+                        Cr_Entry.Rows.Add(Cr_Entries)
+                    End If
+
+                End If
+            End If
+        Next
+        Main_Frm.Updates_PB.Visible = False
+        Main_Frm.Status_Lbl.Text = "Ready"
+        Calculate()
+        Validate_Btm.Enabled = True
+        ' Save stays off after an upload until the entry is validated again.
+        Save_Btm.Enabled = False
+        Dr_Entry.CurrentCell.Selected = False
+        Dr_Entry.ClearSelection()
+        Cr_Entry.CurrentCell.Selected = False
+        Cr_Entry.ClearSelection()
+        Exit Sub
+
+Catch_Err:
+        If Err.Number = 0 Then
+            MsgBox("Please select the correct Upload file!")
+        Else
+            MsgBox(Err.Description)
+        End If
+        Exit Sub
+    End Sub
+
+    Private Sub Cr_Entry_CellContentClick(sender As Object, e As System.Windows.Forms.DataGridViewCellEventArgs) Handles Cr_Entry.CellContentClick
+
+    End Sub
+
+End Class

@@ -1,0 +1,49 @@
+Partial Class InvoicingCollection_Frm
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Grid_Pnl As Panel
+    Friend WithEvents ToDate_Dtp As DateTimePicker
+    Friend WithEvents FromDate_Dtp As DateTimePicker
+    Friend WithEvents ToolTip1 As ToolTip
+    Friend WithEvents DG_Report As DataGridView
+    Friend WithEvents DueDate_Rbn As RadioButton
+    Friend WithEvents TransDate_Rbn As RadioButton
+    Friend WithEvents Customer_Lbl As ToolStripLabel
+    Friend WithEvents Status_Lbl As ToolStripLabel
+    Friend WithEvents Customer_Cbx As ToolStripComboBox
+    Friend WithEvents Status_Cbx As ToolStripComboBox
+    Friend WithEvents Job_Lbl As ToolStripLabel
+    Friend WithEvents Salesperson_Lbl As ToolStripLabel
+    Friend WithEvents Job_Cbx As ToolStripComboBox
+    Friend WithEvents Salesperson_Cbx As ToolStripComboBox
+    Friend WithEvents Filter_Tsp As ToolStrip
+    Friend WithEvents WildCard_Lbl As ToolStripLabel
+    Friend WithEvents WildCard_Cbx As ToolStripComboBox
+    Friend WithEvents WCOperator_Cbx As ToolStripComboBox
+    Friend WithEvents WCCriteria_Txt As ToolStripTextBox
+    Friend WithEvents Control_Pnl As Panel
+    Friend WithEvents DocSelection_Tsp As ToolStrip
+    Friend WithEvents Type_Cbx As ToolStripComboBox
+    Friend WithEvents Label2 As Label
+    Friend WithEvents Label1 As Label
+    Friend WithEvents Buttons_Tsp As ToolStrip
+    Friend WithEvents Reset_Btm As ToolStripButton
+    Friend WithEvents ExportToExcel_Btm As ToolStripButton
+    Friend WithEvents AutoRefresh_Btm As ToolStripButton
+    Friend WithEvents Run_Btm As ToolStripButton
+    Friend WithEvents Panel1 As Panel
+    Friend WithEvents ToolStrip1 As ToolStrip
+    Friend WithEvents Sort_Btm As ToolStripSplitButton
+    Friend WithEvents ToolStripMenuItem1 As ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem2 As ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem3 As ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem5 As ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem6 As ToolStripMenuItem
+    Friend WithEvents ToolStripLabel1 As ToolStripLabel
+    Friend WithEvents Type_Lbl As System.Windows.Forms.ToolStripLabel
+    Friend WithEvents Main_Pnl As System.Windows.Forms.Panel
+    Friend WithEvents PageSetup_Btm As System.Windows.Forms.ToolStripButton
+    Friend WithEvents PrintPreview_Btm As System.Windows.Forms.ToolStripButton
+    Friend WithEvents Print_Btm As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+End Class

@@ -1,0 +1,55 @@
+Partial Class SI_Frm
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Order_Pnl As Panel
+    Friend WithEvents CustomerPhoneNo_Lbl As Label
+    Friend WithEvents CompanyPhoneNo_Lbl As Label
+    Friend WithEvents Panel1 As Panel
+    Friend WithEvents DueDate_Dtp As DateTimePicker
+    Friend WithEvents DueDate_Lbl As Label
+    Friend WithEvents PaymentTerms_Txt As TextBox
+    Friend WithEvents PaymentTerms_Lbl As Label
+    Friend WithEvents Salesperson_Txt As TextBox
+    Friend WithEvents Salesperson_Lbl As Label
+    Friend WithEvents Job_Txt As TextBox
+    Friend WithEvents Job_Lbl As Label
+    Friend WithEvents CustomerZipCode_Lbl As Label
+    Friend WithEvents CompanyZipCode_Lbl As Label
+    Friend WithEvents CustomerCity_Lbl As Label
+    Friend WithEvents CustomerStreetNo_Lbl As Label
+    Friend WithEvents CustomerName_Lbl As Label
+    Friend WithEvents CompanyCity_Lbl As Label
+    Friend WithEvents Label3 As Label
+    Friend WithEvents CompanyStreet_Lbl As Label
+    Friend WithEvents CompanyName_Lbl As Label
+    Friend WithEvents Total_Pnl As Panel
+    Friend WithEvents TaxOverride_Chx As CheckBox
+    Friend WithEvents Total_Lbl As Label
+    Friend WithEvents Label2 As Label
+    Friend WithEvents Tax_Txt As TextBox
+    Friend WithEvents Subtotal_Lbl As Label
+    Friend WithEvents Subtotal As Label
+    Friend WithEvents CustomerID_Txt As TextBox
+    Friend WithEvents CustomerID_Lbl As Label
+    Friend WithEvents InvoiceDate_Dtp As DateTimePicker
+    Friend WithEvents InvoiceDate_Lbl As Label
+    Friend WithEvents InvoiceNo_Txt As TextBox
+    Friend WithEvents InvoiceNo_Lbl As Label
+    Friend WithEvents Seperator_Pnl As Panel
+    Friend WithEvents txtEdit As TextBox
+    Friend WithEvents DG_Entry As DataGridView
+    Friend WithEvents Focus_Txt As TextBox
+    Friend WithEvents Timer1 As Timer
+    Friend WithEvents ToolTip2 As ToolTip
+    Friend WithEvents ToolStripDropDownMenu1 As ToolStripDropDownMenu
+    Friend WithEvents FindSO_Btm As Button
+    Friend WithEvents Label7 As Label
+    Friend WithEvents SalesOrder_Txt As TextBox
+    Friend WithEvents SalesOrder_Lbl As Label
+    Friend WithEvents TransID_Txt As TextBox
+    Friend WithEvents Tax_Lbl As LinkLabel
+    Friend WithEvents ToolStripSeparator3 As ToolStripSeparator
+    Friend WithEvents PageSetup_Btm As ToolStripButton
+    Friend WithEvents PrintPreview_Btm As ToolStripButton
+    Friend WithEvents Print_Btm As ToolStripButton
+End Class

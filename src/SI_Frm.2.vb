@@ -1,0 +1,34 @@
+Partial Public Class SI_Frm
+    Inherits System.Windows.Forms.Form
+
+    'Required by the Windows Form Designer
+
+    Private Item As New System.Windows.Forms.DataGridViewTextBoxColumn
+    Private Qty As New System.Windows.Forms.DataGridViewTextBoxColumn
+    Private UnitPrice As New System.Windows.Forms.DataGridViewTextBoxColumn
+    Private Total As New System.Windows.Forms.DataGridViewTextBoxColumn
+    Private Desc As New System.Windows.Forms.DataGridViewComboBoxColumn
+
+    Public EditMode As Boolean = False
+
+    Public Sub New()
+        InitializeComponent()
+    End Sub
+
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            ' Release components only when disposing is True, meaning an explicit Dispose call
+            ' rather than finalization.
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            ' In Finally so the base form is always disposed, even if disposing the components
+            ' throws.
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+End Class

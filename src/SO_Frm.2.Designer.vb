@@ -1,0 +1,52 @@
+Partial Class SO_Frm
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Main_Pnl As System.Windows.Forms.Panel
+    Friend WithEvents Order_Pnl As System.Windows.Forms.Panel
+    Friend WithEvents CustomerPhoneNo_Lbl As System.Windows.Forms.Label
+    Friend WithEvents CompanyPhoneNo_Lbl As System.Windows.Forms.Label
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents DueDate_Dtp As System.Windows.Forms.DateTimePicker
+    Friend WithEvents DueDate_Lbl As System.Windows.Forms.Label
+    Friend WithEvents PaymentTerms_Txt As System.Windows.Forms.TextBox
+    Friend WithEvents PaymentTerms_Lbl As System.Windows.Forms.Label
+    Friend WithEvents Salesperson_Txt As System.Windows.Forms.TextBox
+    Friend WithEvents Salesperson_Lbl As System.Windows.Forms.Label
+    Friend WithEvents Job_Txt As System.Windows.Forms.TextBox
+    Friend WithEvents Job_Lbl As System.Windows.Forms.Label
+    Friend WithEvents CustomerZipCode_Lbl As System.Windows.Forms.Label
+    Friend WithEvents CompanyZipCode_Lbl As System.Windows.Forms.Label
+    Friend WithEvents CustomerCity_Lbl As System.Windows.Forms.Label
+    Friend WithEvents CustomerStreetNo_Lbl As System.Windows.Forms.Label
+    Friend WithEvents CustomerName_Lbl As System.Windows.Forms.Label
+    Friend WithEvents CompanyCity_Lbl As System.Windows.Forms.Label
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents CompanyStreet_Lbl As System.Windows.Forms.Label
+    Friend WithEvents CompanyName_Lbl As System.Windows.Forms.Label
+    Friend WithEvents Total_Pnl As System.Windows.Forms.Panel
+    Friend WithEvents Total_Lbl As System.Windows.Forms.Label
+    Friend WithEvents Label2 As Label
+    Friend WithEvents Tax_Txt As TextBox
+    Friend WithEvents Subtotal_Lbl As Label
+    Friend WithEvents Subtotal As Label
+    Friend WithEvents CustomerID_Txt As TextBox
+    Friend WithEvents CustomerID_Lbl As Label
+    Friend WithEvents OrderDate_Dtp As DateTimePicker
+    Friend WithEvents OrderDate_Lbl As Label
+    Friend WithEvents OrderNo_Txt As TextBox
+    Friend WithEvents OrderNo_Lbl As Label
+    Friend WithEvents Seperator_Pnl As Panel
+    Friend WithEvents txtEdit As TextBox
+    Friend WithEvents DG_Entry As DataGridView
+    Friend WithEvents Trans_Pnl As Panel
+    Friend WithEvents TransID_Txt As Label
+    Friend WithEvents Transaction_ID As Label
+    Friend WithEvents FiscalYear_Cbx As ComboBox
+    Friend WithEvents FiscalYear_Lbl As Label
+    Friend WithEvents TransNavigation_Pnl As Panel
+    Friend WithEvents TransNext_Btm As Button
+    Friend WithEvents TransLast_Btm As Button
+    Friend WithEvents TransFirst_Btm As Button
+    Friend WithEvents TransPrevious_Btm As Button
+    Friend WithEvents TransNo_Txt As TextBox
+End Class

@@ -1,0 +1,54 @@
+Partial Class SO_Frm
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents TransDesc_Txt As System.Windows.Forms.TextBox
+    Friend WithEvents TransDesc_Lbl As System.Windows.Forms.Label
+    Friend WithEvents Customer_Cbx As System.Windows.Forms.ComboBox
+    Friend WithEvents TransNo_Lbl As System.Windows.Forms.Label
+    Friend WithEvents Customer_Lbl As System.Windows.Forms.Label
+    Friend WithEvents SalesAcc_Lbl As System.Windows.Forms.Label
+    Friend WithEvents SalesAcc_Cbx As System.Windows.Forms.ComboBox
+    Friend WithEvents TransDate_Lbl As System.Windows.Forms.Label
+    Friend WithEvents TransDate_Dtp As System.Windows.Forms.DateTimePicker
+    Friend WithEvents Info_Pnl As System.Windows.Forms.Panel
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents Status_Lbl As System.Windows.Forms.Label
+    Friend WithEvents Control_Stp As System.Windows.Forms.ToolStrip
+    Friend WithEvents ToolStripLabel1 As System.Windows.Forms.ToolStripLabel
+    Friend WithEvents New_Btm As System.Windows.Forms.ToolStripButton
+    Friend WithEvents Edit_Btm As System.Windows.Forms.ToolStripButton
+    Friend WithEvents Delete_Btm As System.Windows.Forms.ToolStripButton
+    Friend WithEvents Validate_Btm As System.Windows.Forms.ToolStripButton
+    Friend WithEvents Save_Btm As System.Windows.Forms.ToolStripButton
+    Friend WithEvents Cancel_Btm As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ProgressBar1 As System.Windows.Forms.ToolStripProgressBar
+    Friend WithEvents ExportToPdf_Btm As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ExportToExcel_Btm As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents CreateInv_Btm As System.Windows.Forms.ToolStripButton
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents DateCreated_Lbl As System.Windows.Forms.Label
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents CreatedBy_Lbl As System.Windows.Forms.Label
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents LastUpdated_Lbl As System.Windows.Forms.Label
+    Friend WithEvents FindAccount_Btm As System.Windows.Forms.Button
+    Friend WithEvents ToolTip1 As System.Windows.Forms.ToolTip
+    Friend WithEvents FindCustomer_Btm As System.Windows.Forms.Button
+    Friend WithEvents Control_Pnl As System.Windows.Forms.Panel
+    Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents Info_Btm As System.Windows.Forms.ToolStripButton
+    Friend WithEvents Entry_Pnl As System.Windows.Forms.Panel
+    Friend WithEvents TaxOverride_Chx As System.Windows.Forms.CheckBox
+    Friend WithEvents FindTrans_Btm As System.Windows.Forms.Button
+    Friend WithEvents Timer1 As System.Windows.Forms.Timer
+    Friend WithEvents Focus_Txt As System.Windows.Forms.TextBox
+    Friend WithEvents Copy_Btm As System.Windows.Forms.ToolStripButton
+    Friend WithEvents Tax_Lbl As System.Windows.Forms.LinkLabel
+    Friend WithEvents ToolStripSeparator3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents PageSetup_Btm As System.Windows.Forms.ToolStripButton
+    Friend WithEvents PrintPreview_Btm As System.Windows.Forms.ToolStripButton
+    Friend WithEvents Print_Btm As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents FormHelp_Btm As System.Windows.Forms.ToolStripButton
+End Class
