@@ -2,7 +2,7 @@ Imports ADODB
 Imports Microsoft.Office.Interop 'Office.interop.excel 'by adding Microsoft.Office.interob.excel into references you can manipulate the excel worksheet
 Imports System.IO 'by adding this you can access txt files
 
-Imports MICROSOFT = ADODB
+Imports MSADO = ADODB
 
 Partial Public Class GE_Frm
     Inherits System.Windows.Forms.Form
@@ -443,15 +443,15 @@ Partial Public Class GE_Frm
         'By this routine you can scroll through all transaction in database
         On Error GoTo Err_Handler
 
-        Dim CN As MICROSOFT.Connection
-        CN = New MICROSOFT.Connection
-        Dim CN2 As MICROSOFT.Connection
-        CN2 = New MICROSOFT.Connection
+        Dim CN As MSADO.Connection
+        CN = New MSADO.Connection
+        Dim CN2 As MSADO.Connection
+        CN2 = New MSADO.Connection
 
-        Dim RS As MICROSOFT.Recordset
-        RS = New MICROSOFT.Recordset
-        Dim RS2 As MICROSOFT.Recordset
-        RS2 = New MICROSOFT.Recordset
+        Dim RS As MSADO.Recordset
+        RS = New MSADO.Recordset
+        Dim RS2 As MSADO.Recordset
+        RS2 = New MSADO.Recordset
 
         ' Navigation covers only transactions of the current fiscal year and type, in Trans_No
         ' order.
@@ -460,15 +460,15 @@ Partial Public Class GE_Frm
         CN.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & FolderPath & DBFileName & ";Jet OLEDB:Database Password=<DB_PASSWORD>"
         CN.Open()
 
-        Dim Cmd As New MICROSOFT.Command
+        Dim Cmd As New MSADO.Command
         Cmd.ActiveConnection = CN
         Cmd.CommandText = SQL
         ' Appending "" turns a Nothing value into an empty string for the parameter.
-        Cmd.Parameters.Append(Cmd.CreateParameter("FiscalYear", MICROSOFT.DataTypeEnum.adVarWChar, MICROSOFT.ParameterDirectionEnum.adParamInput, 255, FiscalYear & ""))
-        Cmd.Parameters.Append(Cmd.CreateParameter("TransType", MICROSOFT.DataTypeEnum.adVarWChar, MICROSOFT.ParameterDirectionEnum.adParamInput, 255, TransType & ""))
+        Cmd.Parameters.Append(Cmd.CreateParameter("FiscalYear", MSADO.DataTypeEnum.adVarWChar, MSADO.ParameterDirectionEnum.adParamInput, 255, FiscalYear & ""))
+        Cmd.Parameters.Append(Cmd.CreateParameter("TransType", MSADO.DataTypeEnum.adVarWChar, MSADO.ParameterDirectionEnum.adParamInput, 255, TransType & ""))
         ' A static cursor is needed so that RecordCount is a real count and MovePrevious can be
         ' used.
-        RS.Open(Cmd, , MICROSOFT.CursorTypeEnum.adOpenStatic, MICROSOFT.LockTypeEnum.adLockOptimistic)
+        RS.Open(Cmd, , MSADO.CursorTypeEnum.adOpenStatic, MSADO.LockTypeEnum.adLockOptimistic)
 
         ' With no matching rows, none of First, Last, Next, Previous or CurrTrans is assigned
         ' here.

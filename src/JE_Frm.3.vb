@@ -291,7 +291,7 @@ Partial Public Class JE_Frm
                         ' Back and enter allowed!
                         e.Handled = False
 
-                    ElseIf e.KeyChar = ControlChars.Esc Then
+                    ElseIf e.KeyChar = ChrW(27) Then
                         ' Escape allowed!
                         e.Handled = False
                     Else
@@ -316,7 +316,7 @@ Partial Public Class JE_Frm
                     ' Back and enter allowed!
                     e.Handled = False
 
-                ElseIf e.KeyChar = ControlChars.Esc Then
+                ElseIf e.KeyChar = ChrW(27) Then
                     ' Escape allowed!
                     e.Handled = False
                 Else

@@ -317,7 +317,7 @@ Public Class Printing
     End Sub
     '...................
 
-    Public Shared Sub DateandTime(ByVal GxPrint As System.Drawing.Graphics)
+    Public Shared Sub PrintDateandTime(ByVal GxPrint As System.Drawing.Graphics)
         On Error Resume Next
         Dim LeftTop As Integer = PrintDoc.DefaultPageSettings.Margins.Left
         Dim TDate As String
@@ -452,7 +452,7 @@ Public Class Printing
         If GridToPrint.Rows.Count > 0 Then
             '.................................................................................................
             PepareHeader(e.Graphics)
-            DateandTime(e.Graphics)
+            PrintDateandTime(e.Graphics)
             If ReportDocDetails = 1 Then
                 If FirstRowInPage = 0 Then
                     If DocType = "Entry" Then

@@ -434,7 +434,7 @@ Lbl_Err:
                     e.Handled = False
                 End If
             Else
-                If e.KeyChar <> ControlChars.Back And e.KeyChar <> ControlChars.Cr And e.KeyChar <> ControlChars.Esc Then
+                If e.KeyChar <> ControlChars.Back And e.KeyChar <> ControlChars.Cr And e.KeyChar <> ChrW(27) Then
                     e.Handled = True
                 End If
             End If
@@ -455,7 +455,7 @@ Lbl_Err:
             End If
         End If
         ' Applied after the zero rule, so these keys are never blocked by it.
-        If e.KeyChar = ControlChars.Back Or e.KeyChar = ControlChars.Esc Then
+        If e.KeyChar = ControlChars.Back Or e.KeyChar = ChrW(27) Then
             e.Handled = False
         End If
         If e.KeyChar = ControlChars.Cr Then

@@ -260,7 +260,7 @@ Partial Public Class RC_Frm
                         Else
                             e.Handled = False
                         End If
-                    ElseIf e.KeyChar <> ControlChars.Back AndAlso e.KeyChar <> ControlChars.Cr AndAlso e.KeyChar <> ControlChars.Esc Then
+                    ElseIf e.KeyChar <> ControlChars.Back AndAlso e.KeyChar <> ControlChars.Cr AndAlso e.KeyChar <> ChrW(27) Then
                         e.Handled = True
                     End If
                 End If
@@ -282,7 +282,7 @@ Partial Public Class RC_Frm
                     End If
                 End If
 
-                If e.KeyChar = ControlChars.Back Or e.KeyChar = ControlChars.Esc Then
+                If e.KeyChar = ControlChars.Back Or e.KeyChar = ChrW(27) Then
                     e.Handled = False
                 End If
 

@@ -30,11 +30,11 @@ Partial Public Class SO_Frm
                 ExcelWorkbook = ExcelApplication.Workbooks.Open(TemplatePath, Type.Missing, True)
             End If
 
-            ExcelWorkbook.Worksheets(1).cells(3, 1).value = CompanyName
+            ExcelWorkbook.Worksheets(1).cells(3, 1).value = InitialSettings.CompanyName
             ExcelWorkbook.Worksheets(1).cells(4, 1).value = CompanyStreet_Lbl.Text
             ExcelWorkbook.Worksheets(1).cells(5, 1).value = CompanyCity_Lbl.Text & ", " & CompanyZipCode_Lbl.Text
             ExcelWorkbook.Worksheets(1).cells(6, 1).value = CompanyPhoneNo_Lbl.Text
-            ExcelWorkbook.Worksheets(1).cells(7, 1).value = CompanyWebsite
+            ExcelWorkbook.Worksheets(1).cells(7, 1).value = InitialSettings.CompanyWebsite
             ExcelWorkbook.Worksheets(1).cells(9, 2).value = CustomerName_Lbl.Text
             ExcelWorkbook.Worksheets(1).cells(10, 2).value = CustomerStreetNo_Lbl.Text
             ExcelWorkbook.Worksheets(1).cells(11, 2).value = CustomerCity_Lbl.Text & ", " & CustomerZipCode_Lbl.Text
@@ -91,7 +91,7 @@ Partial Public Class SO_Frm
                 ExcelWorkbook.Worksheets(1).cells(i + 17 + 1, 6).value = Subtotal_Lbl.Text
                 ExcelWorkbook.Worksheets(1).cells(i + 17 + 2, 6).value = Tax_Txt.Text
                 ExcelWorkbook.Worksheets(1).cells(i + 17 + 3, 6).value = Total_Lbl.Text
-                ExcelWorkbook.Worksheets(1).cells(i + 17 + 5, 1).value = "Make all checks payable to " & CompanyName
+                ExcelWorkbook.Worksheets(1).cells(i + 17 + 5, 1).value = "Make all checks payable to " & InitialSettings.CompanyName
                 ' The fax is printed only when its second character is a digit. A value shorter
                 ' than two characters never shows a fax.
                 If IsNumeric(Mid(CompanyFaxNo, 2, 1)) Then
@@ -104,7 +104,7 @@ Partial Public Class SO_Frm
                 ExcelWorkbook.Worksheets(1).cells(39, 6).value = Subtotal_Lbl.Text
                 ExcelWorkbook.Worksheets(1).cells(40, 6).value = Tax_Txt.Text
                 ExcelWorkbook.Worksheets(1).cells(41, 6).value = Total_Lbl.Text
-                ExcelWorkbook.Worksheets(1).cells(43, 1).value = "Make all checks payable to " & CompanyName
+                ExcelWorkbook.Worksheets(1).cells(43, 1).value = "Make all checks payable to " & InitialSettings.CompanyName
                 If IsNumeric(Mid(CompanyFaxNo, 2, 1)) Then
                     ExcelWorkbook.Worksheets(1).cells(46, 1).value = CompanyStreet & ", " & CompanyCity & ", " & CompanyZipCode & ", Tel:" & CompanyPhoneNo & ", Fax:" & CompanyFaxNo & ", Email:" & CompanyEmail
                 Else

@@ -113,7 +113,7 @@ Partial Public Class SO_Frm
         Main_Frm.FormTxt.Text = Me.Text
         Main_Frm.CloseAllToolStripMenuItem.Enabled = True ' Enable close all in main menu
         Seperator_Pnl.Width = Order_Pnl.Width
-        If ShowInfoPnl = True Then Info_Pnl.Visible = True ' Show extended info pnl
+        If ShowInfo = True Then Info_Pnl.Visible = True ' Show extended info pnl
 
         Populate_Customers()
         Populate_SalesAcc()
@@ -126,7 +126,7 @@ Partial Public Class SO_Frm
         Main_Pnl.Height = Me.Height - Control_Stp.Height - 3
 
         If DBConnected = True Then GetInitialSettings()
-        CompanyName_Lbl.Text = CompanyName
+        CompanyName_Lbl.Text = InitialSettings.CompanyName
         CompanyStreet_Lbl.Text = CompanyStreet
         CompanyCity_Lbl.Text = CompanyCity
         CompanyZipCode_Lbl.Text = CompanyZipCode

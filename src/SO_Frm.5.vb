@@ -43,7 +43,7 @@ Partial Public Class SO_Frm
                 End If
             ElseIf e.KeyChar = ControlChars.Back Or e.KeyChar = ControlChars.Cr Then
                 e.Handled = False
-            ElseIf e.KeyChar = ControlChars.Esc Then
+            ElseIf e.KeyChar = ChrW(27) Then
                 e.Handled = False
             Else
                 e.Handled = True
@@ -69,7 +69,7 @@ Partial Public Class SO_Frm
         If Char.IsDigit(e.KeyChar) = False Then
             If e.KeyChar = ControlChars.Back Or e.KeyChar = ControlChars.Cr Then
                 e.Handled = False
-            ElseIf e.KeyChar = ControlChars.Esc Then
+            ElseIf e.KeyChar = ChrW(27) Then
                 e.Handled = False
             Else
                 e.Handled = True
@@ -397,7 +397,7 @@ Partial Public Class SO_Frm
         If Char.IsDigit(e.KeyChar) = False Then
             If e.KeyChar = ControlChars.Back Or e.KeyChar = ControlChars.Cr Then
                 e.Handled = False
-            ElseIf e.KeyChar = ControlChars.Esc Then
+            ElseIf e.KeyChar = ChrW(27) Then
                 e.Handled = False
             Else
                 e.Handled = True

@@ -1,0 +1,39 @@
+Imports System.IO
+
+''' <summary>
+''' Starts the program as it starts itself: a data folder of the tests' own with the shipped
+''' database under ETARDB, named by the connection-string file, then Main_Frm shown.
+''' </summary>
+Public Module Program
+    Private Started As Boolean
+
+    Public ReadOnly Property Main As Main_Frm
+        Get
+            Return Ui.Run(Function() Global.ELLEVIO.My.MyProject.Forms.Main_Frm)
+        End Get
+    End Property
+
+    ''' <summary>A data folder holding a fresh copy of the shipped database.</summary>
+    Public Function NewDataFolder() As String
+        Dim folder = Path.Combine(Path.GetTempPath(), "ellevio-" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(Path.Combine(folder, "ETARDB"))
+        File.Copy(Path.Combine(Path.GetDirectoryName(GetType(Program).Assembly.Location), "ELLEVIO.mdb"), Path.Combine(folder, "ETARDB", "ELLEVIO.mdb"))
+        Return folder
+    End Function
+
+    ''' <summary>Starts the program once, on a new connected database.</summary>
+    Public Sub Start()
+        If Started Then Return
+        Started = True
+        Dim local = Path.Combine(Path.GetTempPath(), "ellevio-local-" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(local)
+        Ui.DataFolder = NewDataFolder()
+        Ui.Answer = DialogResult.No
+        File.WriteAllText(Path.Combine(local, "ConnString.txt"), Ui.DataFolder & vbNewLine)
+        Ui.Run(Sub()
+                   GlobalSubs.LocalFolderPath = local
+                   Global.ELLEVIO.My.MyProject.Forms.Main_Frm.Show()
+               End Sub)
+        Ui.Pump()
+    End Sub
+End Module

@@ -1,0 +1,80 @@
+Imports System.Threading
+
+''' <summary>
+''' Runs the program's code on one UI thread for all tests (the My.Forms default instances belong
+''' to the thread that made them), with a data folder of its own, and answers message boxes.
+''' </summary>
+Public Module Ui
+    Private UiThread As Thread
+    Private Invoker As Control
+    Private WithEvents Answerer As System.Windows.Forms.Timer
+    ''' <summary>The captions and texts of the message boxes shown, in order.</summary>
+    Public Messages As New List(Of String)
+    ''' <summary>The answer given to the next message boxes (OK where a box has no such button).</summary>
+    Public Answer As DialogResult = DialogResult.Yes
+    Public DataFolder As String
+
+    ''' <summary>Runs work on the UI thread and waits for it.</summary>
+    Public Sub Run(ByVal work As Action)
+        Start()
+        Dim failure As Exception = Nothing
+        Invoker.Invoke(Sub()
+                           Try
+                               work()
+                           Catch ex As Exception
+                               failure = ex
+                           End Try
+                       End Sub)
+        If failure IsNot Nothing Then Throw New Exception(failure.Message, failure)
+    End Sub
+
+    Public Function Run(Of T)(ByVal work As Func(Of T)) As T
+        Dim result As T
+        Run(Sub() result = work())
+        Return result
+    End Function
+
+    ''' <summary>Lets the UI thread handle its pending events for a while.</summary>
+    Public Sub Pump(Optional ByVal milliseconds As Integer = 200)
+        Dim until = Now.AddMilliseconds(milliseconds)
+        Run(Sub()
+                Do While Now < until
+                    Application.DoEvents()
+                    Thread.Sleep(10)
+                Loop
+            End Sub)
+    End Sub
+
+    Private Sub Start()
+        If UiThread IsNot Nothing Then Return
+        Dim ready As New ManualResetEvent(False)
+        UiThread = New Thread(Sub()
+                                  Invoker = New Control()
+                                  Invoker.CreateControl()
+                                  Dim h = Invoker.Handle
+                                  Answerer = New System.Windows.Forms.Timer With {.Interval = 100, .Enabled = True}
+                                  ready.Set()
+                                  Application.Run()
+                              End Sub)
+        UiThread.IsBackground = True
+        UiThread.SetApartmentState(ApartmentState.STA)
+        UiThread.Start()
+        ready.WaitOne()
+    End Sub
+
+    Private Sub Answerer_Tick(sender As Object, e As EventArgs) Handles Answerer.Tick
+        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+            If f.GetType().Name = "MessageBoxForm" Then
+                Messages.Add(f.Text & ": " & MessageText(f))
+                f.DialogResult = Answer
+                f.Close()
+            End If
+        Next
+    End Sub
+
+    Private Function MessageText(ByVal f As Form) As String
+        Dim field = f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        If field Is Nothing Then Return ""
+        Return CStr(field.GetValue(f))
+    End Function
+End Module
