@@ -28,3 +28,13 @@ Partial Public Class FinancialStatements_Frm
     Public Sub Run()
     End Sub
 End Class
+Partial Public Class Control_Frm
+    ''' <summary>
+    ''' The one routine that makes a COA row, for the chart of accounts, the customers, the imports
+    ''' and NewAccount_Frm: adds Account under the group Parent_ID and gives back its new Acc_ID,
+    ''' or "" when it is refused. With CN, the row is written on that (open) connection.
+    ''' </summary>
+    Public Shared Function CreateAccount(ByVal Account As String, ByVal Acc_Desc As String, ByVal Parent_ID As String, ByVal AccType As String, ByVal Tag As String, Optional ByVal CN As ADODB.Connection = Nothing) As String
+        Return ""
+    End Function
+End Class

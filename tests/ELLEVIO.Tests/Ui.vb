@@ -13,6 +13,9 @@ Public Module Ui
     ''' <summary>The answer given to the next message boxes (OK where a box has no such button).</summary>
     Public Answer As DialogResult = DialogResult.Yes
     Public DataFolder As String
+    ''' <summary>Called with each modal form other than a message box while it is open; it
+    ''' returns True once it has dealt with (and closed) the form.</summary>
+    Public OnDialog As Func(Of Form, Boolean)
 
     ''' <summary>Runs work on the UI thread and waits for it.</summary>
     Public Sub Run(ByVal work As Action)
@@ -68,6 +71,9 @@ Public Module Ui
                 Messages.Add(f.Text & ": " & MessageText(f))
                 f.DialogResult = Answer
                 f.Close()
+            ElseIf f.Modal AndAlso OnDialog IsNot Nothing AndAlso f.Visible Then
+                Dim handler = OnDialog
+                If handler(f) Then OnDialog = Nothing
             End If
         Next
     End Sub
