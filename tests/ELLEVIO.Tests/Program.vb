@@ -36,4 +36,21 @@ Public Module Program
                End Sub)
         Ui.Pump()
     End Sub
+
+    ''' <summary>Runs work with the program on a fresh copy of the shipped database, then points it
+    ''' back at the shared one.</summary>
+    Public Sub OnNewDatabase(ByVal work As Action)
+        Start()
+        Dim before = Ui.Run(Function() GlobalSubs.FolderPath)
+        Dim folder = NewDataFolder()
+        Ui.Run(Sub() GlobalSubs.FolderPath = folder & "\ETARDB\")
+        Try
+            work()
+        Finally
+            Ui.Run(Sub()
+                       GlobalSubs.FolderPath = before
+                       InitialSettings.GetInitialSettings()
+                   End Sub)
+        End Try
+    End Sub
 End Module
