@@ -63,6 +63,23 @@ Public Module Ui
         UiThread.SetApartmentState(ApartmentState.STA)
         UiThread.Start()
         ready.WaitOne()
+        AddHandler AppDomain.CurrentDomain.ProcessExit, AddressOf Finish
+    End Sub
+
+    ''' <summary>At the end of the run the program is closed as a user closes it, and the UI
+    ''' thread ends, so that nothing of it is left to the runtime's shutdown.</summary>
+    Private Sub Finish(sender As Object, e As EventArgs)
+        Try
+            Answer = DialogResult.Yes
+            Invoker.Invoke(Sub()
+                               For Each f As Form In Application.OpenForms.Cast(Of Form).Reverse().ToList()
+                                   f.Close()
+                               Next
+                               Application.ExitThread()
+                           End Sub)
+            UiThread.Join(5000)
+        Catch
+        End Try
     End Sub
 
     Private Sub Answerer_Tick(sender As Object, e As EventArgs) Handles Answerer.Tick
