@@ -650,10 +650,10 @@ ErrHandler:
 
         Data = 0
 
-        ' Each column header becomes an X label, and its value comes from the totals row. The last
+        ' Each bucket's header (from column 2) becomes an X label, and its value comes from the totals row. The last
         ' column is left out; it holds the overall balance, which would otherwise appear beside
         ' its own parts.
-        For j = 1 To DG_Report.ColumnCount - 2
+        For j = 2 To DG_Report.ColumnCount - 2
             Chart1.Legends.Add(DG_Report.Columns(j).HeaderText)
             DataSeries.Points.AddXY(DG_Report.Columns(j).HeaderText, DG_Report.Item(j, TotalRowIndex).Value)
         Next j

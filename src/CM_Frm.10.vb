@@ -92,9 +92,8 @@ Partial Public Class CM_Frm
             Next
             ' r ends at the grid's RowCount because it is set before the DBNull check. Rows 22
             ' onward were inserted, so the totals moved down by RowCount minus 21. With 25 grid
-            ' rows, r becomes 24, the totals go to rows 42 to 44 and the footer to row 49.
+            ' rows, the totals go to rows 43 to 45 and the footer to row 50.
             If r > 21 Then
-                r = r - 1
                 ExcelWorkbook.Worksheets(1).cells(r + 17 + 1, 6).value = Subtotal_Lbl.Text
                 ExcelWorkbook.Worksheets(1).cells(r + 17 + 2, 6).value = Tax_Txt.Text
                 ExcelWorkbook.Worksheets(1).cells(r + 17 + 3, 6).value = Total_Lbl.Text

@@ -86,7 +86,6 @@ Partial Public Class CM_Frm
             ' More than 21 rows means rows were inserted, so the totals and footer are placed
             ' relative to the last item rather than at fixed rows.
             If iRowIndex > 21 Then
-                iRowIndex -= 1
                 ExcelWorkbook.Worksheets(1).cells(iRowIndex + 17 + 1, 6).value = Me.Subtotal_Lbl.Text
                 ExcelWorkbook.Worksheets(1).cells(iRowIndex + 17 + 2, 6).value = Me.Tax_Txt.Text
                 ExcelWorkbook.Worksheets(1).cells(iRowIndex + 17 + 3, 6).value = Me.Total_Lbl.Text
@@ -116,7 +115,7 @@ Partial Public Class CM_Frm
             ExcelApplication.UserControl = True
             ExcelApplication.WindowState = Excel.XlWindowState.xlMaximized
 
-            If Settings.SaveInSOFolder = True Then
+            If Settings.SaveInSIFolder = True Then
                 ' The file is named after the transaction ID. Without this setting the sheet stays
                 ' an unsaved copy.
                 ExcelWorkbook.SaveAs(NewFile)

@@ -377,11 +377,11 @@ Partial Public Class ComparativeAnalysis_Frm
     Private Sub ClearFilterToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ClearFilterToolStripMenuItem.Click
         On Error Resume Next
         ' Restores the statement saved when the filter was set: index 0 for Balance Sheet,
-        ' otherwise index 1.
+        ' otherwise that statement by name (index 1 is a separator line in this list).
         If FilterStatType = "Balance Sheet" Then
             Financials_Lst.SelectedIndex = 0
         Else
-            Financials_Lst.SelectedIndex = 1
+            Financials_Lst.Text = FilterStatType
         End If
         ClearFilterToolStripMenuItem.Enabled = False : FilterAccounts_Btm.Image = ImageList1.Images(0) : AccFiltered = False : AccountsOnly_Mitem.Checked = False : AccountsOnly_Mitem.Enabled = True : AccountsOnly_CMItem.Enabled = True : AccountsOnly = False
         ExpandLevel_Btm.Enabled = True

@@ -489,6 +489,7 @@ ErrHandler:
                     Next
                 End If
             Next
+            PopulateAccGrid()
         Else
             MsgBox("Please press the Upload button to upload the credit card statement first!", vbOKCancel, "Guided Entry")
         End If
@@ -529,7 +530,7 @@ ErrHandler:
                     GE_Frm.Dr_Entry.Item(5, debitrow).Value = TitoCentro - ivtaparasupagar
                     GE_Frm.Dr_Entry.Item(2, debitrow).Value = "Dr"
 
-                    GE_Frm.Dr_Entry.CommitEdit(CType(-1, DataGridViewDataErrorContexts))
+                    GE_Frm.Dr_Entry.CancelEdit()
                     debitrow = debitrow + 1
                 Else
                     GE_Frm.Cr_Entry.Rows.Add()
@@ -538,7 +539,7 @@ ErrHandler:
                     GE_Frm.Cr_Entry.Item(3, creditrow).Value = Math.Abs(Acc_Entry.Item(2, rowcount).Value)
 
                     GE_Frm.Cr_Entry.Item(2, creditrow).Value = "Cr"
-                    GE_Frm.Cr_Entry.CommitEdit(CType(-1, DataGridViewDataErrorContexts))
+                    GE_Frm.Cr_Entry.CancelEdit()
 
                     creditrow = creditrow + 1
                 End If

@@ -29,6 +29,9 @@ Public Class ExcelSubs
 
         ExcelProcess = Process.GetProcessById(ProcessID)
 
+        ' Without user32 (Linux) the spreadsheet stand-in runs inside the program's own process.
+        If ExcelProcess Is Nothing Then ExcelProcess = Process.GetCurrentProcess()
+
     End Sub
 
 End Class

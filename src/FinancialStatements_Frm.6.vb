@@ -47,6 +47,7 @@ Partial Public Class FinancialStatements_Frm
                     RS.Fields("TBoolean").Value = ShowAsCurr
 
                 ElseIf RS.Fields("Name").Value = "Decimals" Then
+                    RS.Fields("TInteger").Value = Decimals
                 ElseIf RS.Fields("Name").Value = "ReportNumAlignment" Then
                     RS.Fields("TString").Value = ReportNumAlignment
                 ElseIf RS.Fields("Name").Value = "Level1Color" Then

@@ -82,6 +82,7 @@ Partial Public Class FinancialStatements_Frm
     Public Table1, Table2, Type1, Type2 As String
 
     Public ViewStatus As String
+    Public The_Form As Form
     ''' <summary>
     ''' All four level colours here are Color fields. Until one is assigned it holds Color.Empty,
     ''' which is not a visible colour, so any code that reads it needs a value set first.

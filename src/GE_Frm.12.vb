@@ -201,7 +201,7 @@ Partial Public Class GE_Frm
 
             AccountList_Frm.ShowDialog()
         End If
-        GridType = "DrGrid"
+        GridType = "CrGrid"
     End Sub
 
     Private Sub TotalCr_Lbl_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TotalCr_Lbl.TextChanged

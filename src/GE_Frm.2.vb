@@ -40,7 +40,6 @@ Partial Public Class GE_Frm
     Private Desc2 As New System.Windows.Forms.DataGridViewTextBoxColumn()
     Private AutoCalculateAmt As New System.Windows.Forms.DataGridViewButtonColumn()
 
-    Public FolderPath As String = "C:\Solmedex\Software\ELLEVIO\ELLEVIO"
 
     ''' <summary>
     ''' Each Integer key holds one Decimal. Calling Add with a key already present throws, while

@@ -37,8 +37,8 @@ Public Class GlobalSubs
     Public Shared DownloadFile As String
     Public Shared TrialVersion As Boolean = False
     Public Shared Multi_User As Boolean = True
-    Public Shared DownloadFileLink As String = "https://downloads.vendor.example/setup.exe"
-    Public Shared VersionTxtFileLink As String = "https://downloads.vendor.example/Version.txt"
+    Public Shared DownloadFileLink As String = My.Settings.DownloadFileLink
+    Public Shared VersionTxtFileLink As String = My.Settings.VersionTxtFileLink
 
     Public Shared Sub CopySysFiles()
         On Error Resume Next

@@ -480,7 +480,7 @@ Err_Renamed:
         End If
     End Sub
 
-    Private Sub Customer_Cbx_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Customer_Cbx_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Customer_Cbx.TextChanged
         On Error Resume Next
         Populate_Job()
         ' Run is called only when both flags are True. While FormLoaded is False, a change of

@@ -284,7 +284,7 @@ Err_Handler:
 
     End Sub
 
-    Private Sub NoDate_Rbn_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub NoDate_Rbn_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NoDate_Rbn.CheckedChanged
         'On Error Resume Next
         If AutoRefresh = True And FormLoaded = True Then
             Call Run()

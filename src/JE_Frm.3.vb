@@ -240,7 +240,7 @@ Partial Public Class JE_Frm
         End If
 
         ' Move focus to Amount cell when Dr or Cr is selected
-        If DG_Entry.CurrentCell IsNot Nothing And e.ColumnIndex = 2 Then
+        If DG_Entry.CurrentCell IsNot Nothing And e.ColumnIndex = 2 And Not DG_Entry.IsCurrentCellInEditMode Then
             ' Choosing Dr or Cr moves straight into editing the amount on the same row.
             DG_Entry(3, e.RowIndex).Selected = True
             DG_Entry.CurrentCell = DG_Entry(3, e.RowIndex)

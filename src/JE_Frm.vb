@@ -74,7 +74,6 @@ Partial Public Class JE_Frm
     Public PreviousTrans As Integer
     Public CurrTrans As Integer
     Public EditMode As Boolean
-    Public FolderPath As String = "C:\Jordan\Software\ELLEVIO\ELLEVIO"
     ''' <summary>
     ''' This is created with the form, so it starts empty rather than Nothing.
     ''' </summary>

@@ -1,5 +1,12 @@
-' Placeholder so the program builds; the form's own issue writes it.
+''' <summary>
+''' The licence terms the program states, read-only. Shown modal from About_Frm; OK or Escape
+''' closes it. It writes nothing.
+''' </summary>
 Public Class License_Frm
-    Inherits System.Windows.Forms.Form
+
+    Private Sub Ok_Btm_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Ok_Btm.Click
+        On Error Resume Next
+        Me.Close()
+    End Sub
 
 End Class

@@ -91,7 +91,7 @@ Partial Public Class MainC_Frm
         Control_Frm.Focus()
     End Sub
 
-    Private Sub Sales_Btm_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Sales_Btm_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Sales_Btm.Click
         On Error Resume Next
         ' Clearing first removes the previous button colour and panel before this selection is
         ' highlighted.
@@ -110,12 +110,12 @@ Partial Public Class MainC_Frm
         SalesOrder_Btm.Focus()
     End Sub
 
-    Private Sub Control_Pnl_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Control_Pnl_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Control_Pnl.Click
         On Error Resume Next
         ClearControl()
     End Sub
 
-    Private Sub SalesOrder_Btm_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub SalesOrder_Btm_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SalesOrder_Btm.Click
         On Error Resume Next
         ' SO_Frm is the default form instance, so repeated clicks reuse one window and Focus
         ' brings an open one to the front.
@@ -125,21 +125,21 @@ Partial Public Class MainC_Frm
     End Sub
 
 
-    Private Sub SalesInvoice_Btm_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub SalesInvoice_Btm_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SalesInvoice_Btm.Click
         On Error Resume Next
         SI_Frm.MdiParent = Main_Frm
         SI_Frm.Show()
         SI_Frm.Focus()
     End Sub
 
-    Private Sub Receipt_Btm_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Receipt_Btm_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Receipt_Btm.Click
         On Error Resume Next
         RC_Frm.MdiParent = Main_Frm
         RC_Frm.Show()
         RC_Frm.Focus()
     End Sub
 
-    Private Sub Control_Btm_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Control_Btm_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Control_Btm.Click
         On Error Resume Next
         ' The selection is cleared before settings open, so no sub-panel stays highlighted behind
         ' them.
@@ -149,7 +149,7 @@ Partial Public Class MainC_Frm
         Control_Frm.Focus()
     End Sub
 
-    Private Sub Entries_Btm_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Entries_Btm_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Entries_Btm.Click
         On Error Resume Next
         ClearControl()
         HorSelection_Pnl.Visible = True
@@ -162,12 +162,12 @@ Partial Public Class MainC_Frm
         JE_Btm.Focus()
     End Sub
 
-    Private Sub Main_Pnl_Click1(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Main_Pnl_Click1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Main_Pnl.Click
         On Error Resume Next
         ClearControl()
     End Sub
 
-    Private Sub Reports_Btm_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Reports_Btm_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Reports_Btm.Click
         On Error Resume Next
         ClearControl()
         HorSelection_Pnl.Visible = True
@@ -180,21 +180,21 @@ Partial Public Class MainC_Frm
         FinancialStatements_Btm.Focus()
     End Sub
 
-    Private Sub Help_Btm_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Help_Btm_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Help_Btm.Click
         On Error Resume Next
         ' If no browser can be started, the error is ignored and nothing is shown to the user.
         System.Diagnostics.Process.Start(GlobalSubs.URL & "/documentation")
     End Sub
 
 
-    Private Sub SalesCollection_Btm_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub SalesCollection_Btm_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles InvoicingCollection_Btm.Click
         On Error Resume Next
         InvoicingCollection_Frm.MdiParent = Main_Frm
         InvoicingCollection_Frm.Show()
         InvoicingCollection_Frm.Focus()
     End Sub
 
-    Private Sub JE_Btm_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub JE_Btm_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles JE_Btm.Click, Button3.Click
         On Error Resume Next
         JE_Frm.MdiParent = Main_Frm
         JE_Frm.Show()

@@ -57,7 +57,7 @@ Partial Class MainC_Frm
 
     End Sub
 
-    Private Sub CustStatement_Btm_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub CustStatement_Btm_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CustStatement_Btm.Click
         ' Any error while opening the window is ignored, and the handler just does nothing
         ' visible.
         On Error Resume Next
@@ -66,21 +66,21 @@ Partial Class MainC_Frm
         CustStatement_Frm.Focus()
     End Sub
 
-    Private Sub DE_Btm_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub DE_Btm_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles GE_Btm.Click, Button4.Click
         On Error Resume Next
         GE_Frm.MdiParent = Main_Frm
         GE_Frm.Show()
         GE_Frm.Focus()
     End Sub
 
-    Private Sub SalesReport_Btm_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub SalesReport_Btm_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SalesAnalysis_Btm.Click
         On Error Resume Next
         SalesAnalysis_Frm.MdiParent = Main_Frm
         SalesAnalysis_Frm.Show()
         SalesAnalysis_Frm.Focus()
     End Sub
 
-    Private Sub Analysis_Btm_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Analysis_Btm_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Analysis_Btm.Click
         On Error Resume Next
         ' ClearControl hides every group and frame, so it must run before the new group is made
         ' visible.
@@ -97,75 +97,75 @@ Partial Class MainC_Frm
         ProfitAndLoss_Btm.Focus()
     End Sub
 
-    Private Sub SalesReport_Btm2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub SalesReport_Btm2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SalesAnalysis_Btm2.Click
         On Error Resume Next
         SalesAnalysis_Frm.MdiParent = Main_Frm
         SalesAnalysis_Frm.Show()
         SalesAnalysis_Frm.Focus()
     End Sub
 
-    Private Sub ProfitAndLoss_Btm_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ProfitAndLoss_Btm_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ProfitAndLoss_Btm.Click
         On Error Resume Next
         ProfitAndLoss_Frm.MdiParent = Main_Frm
         ProfitAndLoss_Frm.Show()
         ProfitAndLoss_Frm.Focus()
     End Sub
 
-    Private Sub SalesOrder_Btm2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub SalesOrder_Btm2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SalesOrder_Btm2.Click
         On Error Resume Next
         SO_Frm.MdiParent = Main_Frm
         SO_Frm.Show()
         SO_Frm.Focus()
     End Sub
 
-    Private Sub SalesInvoice_Btm2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub SalesInvoice_Btm2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SalesInvoice_Btm2.Click
         On Error Resume Next
         SI_Frm.MdiParent = Main_Frm
         SI_Frm.Show()
         SI_Frm.Focus()
     End Sub
 
-    Private Sub Receipt_Btm2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Receipt_Btm2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Receipt_Btm2.Click
         On Error Resume Next
         RC_Frm.MdiParent = Main_Frm
         RC_Frm.Show()
         RC_Frm.Focus()
     End Sub
 
-    Private Sub CustStatement_Btm2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub CustStatement_Btm2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CustStatement_Btm2.Click
         On Error Resume Next
         CustStatement_Frm.MdiParent = Main_Frm
         CustStatement_Frm.Show()
         CustStatement_Frm.Focus()
     End Sub
 
-    Private Sub InvoicingCollection_Btm2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub InvoicingCollection_Btm2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles InvoicingCollection_Btm2.Click
         On Error Resume Next
         InvoicingCollection_Frm.MdiParent = Main_Frm
         InvoicingCollection_Frm.Show()
         InvoicingCollection_Frm.Focus()
     End Sub
 
-    Private Sub Accounts_Btm_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Accounts_Btm_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Accounts_Btm.Click
         On Error Resume Next
         ' ShowDialog blocks until the list closes, so Focus runs only afterwards.
         AccountList_Frm.ShowDialog()
         AccountList_Frm.Focus()
     End Sub
 
-    Private Sub Customers_Btm_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Customers_Btm_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Customers_Btm.Click
         On Error Resume Next
         CustomerList_Frm.ShowDialog()
         CustomerList_Frm.Focus()
     End Sub
 
-    Private Sub Transactions_Btm_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Transactions_Btm_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Transactions_Btm.Click
         On Error Resume Next
         DocList_Frm.ShowDialog()
         DocList_Frm.Focus()
     End Sub
 
-    Private Sub SalesOrderList_Btm_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub SalesOrderList_Btm_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SalesOrderList_Btm.Click
         On Error Resume Next
         ' TransType must be set before ShowDialog. The dialog blocks, so a later assignment would
         ' take effect only after it closed.
@@ -173,13 +173,13 @@ Partial Class MainC_Frm
         SO_SI_List_Frm.ShowDialog()
     End Sub
 
-    Private Sub SalesInvoiceList_Btm_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub SalesInvoiceList_Btm_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SalesInvoiceList_Btm.Click
         On Error Resume Next
         SO_SI_List_Frm.TransType = "SI"
         SO_SI_List_Frm.ShowDialog()
     End Sub
 
-    Private Sub Lists_Btm_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Lists_Btm_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Lists_Btm.Click
         On Error Resume Next
         Call ClearControl()
         HorSelection_Pnl.Visible = True
@@ -192,7 +192,7 @@ Partial Class MainC_Frm
         Transactions_Btm.Focus()
     End Sub
 
-    Private Sub ToDo_Btm_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ToDo_Btm_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToDo_Btm.Click
         On Error Resume Next
         Call ClearControl()
         VerSelection_Pnl.Visible = True
@@ -203,7 +203,7 @@ Partial Class MainC_Frm
         VerSelection_Pnl.Height = ToDo_Pnl.Height + 3
     End Sub
 
-    Private Sub CreateNew_Btm_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub CreateNew_Btm_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CreateNew_Btm.Click
         On Error Resume Next
         ' ClearControl is not called here because it would also hide the To Do group. Only the two
         ' sibling groups are switched off.
@@ -222,7 +222,7 @@ Partial Class MainC_Frm
         VerSelection2_Pnl.Top = VerSelection_Pnl.Top + CreateNew_Btm.Top
     End Sub
 
-    Private Sub View_Btm_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub View_Btm_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles View_Btm.Click
         On Error Resume Next
         CreateNew_Btm.BackColor = Color.White
         CreateNew_Pnl.Visible = False
@@ -418,7 +418,7 @@ Partial Class MainC_Frm
         End If
     End Sub
 
-    Private Sub NewSO_Btm_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub NewSO_Btm_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NewSO_Btm.Click
         On Error Resume Next
         Call DBCheckCommunicated()
         If DBConnected = False Then Exit Sub
@@ -436,7 +436,7 @@ Partial Class MainC_Frm
         End If
     End Sub
 
-    Private Sub NewSI_Btm_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub NewSI_Btm_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NewSI_Btm.Click
         On Error Resume Next
         Call DBCheckCommunicated()
         If DBConnected = False Then Exit Sub
@@ -452,7 +452,7 @@ Partial Class MainC_Frm
         End If
     End Sub
 
-    Private Sub NewRC_Btm_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub NewRC_Btm_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NewRC_Btm.Click
         On Error Resume Next
         Call DBCheckCommunicated()
         If DBConnected = False Then Exit Sub
@@ -468,7 +468,7 @@ Partial Class MainC_Frm
         End If
     End Sub
 
-    Private Sub NewJE_Btm_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub NewJE_Btm_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NewJE_Btm.Click
         On Error Resume Next
         Call DBCheckCommunicated()
         If DBConnected = False Then Exit Sub
@@ -484,7 +484,7 @@ Partial Class MainC_Frm
         End If
     End Sub
 
-    Private Sub NewGE_Btm_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub NewGE_Btm_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NewGE_Btm.Click
         On Error Resume Next
         Call DBCheckCommunicated()
         If DBConnected = False Then Exit Sub

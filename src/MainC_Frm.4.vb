@@ -129,7 +129,7 @@ Partial Class MainC_Frm
 
     End Sub
 
-    Private Sub AccStatement_Btm_Click(sender As Object, e As EventArgs)
+    Private Sub AccStatement_Btm_Click(sender As Object, e As EventArgs) Handles AccStatement_Btm.Click
         On Error Resume Next
 
         AccStatement_Frm.MdiParent = Main_Frm
@@ -138,7 +138,7 @@ Partial Class MainC_Frm
 
     End Sub
 
-    Private Sub FinancialStatements_Btm_Click(sender As Object, e As EventArgs)
+    Private Sub FinancialStatements_Btm_Click(sender As Object, e As EventArgs) Handles FinancialStatements_Btm.Click
         On Error Resume Next
 
         FinancialStatements_Frm.MdiParent = Main_Frm

@@ -138,7 +138,7 @@ Partial Public Class Main_Frm
     Private Sub HoMain_FrmBtm_Click_2(sender As Object, e As EventArgs) Handles Home_Btm.Click
         On Error Resume Next
 
-        MainC_Frm.Focus()
+        MainC_Frm.Activate()
         FormTxt.Text = ""
 
         ' This uses the same rule as the Close button: a count above one means more than the home

@@ -338,7 +338,7 @@ Partial Public Class Main_Frm
 
             If CType(sender, ToolStripMenuItem).Name = f.Name Then
 
-                f.Focus()
+                f.Activate()
                 Exit Sub
 
             End If

@@ -78,6 +78,8 @@ Public Class Printing
             PrintDialog.Document = PrintDoc
             PrintingSettings()
             If PrintDialog.ShowDialog = Windows.Forms.DialogResult.OK Then
+                ' Mono's print preview leaves its own controller on the document; print to the printer.
+                PrintDoc.PrintController = New StandardPrintController()
                 PrintDoc.Print()
             End If
         End If

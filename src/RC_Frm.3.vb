@@ -229,7 +229,7 @@ Lbl_Err:
         Next
         rs.Open(Cmd, , 3, 3)
     End Sub
-    Private Sub Customer_Cbx_GotFocus(sender As Object, e As EventArgs)
+    Private Sub Customer_Cbx_GotFocus(sender As Object, e As EventArgs) Handles Customer_Cbx.GotFocus
         On Error Resume Next
         If EditMode = True Then
             Dim newFont As New Font("Level0f", 8.25, FontStyle.Bold)
@@ -238,7 +238,7 @@ Lbl_Err:
             Customer_Lbl.ForeColor = Color.White
         End If
     End Sub
-    Private Sub Customer_Cbx_LostFocus(sender As Object, e As EventArgs)
+    Private Sub Customer_Cbx_LostFocus(sender As Object, e As EventArgs) Handles Customer_Cbx.LostFocus
         On Error Resume Next
         Dim newFont As New Font("Level0f", 8.25, FontStyle.Regular)
         Customer_Lbl.Font = newFont
@@ -256,7 +256,7 @@ Lbl_Err:
     ''' In edit mode, lists the picked customer's invoices not marked 'Paid', oldest first, with
     ''' nothing applied yet. The full receipt amount starts out as unapplied.
     ''' </summary>
-    Private Sub Customer_Cbx_SelectedIndexChanged(sender As Object, e As EventArgs)
+    Private Sub Customer_Cbx_SelectedIndexChanged(sender As Object, e As EventArgs) Handles Customer_Cbx.SelectedIndexChanged
         Try
             If EditMode Then
                 Save_Btm.Enabled = False
@@ -359,7 +359,7 @@ Lbl_Err:
     ''' Column 7 is the applied amount. It is shown as a plain grouped number while being edited,
     ''' and its value before editing is kept in CurrentCellAmt.
     ''' </summary>
-    Private Sub DG_Entry_CellBeginEdit(sender As Object, e As DataGridViewCellCancelEventArgs)
+    Private Sub DG_Entry_CellBeginEdit(sender As Object, e As DataGridViewCellCancelEventArgs) Handles DG_Entry.CellBeginEdit
         On Error Resume Next
         If DG_Entry.CurrentCell.ColumnIndex = 7 Then
             If IsNumeric(DG_Entry.CurrentCell.Value) Then
@@ -377,7 +377,7 @@ Lbl_Err:
     ''' checking applies the full balance from column 6. The last two rows hold the totals and are
     ''' skipped.
     ''' </summary>
-    Private Sub DG_Entry_CellContentClick(sender As Object, e As DataGridViewCellEventArgs)
+    Private Sub DG_Entry_CellContentClick(sender As Object, e As DataGridViewCellEventArgs) Handles DG_Entry.CellContentClick
         On Error Resume Next
         If e.ColumnIndex = 0 Then
             If e.RowIndex <> DG_Entry.RowCount - 1 And e.RowIndex <> DG_Entry.RowCount - 2 Then
@@ -403,7 +403,7 @@ Lbl_Err:
             End If
         End If
     End Sub
-    Private Sub Amount_Txt_GotFocus(sender As Object, e As EventArgs)
+    Private Sub Amount_Txt_GotFocus(sender As Object, e As EventArgs) Handles Amount_Txt.GotFocus
         On Error Resume Next
         If EditMode = True Then
             Dim newFont As New Font("Level0f", 8.25, FontStyle.Bold)
@@ -421,7 +421,7 @@ Lbl_Err:
     ''' Allows only digits and at most one '.'. Backspace, Enter and Esc always pass. Every other
     ''' key, including '-', is dropped.
     ''' </summary>
-    Private Sub Amount_Txt_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub Amount_Txt_KeyPress(sender As Object, e As KeyPressEventArgs) Handles Amount_Txt.KeyPress
         On Error Resume Next
         Dim digittext As System.Windows.Forms.TextBox
         digittext = CType(sender, System.Windows.Forms.TextBox)

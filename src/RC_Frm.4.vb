@@ -2,7 +2,7 @@ Partial Public Class RC_Frm
     Inherits System.Windows.Forms.Form
 
 
-    Private Sub Amount_Txt_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Amount_Txt_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles Amount_Txt.LostFocus
         On Error Resume Next
         Dim e_Al8_F As New Drawing.Font("Level0f", 8.25, FontStyle.Regular)
         Amount_Lbl.Font = e_Al8_F
@@ -45,7 +45,7 @@ Partial Public Class RC_Frm
         End If
     End Sub
 
-    Private Sub Amount_Txt_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Amount_Txt_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Amount_Txt.TextChanged
         On Error Resume Next
         If EditMode = True Then
             If Not Amount_Txt.Text = "" Then
@@ -63,7 +63,7 @@ Partial Public Class RC_Frm
         End If
     End Sub
 
-    Private Sub DG_Entry_CellDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs)
+    Private Sub DG_Entry_CellDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DG_Entry.CellDoubleClick
         On Error Resume Next
         ' The two total rows are skipped. The code acts on CurrentRow, not e.RowIndex, so it
         ' relies on the double-click having made that row current. Checking copies the column 6
@@ -89,7 +89,7 @@ Partial Public Class RC_Frm
         End If
     End Sub
 
-    Private Sub DG_Entry_CellEndEdit(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs)
+    Private Sub DG_Entry_CellEndEdit(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DG_Entry.CellEndEdit
         On Error Resume Next
         If Not e.RowIndex = DG_Entry.RowCount - 1 And Not e.RowIndex = DG_Entry.RowCount - 2 Then
             If e.ColumnIndex = 7 Then
@@ -209,7 +209,7 @@ Partial Public Class RC_Frm
         End If
     End Sub
 
-    Private Sub DG_Entry_CellEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs)
+    Private Sub DG_Entry_CellEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DG_Entry.CellEnter
         On Error Resume Next
         If DG_Entry.CurrentCell.ColumnIndex = 7 Then
             CurrentCellAmt = DG_Entry.CurrentCell.Value
@@ -219,7 +219,7 @@ Partial Public Class RC_Frm
     Private Sub DG_Entry_CellLeave(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs)
     End Sub
 
-    Private Sub DG_Entry_EditingControlShowing(ByVal sender As Object, ByVal e As DataGridViewEditingControlShowingEventArgs)
+    Private Sub DG_Entry_EditingControlShowing(ByVal sender As Object, ByVal e As DataGridViewEditingControlShowingEventArgs) Handles DG_Entry.EditingControlShowing
         On Error Resume Next
         ' A non-TextBox editing control makes this cast fail. On Error Resume Next then lets the
         ' handler statements fail too, so nothing is attached.
@@ -294,7 +294,7 @@ Partial Public Class RC_Frm
         End Try
     End Sub
 
-    Private Sub DG_Entry_SortCompare(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewSortCompareEventArgs)
+    Private Sub DG_Entry_SortCompare(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewSortCompareEventArgs) Handles DG_Entry.SortCompare
         On Error GoTo Addrow
         ' Values are compared as numbers, so 9 sorts before 10. A value Double.Parse cannot read
         ' (empty, label text, Nothing) jumps to Addrow with e.Handled still False, so the grid
@@ -311,7 +311,7 @@ Partial Public Class RC_Frm
 Addrow:
     End Sub
 
-    Private Sub DG_Entry_Sorted(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub DG_Entry_Sorted(ByVal sender As Object, ByVal e As System.EventArgs) Handles DG_Entry.Sorted
         On Error Resume Next
         Dim N As Integer
         ' Sorting moves the total rows in among the invoices. The loop walks backwards so that
@@ -365,7 +365,7 @@ Addrow:
     ''' The label of the focused field is highlighted only in EditMode. The matching LostFocus
     ''' handlers restore the plain style.
     ''' </summary>
-    Private Sub ReceiptType_Cbx_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ReceiptType_Cbx_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles ReceiptType_Cbx.GotFocus
         On Error Resume Next
         If EditMode = True Then
             Dim e_Al8_F As New Drawing.Font("Level0f", 8.25, FontStyle.Bold)
@@ -375,7 +375,7 @@ Addrow:
         End If
     End Sub
 
-    Private Sub ReceiptType_Cbx_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ReceiptType_Cbx_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles ReceiptType_Cbx.LostFocus
         On Error Resume Next
         Dim e_Al8_F As New Drawing.Font("Level0f", 8.25, FontStyle.Regular)
         ReceiptType_Lbl.Font = e_Al8_F
@@ -391,7 +391,7 @@ Addrow:
 
     End Sub
 
-    Private Sub Reset_Btm_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Reset_Btm_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Reset_Btm.Click
         On Error Resume Next
         Dim N As Integer
         ' This runs over every row, totals included, and rewrites both totals on each pass.
@@ -414,7 +414,7 @@ Addrow:
         Save_Btm.Enabled = False
     End Sub
 
-    Private Sub AutoAlloc_Btm_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub AutoAlloc_Btm_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles AutoApply_Btm.Click
         On Error GoTo problem
         ' Resetting first makes AppliedAmount start at 0 and UnappliedAmount equal TransAmount.
         Call Reset_Btm_Click(Reset_Btm, AcceptButton)
@@ -462,7 +462,7 @@ problem:
         Call Reset_Btm_Click(Reset_Btm, AcceptButton)
     End Sub
 
-    Private Sub CheckNo_Txt_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub CheckNo_Txt_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles CheckNo_Txt.GotFocus
         On Error Resume Next
         If EditMode = True Then
             Dim e_Al9_F As New Drawing.Font("Level0f", 8.25, FontStyle.Bold)
@@ -472,7 +472,7 @@ problem:
         End If
     End Sub
 
-    Private Sub CustomerBank_Txt_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub CustomerBank_Txt_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles CustomerBank_Txt.GotFocus
         On Error Resume Next
         If EditMode = True Then
             Dim e_Al9_F As New Drawing.Font("Level0f", 8.25, FontStyle.Bold)
@@ -482,7 +482,7 @@ problem:
         End If
     End Sub
 
-    Private Sub TransNo_Txt_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub TransNo_Txt_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles TransNo_Txt.GotFocus
         On Error Resume Next
         ' This field is highlighted even outside EditMode, unlike the other fields.
         Dim e_Al9_F As New Drawing.Font("Level0f", 8.25, FontStyle.Bold)
@@ -491,7 +491,7 @@ problem:
         TransNo_Lbl.ForeColor = Color.White
     End Sub
 
-    Private Sub TransDate_Dtp_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub TransDate_Dtp_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles TransDate_Dtp.GotFocus
         On Error Resume Next
         If EditMode = True Then
             Dim e_Al9_F As New Drawing.Font("Level0f", 8.25, FontStyle.Bold)
@@ -501,7 +501,7 @@ problem:
         End If
     End Sub
 
-    Private Sub TransDate_Dtp_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub TransDate_Dtp_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles TransDate_Dtp.LostFocus
         On Error Resume Next
         Dim e_Al10_F As New Drawing.Font("Level0f", 8.25, FontStyle.Regular)
         TransDate_Lbl.Font = e_Al10_F
@@ -509,7 +509,7 @@ problem:
         TransDate_Lbl.ForeColor = Color.Black
     End Sub
 
-    Private Sub CashAcc_Cbx_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub CashAcc_Cbx_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles CashAcc_Cbx.GotFocus
         On Error Resume Next
         If EditMode = True Then
             Dim e_Al12_F As New Drawing.Font("Level0f", 8.25, FontStyle.Bold)
@@ -519,7 +519,7 @@ problem:
         End If
     End Sub
 
-    Private Sub CashAcc_Cbx_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub CashAcc_Cbx_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles CashAcc_Cbx.LostFocus
         On Error Resume Next
         ' The plain style is restored only in EditMode, unlike the other LostFocus handlers.
         If EditMode = True Then
@@ -530,7 +530,7 @@ problem:
         End If
     End Sub
 
-    Private Sub TransDesc_Txt_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub TransDesc_Txt_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles TransDesc_Txt.GotFocus
         On Error Resume Next
         If EditMode = True Then
             Dim e_Al13_F As New Drawing.Font("Level0f", 8.25, FontStyle.Bold)
@@ -540,7 +540,7 @@ problem:
         End If
     End Sub
 
-    Private Sub TransDesc_Txt_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub TransDesc_Txt_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles TransDesc_Txt.LostFocus
         On Error Resume Next
         Dim e_Al13_F As New Drawing.Font("Level0f", 8.25, FontStyle.Regular)
         TransDesc_Lbl.Font = e_Al13_F
@@ -552,7 +552,7 @@ problem:
 
     End Sub
 
-    Private Sub TransNo_Txt_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub TransNo_Txt_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TransNo_Txt.KeyDown
         On Error Resume Next
         If e.KeyCode = Keys.Enter Then
             If Not TransNo_Txt.Text = "" Then

@@ -3,7 +3,7 @@ Imports ADODB
 Partial Public Class RC_Frm
     Inherits System.Windows.Forms.Form
 
-    Private Sub TransNo_Txt_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub TransNo_Txt_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TransNo_Txt.KeyPress
         On Error Resume Next
         If Not Char.IsDigit(e.KeyChar) Then
 
@@ -31,7 +31,7 @@ Partial Public Class RC_Frm
         End If
     End Sub
 
-    Private Sub TransNo_Txt_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub TransNo_Txt_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles TransNo_Txt.LostFocus
         On Error Resume Next
         ' Returns the label to its normal style after the highlight set when the field had focus.
         Dim f As New Font("Level0f", 8.25, FontStyle.Regular)
@@ -44,7 +44,7 @@ Partial Public Class RC_Frm
 
     End Sub
 
-    Private Sub FiscalYear_Cbx_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub FiscalYear_Cbx_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles FiscalYear_Cbx.GotFocus
         On Error Resume Next
         Dim f As New Font("Level0f", 8.25, FontStyle.Bold)
         FiscalYear_Lbl.Font = f
@@ -52,7 +52,7 @@ Partial Public Class RC_Frm
         FiscalYear_Lbl.ForeColor = Color.White
     End Sub
 
-    Private Sub FiscalYear_Cbx_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub FiscalYear_Cbx_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles FiscalYear_Cbx.LostFocus
         On Error Resume Next
         Dim f As New Font("Level0f", 8.25, FontStyle.Regular)
         FiscalYear_Lbl.Font = f
@@ -60,7 +60,7 @@ Partial Public Class RC_Frm
         FiscalYear_Lbl.ForeColor = Color.Black
     End Sub
 
-    Private Sub FiscalYear_Cbx_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub FiscalYear_Cbx_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles FiscalYear_Cbx.SelectedIndexChanged
         On Error Resume Next
         ' Changes made while the combo is disabled are ignored.
         If FiscalYear_Cbx.Enabled = True Then
@@ -86,7 +86,7 @@ Partial Public Class RC_Frm
     ''' <summary>
     ''' The label is highlighted only in edit mode, while LostFocus always resets it.
     ''' </summary>
-    Private Sub DueDate_Dtp_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub DueDate_Dtp_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles DueDate_Dtp.GotFocus
         On Error Resume Next
         If EditMode = True Then
             Dim f As New Font("Level0f", 8.25, FontStyle.Bold)
@@ -96,7 +96,7 @@ Partial Public Class RC_Frm
         End If
     End Sub
 
-    Private Sub DueDate_Dtp_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub DueDate_Dtp_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles DueDate_Dtp.LostFocus
         On Error Resume Next
         Dim f As New Font("Level0f", 8.25, FontStyle.Regular)
         DueDate_Lbl.Font = f
@@ -108,7 +108,7 @@ Partial Public Class RC_Frm
 
     End Sub
 
-    Private Sub CheckNo_Txt_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub CheckNo_Txt_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles CheckNo_Txt.LostFocus
         On Error Resume Next
         Dim f As New Font("Level0f", 8.25, FontStyle.Regular)
         CheckNo_Lbl.Font = f
@@ -116,7 +116,7 @@ Partial Public Class RC_Frm
         CheckNo_Lbl.ForeColor = Color.Black
     End Sub
 
-    Private Sub CustomerBank_Txt_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub CustomerBank_Txt_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles CustomerBank_Txt.LostFocus
         On Error Resume Next
         Dim f As New Font("Level0f", 8.25, FontStyle.Regular)
         CustomerBank_Lbl.Font = f

@@ -90,7 +90,7 @@ Partial Public Class RC_Frm
 
         End With
     End Sub
-    Private Sub TransLast_Btm_Click(sender As Object, e As EventArgs)
+    Private Sub TransLast_Btm_Click(sender As Object, e As EventArgs) Handles TransLast_Btm.Click
         On Error Resume Next
         TransNavigation()
         ' A zero NextTrans is the only sign of no navigation data. If no records are found, values
@@ -107,7 +107,7 @@ Partial Public Class RC_Frm
         End If
     End Sub
 
-    Private Sub TransNext_Btm_Click(sender As Object, e As EventArgs)
+    Private Sub TransNext_Btm_Click(sender As Object, e As EventArgs) Handles TransNext_Btm.Click
         On Error Resume Next
         TransNavigation()
         If NextTrans <> 0 Then
@@ -122,7 +122,7 @@ Partial Public Class RC_Frm
         End If
     End Sub
 
-    Private Sub TransPrevious_Btm_Click(sender As Object, e As EventArgs)
+    Private Sub TransPrevious_Btm_Click(sender As Object, e As EventArgs) Handles TransPrevious_Btm.Click
         On Error Resume Next
         TransNavigation()
         If PreviousTrans <> 0 Then
@@ -137,7 +137,7 @@ Partial Public Class RC_Frm
         End If
     End Sub
 
-    Private Sub TransFirst_Btm_Click(sender As Object, e As EventArgs)
+    Private Sub TransFirst_Btm_Click(sender As Object, e As EventArgs) Handles TransFirst_Btm.Click
         On Error Resume Next
         TransNavigation()
         ' This checks NextTrans, like the Last button, and not FirstTrans.
@@ -153,7 +153,7 @@ Partial Public Class RC_Frm
         End If
     End Sub
 
-    Private Sub TransDate_Dtp_ValueChanged(sender As Object, e As EventArgs)
+    Private Sub TransDate_Dtp_ValueChanged(sender As Object, e As EventArgs) Handles TransDate_Dtp.ValueChanged
         Try
             ' This combo text means fiscal years are not configured yet. The setup buttons are
             ' clicked in order to open the settings screen.
@@ -178,7 +178,7 @@ Partial Public Class RC_Frm
         End Try
     End Sub
 
-    Private Sub Find_Btm_Click(sender As Object, e As EventArgs)
+    Private Sub Find_Btm_Click(sender As Object, e As EventArgs) Handles FindTrans_Btm.Click
         On Error Resume Next
         TransNo_Txt.Focus()
         ' These values are set before ShowDialog because the list reads them while it is open.

@@ -1,7 +1,7 @@
 Partial Public Class SI_Frm
     Inherits System.Windows.Forms.Form
 
-    Private Sub SalesAcc_Cbx_TextChanged(sender As Object, e As System.EventArgs)
+    Private Sub SalesAcc_Cbx_TextChanged(sender As Object, e As System.EventArgs) Handles SalesAcc_Cbx.TextChanged
         On Error Resume Next
 
         ' A change of account also forces a new validation before Save is allowed.
@@ -17,7 +17,7 @@ Partial Public Class SI_Frm
         DG_Entry.ClearSelection()
     End Sub
 
-    Private Sub Info_Btm_Click(sender As Object, e As System.EventArgs)
+    Private Sub Info_Btm_Click(sender As Object, e As System.EventArgs) Handles Info_Btm.Click
         On Error Resume Next
 
         If Info_Pnl.Visible = True Then
@@ -27,7 +27,7 @@ Partial Public Class SI_Frm
         End If
     End Sub
 
-    Private Sub SalesAcc_Cbx_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs)
+    Private Sub SalesAcc_Cbx_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles SalesAcc_Cbx.KeyDown
         On Error Resume Next
 
         If e.KeyCode = Keys.F2 Then
@@ -35,7 +35,7 @@ Partial Public Class SI_Frm
         End If
     End Sub
 
-    Private Sub DateCreated_Lbl_TextChanged(sender As Object, e As System.EventArgs)
+    Private Sub DateCreated_Lbl_TextChanged(sender As Object, e As System.EventArgs) Handles DateCreated_Lbl.TextChanged
         On Error Resume Next
 
         ' An empty creation date gives the panel the same grey used for read-only fields.
@@ -63,7 +63,7 @@ Partial Public Class SI_Frm
         End If
     End Sub
 
-    Private Sub TransNo_Txt_LostFocus(sender As Object, e As System.EventArgs)
+    Private Sub TransNo_Txt_LostFocus(sender As Object, e As System.EventArgs) Handles TransNo_Txt.LostFocus
         On Error Resume Next
 
         Dim Ft = New Drawing.Font("Level0f", 8.25, FontStyle.Regular)
@@ -83,7 +83,7 @@ Partial Public Class SI_Frm
         End If
     End Sub
 
-    Private Sub SearchTransNo_Lbl_Click(sender As Object, e As System.EventArgs)
+    Private Sub SearchTransNo_Lbl_Click(sender As Object, e As System.EventArgs) Handles FindTrans_Btm.Click
         On Error Resume Next
 
         TransNo_Txt.Focus()

@@ -4,7 +4,7 @@ Imports Microsoft.Office.Interop
 Partial Public Class SI_Frm
     Inherits System.Windows.Forms.Form
 
-    Private Sub ExportToPdf_Btm_Click(sender As Object, e As EventArgs)
+    Private Sub ExportToPdf_Btm_Click(sender As Object, e As EventArgs) Handles ExportToPdf_Btm.Click
         Dim j As Integer
         ' Any runtime error below jumps to EH, which shows only a generic message.
         On Error GoTo EH
@@ -104,11 +104,9 @@ Partial Public Class SI_Frm
 
             '******************************WRITE SUBTOTAL, TAX AND TOTAL BELOW THE ADDED ROWS AS NEW RECORDS(BEYOND 21) WERE ADDED*********************************
             If j > 21 Then
-                ' After the loop j equals DG_Entry.RowCount, empty rows included. Subtracting one
-                ' assumes the final grid row was empty and inserted nothing. For example, with 25
-                ' rows and 24 filled, rows for items 22 to 24 are inserted, so Subtotal moves from
-                ' row 39 to 42.
-                j = j - 1
+                ' After the loop j equals DG_Entry.RowCount, empty rows included. For example,
+                ' with 25 rows, rows for items 22 to 25 are inserted, so Subtotal moves from row 39
+                ' to 43.
                 ' The offsets +1, +2, +3, +5 and +8 mirror the default rows 39 to 41, 43 and 46,
                 ' counted from row 38, the last default item row.
                 ExcelWorkbook.Worksheets(1).cells(j + 17 + 1, 6).value = Subtotal_Lbl.Text

@@ -191,14 +191,14 @@ L0:
         System.Diagnostics.Process.Start(URL & "/entries.html")
     End Sub
 
-    Private Sub FindAccount_Btm_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub FindAccount_Btm_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FindAccount_Btm.Click
         On Error Resume Next
 
         AccountList_Frm.FromForm = Name
         AccountList_Frm.ShowDialog()
     End Sub
 
-    Private Sub FindCustomer_Btm_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub FindCustomer_Btm_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FindCustomer_Btm.Click
         On Error Resume Next
         CustomerList_Frm.FromForm = Name
         CustomerList_Frm.ShowDialog()
@@ -221,49 +221,49 @@ L0:
         If TransID_Txt.Text <> "" Then TransID = TransID_Txt.Text
     End Sub
 
-    Private Sub New_Btm_EnabledChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub New_Btm_EnabledChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles New_Btm.EnabledChanged
         ' Any change in a toolbar button's enabled state is mirrored into the main menu.
         On Error Resume Next
         ActivateMainMenu()
 
     End Sub
 
-    Private Sub Edit_Btm_EnabledChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Edit_Btm_EnabledChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Edit_Btm.EnabledChanged
         On Error Resume Next
         ActivateMainMenu()
 
     End Sub
 
-    Private Sub Delete_Btm_EnabledChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Delete_Btm_EnabledChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Delete_Btm.EnabledChanged
         On Error Resume Next
         ActivateMainMenu()
 
     End Sub
 
-    Private Sub Validate_Btm_EnabledChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Validate_Btm_EnabledChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Validate_Btm.EnabledChanged
         On Error Resume Next
         ActivateMainMenu()
     End Sub
 
-    Private Sub Save_Btm_EnabledChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        On Error Resume Next
-        ActivateMainMenu()
-
-    End Sub
-
-    Private Sub Cancel_Btm_EnabledChanged1(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Save_Btm_EnabledChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Save_Btm.EnabledChanged
         On Error Resume Next
         ActivateMainMenu()
 
     End Sub
 
-    Private Sub ExportToExcel_Btm_EnabledChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Cancel_Btm_EnabledChanged1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Cancel_Btm.EnabledChanged
         On Error Resume Next
         ActivateMainMenu()
 
     End Sub
 
-    Private Sub ExportToPdf_Btm_EnabledChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ExportToExcel_Btm_EnabledChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ExportToExcel_Btm.EnabledChanged
+        On Error Resume Next
+        ActivateMainMenu()
+
+    End Sub
+
+    Private Sub ExportToPdf_Btm_EnabledChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ExportToPdf_Btm.EnabledChanged
         On Error Resume Next
         ActivateMainMenu()
 

@@ -3,7 +3,7 @@ Imports Microsoft.Office.Interop.Excel
 
 Partial Public Class SI_Frm
 
-    Private Sub ExportToExcel_Btm_Click(sender As Object, e As EventArgs)
+    Private Sub ExportToExcel_Btm_Click(sender As Object, e As EventArgs) Handles ExportToExcel_Btm.Click
         Dim i As Integer
 ' Any failure in the export shows only a generic message. Excel and the workbook may already be
 ' open by then.
@@ -104,11 +104,9 @@ On Error GoTo ErrorHandler
                     End If
                 Next
 
-                ' i ends as the grid's row count, whether or not the last row had a value.
-                ' Dropping one means, for 25 grid rows with an empty last one, items fill rows 18
-                ' to 41 and totals land at 42 to 44.
+                ' i ends as the grid's row count, whether or not the last row had a value. For 25
+                ' grid rows, items fill rows 18 to 42 and totals land at 43 to 45.
                 If i > 21 Then
-                    i = i - 1
                     .cells(i + 17 + 1, 6).value = Subtotal_Lbl.Text
                     .cells(i + 17 + 2, 6).value = Tax_Txt.Text
                     .cells(i + 17 + 3, 6).value = Total_Lbl.Text

@@ -131,7 +131,7 @@ Partial Public Class SI_Frm
 
     End Sub
 
-    Private Sub TransDesc_Txt_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub TransDesc_Txt_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TransDesc_Txt.GotFocus
         Dim Lbl_Font As Font
         Lbl_Font = New Font("Level0f", 8.25, FontStyle.Bold)
 
@@ -140,7 +140,7 @@ Partial Public Class SI_Frm
         Customer_Lbl.BackColor = Color.FromArgb(242, 180, 9)
     End Sub
 
-    Private Sub TransDesc_Txt_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub TransDesc_Txt_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TransDesc_Txt.LostFocus
         Dim Lbl_Font As Font
         Lbl_Font = New Font("Level0f", 8.25, FontStyle.Regular)
 
@@ -411,7 +411,7 @@ Error_NoDBConnection:
             Exit Sub
         End If
     End Sub
-    Private Sub TransNo_Txt_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub TransNo_Txt_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TransNo_Txt.GotFocus
         On Error Resume Next
         Dim LabelFont As Font
         LabelFont = New Font("Level0f", 8.25, FontStyle.Bold)
@@ -421,7 +421,7 @@ Error_NoDBConnection:
         TransNo_Lbl.ForeColor = Color.White
     End Sub
 
-    Private Sub TransID_Txt_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub TransID_Txt_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TransNo_Txt.KeyDown
         On Error Resume Next
         If e.KeyCode = Keys.Enter Then
             If Not TransNo_Txt.Text = "" Then
@@ -448,7 +448,7 @@ Error_NoDBConnection:
         On Error Resume Next
         FindEntry()
     End Sub
-    Private Sub Customer_Cbx_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Customer_Cbx_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Customer_Cbx.GotFocus
         On Error Resume Next
         Dim LabelFont As Font
         LabelFont = New Font("Level0f", 8.25, FontStyle.Bold)
@@ -458,14 +458,14 @@ Error_NoDBConnection:
         Customer_Lbl.ForeColor = Color.White
     End Sub
 
-    Private Sub Customer_Cbx_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub Customer_Cbx_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Customer_Cbx.KeyDown
         On Error Resume Next
         If e.KeyCode = Keys.F2 Then
             FindCustomer_Btm.PerformClick()
         End If
     End Sub
 
-    Private Sub Customer_Cbx_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Customer_Cbx_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Customer_Cbx.LostFocus
         On Error Resume Next
         Dim LabelFont As Font
         LabelFont = New Font("Level0f", 8.25, FontStyle.Regular)
@@ -497,7 +497,7 @@ Error_NoDBConnection:
     ''' Selecting from the list refreshes the customer details at once, without waiting for focus to
     ''' leave.
     ''' </summary>
-    Private Sub Customer_Cbx_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Customer_Cbx_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Customer_Cbx.SelectedIndexChanged
         On Error Resume Next
         If EditMode Then
             Save_Btm.Enabled = False
@@ -516,7 +516,7 @@ Error_NoDBConnection:
 
     End Sub
 
-    Private Sub SalesAcc_Cbx_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub SalesAcc_Cbx_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SalesAcc_Cbx.GotFocus
         On Error Resume Next
         Dim LabelFont As Font
         LabelFont = New Font("Level0f", 8.25, FontStyle.Bold)
@@ -526,7 +526,7 @@ Error_NoDBConnection:
         SalesAcc_Lbl.ForeColor = Color.White
     End Sub
 
-    Private Sub SalesAcc_Cbx_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub SalesAcc_Cbx_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SalesAcc_Cbx.LostFocus
         On Error Resume Next
         Dim LabelFont As Font
         LabelFont = New Font("Level0f", 8.25, FontStyle.Regular)

@@ -536,7 +536,7 @@ ErrorHandler:
     ''' <summary>
     ''' The leading-zero check reads TransNo_Txt, not the sender.
     ''' </summary>
-    Private Sub TransID_Txt_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub TransID_Txt_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles TransNo_Txt.KeyPress
         On Error Resume Next
 
         If Char.IsDigit(e.KeyChar) = False Then

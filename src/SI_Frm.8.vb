@@ -219,21 +219,21 @@ CreateTrans_Err:
     ''' Highlights the transaction number label while this control has focus. The matching LostFocus
     ''' handler restores it.
     ''' </summary>
-    Private Sub TransFront_Btm_GotFocus(sender As Object, e As EventArgs)
+    Private Sub TransFront_Btm_GotFocus(sender As Object, e As EventArgs) Handles TransFirst_Btm.GotFocus, TransPrevious_Btm.GotFocus, TransNext_Btm.GotFocus, TransLast_Btm.GotFocus
         On Error Resume Next
         Dim newFont As New Font("Level0f", 8.25, FontStyle.Bold)
         TransNo_Lbl.BackColor = Color.FromArgb(CType(CType(242, Byte), Integer), CType(CType(180, Byte), Integer), CType(CType(9, Byte), Integer))
         TransNo_Lbl.Font = newFont
         TransNo_Lbl.ForeColor = Color.White
     End Sub
-    Private Sub TransBack_Btm_LostFocus(sender As Object, e As EventArgs)
+    Private Sub TransBack_Btm_LostFocus(sender As Object, e As EventArgs) Handles TransFirst_Btm.LostFocus, TransPrevious_Btm.LostFocus, TransNext_Btm.LostFocus, TransLast_Btm.LostFocus
         On Error Resume Next
         Dim newFont As New Font("Level0f", 8.25, FontStyle.Regular)
         TransNo_Lbl.BackColor = Color.Transparent
         TransNo_Lbl.Font = newFont
         TransNo_Lbl.ForeColor = Color.Black
     End Sub
-    Private Sub TransFirst_Btm_Click(sender As Object, e As EventArgs)
+    Private Sub TransFirst_Btm_Click(sender As Object, e As EventArgs) Handles TransFirst_Btm.Click
         On Error Resume Next
         TransNavigation()
         ' A value of 0 from TransNavigation is treated as no transaction in that direction.
@@ -248,7 +248,7 @@ CreateTrans_Err:
             TransNo_Txt.Focus()
         End If
     End Sub
-    Private Sub TransNext_Btm_Click(sender As Object, e As EventArgs)
+    Private Sub TransNext_Btm_Click(sender As Object, e As EventArgs) Handles TransNext_Btm.Click
         On Error Resume Next
         TransNavigation()
         If NextTrans <> 0 Then
@@ -262,7 +262,7 @@ CreateTrans_Err:
             TransNo_Txt.Focus()
         End If
     End Sub
-    Private Sub TransLast_Btm_Click(sender As Object, e As EventArgs)
+    Private Sub TransLast_Btm_Click(sender As Object, e As EventArgs) Handles TransLast_Btm.Click
         On Error Resume Next
         TransNavigation()
         If LastTrans <> 0 Then
@@ -276,7 +276,7 @@ CreateTrans_Err:
             TransNo_Txt.Focus()
         End If
     End Sub
-    Private Sub TransPrevious_Btm_Click(sender As Object, e As EventArgs)
+    Private Sub TransPrevious_Btm_Click(sender As Object, e As EventArgs) Handles TransPrevious_Btm.Click
         On Error Resume Next
         TransNavigation()
         If PreviousTrans <> 0 Then
@@ -293,21 +293,21 @@ CreateTrans_Err:
     ''' <summary>
     ''' Highlights the fiscal year label while the box has focus. The LostFocus handler restores it.
     ''' </summary>
-    Private Sub FiscalYear_Cbx_GotFocus(sender As Object, e As EventArgs)
+    Private Sub FiscalYear_Cbx_GotFocus(sender As Object, e As EventArgs) Handles FiscalYear_Cbx.GotFocus
         On Error Resume Next
         Dim newFont As New Font("Level0f", 8.25, FontStyle.Bold)
         FiscalYear_Lbl.BackColor = Color.FromArgb(CType(CType(242, Byte), Integer), CType(CType(180, Byte), Integer), CType(CType(9, Byte), Integer))
         FiscalYear_Lbl.Font = newFont
         FiscalYear_Lbl.ForeColor = Color.White
     End Sub
-    Private Sub FiscalYear_Cbx_LostFocus(sender As Object, e As EventArgs)
+    Private Sub FiscalYear_Cbx_LostFocus(sender As Object, e As EventArgs) Handles FiscalYear_Cbx.LostFocus
         On Error Resume Next
         Dim newFont As New Font("Level0f", 8.25, FontStyle.Regular)
         FiscalYear_Lbl.BackColor = Color.Transparent
         FiscalYear_Lbl.Font = newFont
         FiscalYear_Lbl.ForeColor = Color.Black
     End Sub
-    Private Sub FiscalYear_Cbx_SelectedIndexChanged(sender As Object, e As EventArgs)
+    Private Sub FiscalYear_Cbx_SelectedIndexChanged(sender As Object, e As EventArgs) Handles FiscalYear_Cbx.SelectedIndexChanged
         On Error Resume Next
         ' Changes made while the box is disabled, such as by code, are ignored.
         If FiscalYear_Cbx.Enabled Then
@@ -329,7 +329,7 @@ CreateTrans_Err:
             End If
         End If
     End Sub
-    Private Sub Cancel_Btm_EnabledChanged(sender As Object, e As EventArgs)
+    Private Sub Cancel_Btm_EnabledChanged(sender As Object, e As EventArgs) Handles Cancel_Btm.EnabledChanged
         On Error Resume Next
         ' Export is allowed only for a transaction that has an ID while Cancel is disabled.
         If TransID_Txt.Text <> "" And Cancel_Btm.Enabled = False Then

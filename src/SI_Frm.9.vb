@@ -468,7 +468,7 @@ Err_:
         LastUpdated_Lbl.Text = ""
 
     End Sub
-    Private Sub TransDate_Dtp_ValueChanged(sender As Object, e As EventArgs)
+    Private Sub TransDate_Dtp_ValueChanged(sender As Object, e As EventArgs) Handles TransDate_Dtp.ValueChanged
         Try
             ' Posting is blocked until fiscal years are set up. The clicks below open the setup
             ' screens in order.
@@ -493,7 +493,7 @@ Err_:
 
         End Try
     End Sub
-    Private Sub Save_Btm_Click(sender As Object, e As EventArgs)
+    Private Sub Save_Btm_Click(sender As Object, e As EventArgs) Handles Save_Btm.Click
         On Error Resume Next
 
         Me.Cursor = Cursors.WaitCursor
@@ -509,11 +509,11 @@ Err_:
         Me.Cursor = Cursors.Default
 
     End Sub
-    Private Sub New_Btm_Click(sender As Object, e As EventArgs)
+    Private Sub New_Btm_Click(sender As Object, e As EventArgs) Handles New_Btm.Click
         On Error Resume Next
         CreateNew()
     End Sub
-    Private Sub Edit_Btm_Click(sender As Object, e As EventArgs)
+    Private Sub Edit_Btm_Click(sender As Object, e As EventArgs) Handles Edit_Btm.Click
         On Error Resume Next
 
         ' The locked fiscal year is checked first. The receipt check below runs only for unlocked
@@ -556,7 +556,7 @@ Err_:
         End If
 
     End Sub
-    Private Sub Delete_Btm_Click(sender As Object, e As EventArgs)
+    Private Sub Delete_Btm_Click(sender As Object, e As EventArgs) Handles Delete_Btm.Click
         On Error Resume Next
 
         If FYLocked(TransDate_Dtp.Value) Then
@@ -572,11 +572,11 @@ Err_:
         End If
 
     End Sub
-    Private Sub Validate_Btm_Click(sender As Object, e As EventArgs)
+    Private Sub Validate_Btm_Click(sender As Object, e As EventArgs) Handles Validate_Btm.Click
         On Error Resume Next
         Validate()
     End Sub
-    Private Sub Cancel_Btm_Click(sender As Object, e As EventArgs)
+    Private Sub Cancel_Btm_Click(sender As Object, e As EventArgs) Handles Cancel_Btm.Click
         On Error Resume Next
 
         ' Any answer other than Yes keeps the entry.

@@ -84,10 +84,9 @@ Partial Public Class SO_Frm
                 End If
             Next
 
-            ' The offsets 1, 2, 3, 5 and 8 match the fixed rows 39, 40, 41, 43 and 46 when i has
-            ' been reduced to 21, because 21 + 17 = 38.
+            ' The offsets 1, 2, 3, 5 and 8 match the fixed rows 39, 40, 41, 43 and 46 when i is
+            ' 21, because 21 + 17 = 38; each row inserted past 21 moves them down by one.
             If i > 21 Then
-                i = i - 1
                 ExcelWorkbook.Worksheets(1).cells(i + 17 + 1, 6).value = Subtotal_Lbl.Text
                 ExcelWorkbook.Worksheets(1).cells(i + 17 + 2, 6).value = Tax_Txt.Text
                 ExcelWorkbook.Worksheets(1).cells(i + 17 + 3, 6).value = Total_Lbl.Text

@@ -95,11 +95,10 @@ Partial Public Class SO_Frm
                 End If
             Next
 
-            ' x now holds the index of the last grid row, including skipped rows. After the
-            ' decrement, x = 22 gives 21 + 17 = 38, so the offsets +1, +2, +3, +5 and +8 land on
-            ' rows 39, 40, 41, 43 and 46, the same rows as the fixed layout.
+            ' x now holds the grid's row count, including skipped rows. x = 21 gives 21 + 17 = 38,
+            ' so the offsets +1, +2, +3, +5 and +8 land on rows 39, 40, 41, 43 and 46, the same
+            ' rows as the fixed layout; each row inserted past 21 moves them down by one.
             If x > 21 Then
-                x = x - 1
                 ExcelSubs.ExcelWorkbook.Worksheets(1).Cells(x + 17 + 1, 6).value = Me.Subtotal_Lbl.Text
                 ExcelSubs.ExcelWorkbook.Worksheets(1).Cells(x + 17 + 2, 6).value = Me.Tax_Txt.Text
                 ExcelSubs.ExcelWorkbook.Worksheets(1).Cells(x + 17 + 3, 6).value = Me.Total_Lbl.Text

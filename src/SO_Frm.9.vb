@@ -140,8 +140,8 @@ Partial Public Class SO_Frm
         ExcelSubs.ExcelApplication = New  _
             Microsoft.Office.Interop.Excel.Application
         Dim AFile As String = FolderPath & "\" & "Simple_Blue_Invoice_Service.xls"
-        ' With SaveInSOFolder "C:\SO" and ID "1001", this gives "C:\SO\Order - 1001.pdf".
-        Dim filePath As String = CStr(Settings.SaveInSOFolder) & "\" & "Order - " &
+        ' With SOFolder "C:\SO" and ID "1001", this gives "C:\SO\Order - 1001.pdf".
+        Dim filePath As String = Settings.SOFolder & "\" & "Order - " &
                  TransID_Txt.Text & ".pdf"
 
         Dim fileName As String = filePath

@@ -16,11 +16,11 @@ Partial Public Class SO_Frm
     ''' These grid columns are Private and not WithEvents, unlike the controls above, so code
     ''' outside this class cannot reach them and no Handles clause can name them.
     ''' </summary>
-    Private Item As System.Windows.Forms.DataGridViewTextBoxColumn
-    Private Qty As System.Windows.Forms.DataGridViewTextBoxColumn
-    Private UnitPrice As System.Windows.Forms.DataGridViewTextBoxColumn
-    Private Total As System.Windows.Forms.DataGridViewTextBoxColumn
-    Private Desc As System.Windows.Forms.DataGridViewComboBoxColumn
+    Private Item As New System.Windows.Forms.DataGridViewTextBoxColumn
+    Private Qty As New System.Windows.Forms.DataGridViewTextBoxColumn
+    Private UnitPrice As New System.Windows.Forms.DataGridViewTextBoxColumn
+    Private Total As New System.Windows.Forms.DataGridViewTextBoxColumn
+    Private Desc As New System.Windows.Forms.DataGridViewComboBoxColumn
 
 #Region "Instantiations"
 

@@ -863,6 +863,10 @@ FiscalYear_Cbx.SelectedIndexChanged
                     RunChart()
                 End If
             End If
+        ElseIf Not ShowTop_Txt.Focused Then
+            ' Text set by code (the Top Customers view) is taken at once.
+            TopCount = ShowTop_Txt.Text
+            If AutoRefresh = True And FormLoaded = True Then Run()
         End If
     End Sub
 

@@ -48,55 +48,58 @@ Public Module Settings
     Public Dir As String
 
     ''' <summary>
-    ''' Loads the current user's rows from table Settings over the defaults.
+    ''' Loads the template user 'Default' rows, then the current user's rows over them, so an option
+    ''' the user has no row for takes the template's value (or, without one, the default above).
     ''' </summary>
     Public Sub GetSettings()
         On Error Resume Next
         Dim CN As New Connection
         Dim RS As New Recordset
-        Dim CMD As New Command
 
         CN.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & FolderPath & DBFileName & ";Jet OLEDB:Database Password=" & DBPass
         CN.Open()
-        CMD.ActiveConnection = CN
-        CMD.CommandText = "select * from Settings where Settings.UserName = ?"
-        CMD.Parameters.Append(CMD.CreateParameter("UserName", DataTypeEnum.adVarWChar, ParameterDirectionEnum.adParamInput, 255, Username & ""))
-        RS.Open(CMD, , CursorTypeEnum.adOpenStatic, LockTypeEnum.adLockOptimistic)
-        Do While RS.RecordCount > 0 And RS.EOF = False
-            Dim B As Object = RS.Fields("TBoolean").Value, S As Object = RS.Fields("TString").Value, I As Object = RS.Fields("TInteger").Value
-            Select Case LCase(RS.Fields("Name").Value)
-                Case "autorefresh" : AutoRefresh = B
-                Case "enable3d" : Enable3D = B
-                Case "showascurr" : ShowAsCurr = B
-                Case "excludezeros" : ExcludeZeros = B
-                Case "saveinsifolder" : SaveInSIFolder = B
-                Case "sifolder" : SIFolder = S & ""
-                Case "saveinsofolder" : SaveInSOFolder = B
-                Case "sofolder" : SOFolder = S & ""
-                Case "autoorderno" : AutoOrderNo = B
-                Case "autoinvoiceno" : AutoInvoiceNo = B
-                Case "showinfo" : ShowInfo = B
-                Case "statusbar" : StatusBar = B
-                Case "toolbar" : ToolBar = B
-                Case "versionupdate" : VersionUpdate = B
-                Case "decimals" : Decimals = I
-                Case "expandlevel" : ExpandLevel = I
-                Case "reportnumalignment" : ReportNumAlignment = S
-                Case "charttype" : ChartType = S
-                Case "level1color" : Level1Color = I
-                Case "level1fontcolor" : Level1FontColor = I
-                Case "level2color" : Level2Color = I
-                Case "level2fontcolor" : Level2FontColor = I
-                Case "level3color" : Level3Color = I
-                Case "level3fontcolor" : Level3FontColor = I
-                Case "level4color" : Level4Color = I
-                Case "level4fontcolor" : Level4FontColor = I
-                Case "plcalccolor" : PLCalcColor = I
-                Case "plcalcfontcolor" : PLCalcFontColor = I
-            End Select
-            RS.MoveNext()
-        Loop
-        RS.Close()
+        For Each User In {"Default", Username & ""}
+            Dim CMD As New Command
+            CMD.ActiveConnection = CN
+            CMD.CommandText = "select * from Settings where Settings.UserName = ?"
+            CMD.Parameters.Append(CMD.CreateParameter("UserName", DataTypeEnum.adVarWChar, ParameterDirectionEnum.adParamInput, 255, User))
+            RS.Open(CMD, , CursorTypeEnum.adOpenStatic, LockTypeEnum.adLockOptimistic)
+            Do While RS.RecordCount > 0 And RS.EOF = False
+                Dim B As Object = RS.Fields("TBoolean").Value, S As Object = RS.Fields("TString").Value, I As Object = RS.Fields("TInteger").Value
+                Select Case LCase(RS.Fields("Name").Value)
+                    Case "autorefresh" : AutoRefresh = B
+                    Case "enable3d" : Enable3D = B
+                    Case "showascurr" : ShowAsCurr = B
+                    Case "excludezeros" : ExcludeZeros = B
+                    Case "saveinsifolder" : SaveInSIFolder = B
+                    Case "sifolder" : SIFolder = S & ""
+                    Case "saveinsofolder" : SaveInSOFolder = B
+                    Case "sofolder" : SOFolder = S & ""
+                    Case "autoorderno" : AutoOrderNo = B
+                    Case "autoinvoiceno" : AutoInvoiceNo = B
+                    Case "showinfo" : ShowInfo = B
+                    Case "statusbar" : StatusBar = B
+                    Case "toolbar" : ToolBar = B
+                    Case "versionupdate" : VersionUpdate = B
+                    Case "decimals" : Decimals = I
+                    Case "expandlevel" : ExpandLevel = I
+                    Case "reportnumalignment" : ReportNumAlignment = S
+                    Case "charttype" : ChartType = S
+                    Case "level1color" : Level1Color = I
+                    Case "level1fontcolor" : Level1FontColor = I
+                    Case "level2color" : Level2Color = I
+                    Case "level2fontcolor" : Level2FontColor = I
+                    Case "level3color" : Level3Color = I
+                    Case "level3fontcolor" : Level3FontColor = I
+                    Case "level4color" : Level4Color = I
+                    Case "level4fontcolor" : Level4FontColor = I
+                    Case "plcalccolor" : PLCalcColor = I
+                    Case "plcalcfontcolor" : PLCalcFontColor = I
+                End Select
+                RS.MoveNext()
+            Loop
+            RS.Close()
+        Next
         CN.Close()
     End Sub
 

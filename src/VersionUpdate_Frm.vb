@@ -12,6 +12,7 @@ Public Class VersionUpdate_Frm
         Dim Response As HttpWebResponse = Request.GetResponse()
         Dim Reader As System.IO.StreamReader = New StreamReader(Response.GetResponseStream())
         OnlineVerTxt = Reader.ReadToEnd() & VersionTypeID
+        Response.Close()
         InstalledVerTxt = Application.ProductVersion
         ' The downloaded text is used untrimmed, with VersionTypeID appended, and must appear
         ' somewhere inside the installed product version; any other result is treated as an update
@@ -29,6 +30,8 @@ Public Class VersionUpdate_Frm
 ' Any failure in the request or read lands here, so Install stays disabled and the website opens
 ' instead.
 ErrHand:    Status_Lbl.Text = "ELLEVIO was unable to check for updates! Please check ELLEVIO website for the latest version released."
+        Resume OpenWebsite
+OpenWebsite: On Error Resume Next
         Process.Start(URL)
     End Sub
 

@@ -107,6 +107,24 @@ Namespace My
                 Me("Version") = value
             End Set
         End Property
+        
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("https://downloads.vendor.example/Version.txt")>  _
+        Public ReadOnly Property VersionTxtFileLink() As String
+            Get
+                Return CType(Me("VersionTxtFileLink"),String)
+            End Get
+        End Property
+        
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("https://downloads.vendor.example/setup.exe")>  _
+        Public ReadOnly Property DownloadFileLink() As String
+            Get
+                Return CType(Me("DownloadFileLink"),String)
+            End Get
+        End Property
     End Class
 End Namespace
 

@@ -37,6 +37,13 @@ Public Module Ui
         Return result
     End Function
 
+    ''' <summary>Clicks a button as a user can: only while it is enabled and shown.</summary>
+    Public Sub Click(ByVal button As Object)
+        Run(Sub()
+                If button.Enabled AndAlso button.Visible Then button.PerformClick()
+            End Sub)
+    End Sub
+
     ''' <summary>Lets the UI thread handle its pending events for a while.</summary>
     Public Sub Pump(Optional ByVal milliseconds As Integer = 200)
         Dim until = Now.AddMilliseconds(milliseconds)
@@ -56,6 +63,9 @@ Public Module Ui
                                   Invoker.CreateControl()
                                   Dim h = Invoker.Handle
                                   Answerer = New System.Windows.Forms.Timer With {.Interval = 100, .Enabled = True}
+                                  ' An exception that a form's event handler lets through is recorded, as
+                                  ' the program's own error dialog would show it, instead of stopping here.
+                                  AddHandler Application.ThreadException, Sub(o, ex) Messages.Add("Exception: " & ex.Exception.Message)
                                   ready.Set()
                                   Application.Run()
                               End Sub)
@@ -89,8 +99,12 @@ Public Module Ui
                 f.DialogResult = Answer
                 f.Close()
             ElseIf f.Modal AndAlso OnDialog IsNot Nothing AndAlso f.Visible Then
-                Dim handler = OnDialog
-                If handler(f) Then OnDialog = Nothing
+                ' The handler runs after this tick, so that message boxes it brings up are answered.
+                Dim handler = OnDialog, dialog = f
+                OnDialog = Nothing
+                Invoker.BeginInvoke(Sub()
+                                        If Not handler(dialog) AndAlso OnDialog Is Nothing Then OnDialog = handler
+                                    End Sub)
             End If
         Next
     End Sub

@@ -1,0 +1,232 @@
+Imports System.IO
+Imports ELLEVIO.My
+
+''' <summary>The sales entry forms (invoice, receipt, credit memo, order), the invoicing and
+''' collection report and the home screen, driven through their own buttons and fields.</summary>
+Public Class EntryTests
+
+    ''' <summary>A customer account under the customer group beneath 101, with its address.</summary>
+    Private Shared Function NewCustomer() As String
+        Dim name = "Cust " & Guid.NewGuid().ToString("N").Substring(0, 8)
+        Dim id = "1010001" & (Now.Ticks Mod 100000000).ToString("00000000")
+        Data.Execute("insert into COA (Acc_ID, Account, [Level], Parent, ParentName, Type, Cat, Status, Tag) values (?, ?, 3, '1010001', 'General Customers', 'Account', 'Asset', 'Active', 'Customer')", id, name)
+        Data.Execute("insert into Customers_Details (Acc_ID, Customer_ID, CustCompanyName, CustStreet, CustCity, CustZipCode, CustPhoneNo) values (?, ?, ?, '1 Main St', 'Springfield', '12345', '555-0100')", id, "C" & id, name & " Ltd")
+        Return name
+    End Function
+
+    ''' <summary>An open year and the tax rate, as the program reads them.</summary>
+    Private Shared Sub Prepare(ByVal taxRate As Decimal)
+        Program.Start()
+        Data.OpenCalendarYear()
+        Data.Execute("update InitialSettings set TaxRate = ?", taxRate)
+        Ui.Run(Sub() InitialSettings.GetInitialSettings())
+    End Sub
+
+    ''' <summary>Types text into a grid cell as a user does: enter the cell, type, leave the edit.</summary>
+    Private Shared Sub TypeCell(ByVal grid As DataGridView, ByVal col As Integer, ByVal row As Integer, ByVal text As String)
+        grid.CurrentCell = grid(col, row)
+        grid.BeginEdit(True)
+        grid.EditingControl.Text = text
+        grid.EndEdit()
+    End Sub
+
+    Private Shared Sub Pick(ByVal box As ComboBox, ByVal item As String)
+        box.SelectedIndex = box.Items.IndexOf(item)
+    End Sub
+
+    ''' <summary>Enters and saves an invoice of Qty at Price for the customer from the home screen.</summary>
+    Private Shared Function SaveInvoice(ByVal customer As String, ByVal qty As String, ByVal price As String) As String
+        Return Ui.Run(Function()
+                          MyProject.Forms.MainC_Frm.Sales_Btm.PerformClick()
+                          MyProject.Forms.MainC_Frm.SalesInvoice_Btm.PerformClick()
+                          Dim si = MyProject.Forms.SI_Frm
+                          si.New_Btm.PerformClick()
+                          Pick(si.Customer_Cbx, customer)
+                          TypeCell(si.DG_Entry, 0, 0, qty)
+                          TypeCell(si.DG_Entry, 2, 0, price)
+                          TypeCell(si.DG_Entry, 1, 0, "Widget")
+                          si.Validate_Btm.PerformClick()
+                          si.Save_Btm.PerformClick()
+                          Return si.TransID_Txt.Text
+                      End Function)
+    End Function
+
+    <Fact>
+    Public Sub SalesInvoiceNewThenSaveStoresTheInvoice()
+        Prepare(10D)
+        Dim customer = NewCustomer()
+        Dim id = SaveInvoice(customer, "2", "50")
+        Dim acc = Data.Value("select Acc_ID from COA where Account = ?", customer)
+        Assert.NotEqual("", id)
+        Assert.Equal(110D, CDec(Data.Value("select Total from SI where Trans_ID = ?", id)))
+        Assert.Equal(110D, CDec(Data.Value("select Debit from GL where Trans_ID = ? and Acc_ID = ?", id, acc)))
+        Assert.Equal(100D, CDec(Data.Value("select Credit from GL where Trans_ID = ? and Acc_ID = '5010001'", id)))
+        Assert.Equal(10D, CDec(Data.Value("select Credit from GL where Trans_ID = ? and Acc_ID = '2030003'", id)))
+        Assert.Equal(110D, CDec(Data.Value("select Period12 from Balances where Acc_ID = ?", acc)))
+    End Sub
+
+    <Fact>
+    Public Sub ReceiptIsAppliedToTheInvoice()
+        Prepare(10D)
+        Dim customer = NewCustomer()
+        Dim invoice = SaveInvoice(customer, "2", "50")
+        Dim receipt = Ui.Run(Function()
+                                 MyProject.Forms.MainC_Frm.Sales_Btm.PerformClick()
+                                 MyProject.Forms.MainC_Frm.Receipt_Btm.PerformClick()
+                                 Dim rc = MyProject.Forms.RC_Frm
+                                 rc.New_Btm.PerformClick()
+                                 rc.Amount_Txt.Text = "40"
+                                 Pick(rc.CashAcc_Cbx, "Cash on Hand")
+                                 rc.ReceiptType_Cbx.SelectedIndex = 0
+                                 Pick(rc.Customer_Cbx, customer)
+                                 rc.AutoApply_Btm.PerformClick()
+                                 rc.Validate_Btm.PerformClick()
+                                 rc.Save_Btm.PerformClick()
+                                 Return rc.TransID_Txt.Text
+                             End Function)
+        Assert.Equal(40D, CDec(Data.Value("select AmtPaid from SI where Trans_ID = ?", invoice)))
+        Assert.Equal("Partially Paid", Data.Value("select Status from SI where Trans_ID = ?", invoice))
+        Assert.Equal("Applied", Data.Value("select Status from RC where Trans_ID = ?", receipt))
+        Assert.Equal(invoice, Data.Value("select Inv_Trans_ID from RC_Details where Trans_ID = ?", receipt))
+    End Sub
+
+    <Fact>
+    Public Sub NewReceiptStartsEmptyInTheCurrentYear()
+        Prepare(0D)
+        Dim shown = Ui.Run(Function()
+                               MyProject.Forms.MainC_Frm.Sales_Btm.PerformClick()
+                               MyProject.Forms.MainC_Frm.Receipt_Btm.PerformClick()
+                               Dim rc = MyProject.Forms.RC_Frm
+                               rc.New_Btm.PerformClick()
+                               Dim s = String.Join("|", rc.FiscalYear_Cbx.Text, rc.Customer_Cbx.Text, rc.Amount_Txt.Text, rc.DG_Entry.RowCount, rc.Validate_Btm.Enabled, rc.Save_Btm.Enabled, rc.New_Btm.Enabled, rc.CashAcc_Cbx.Items.Contains("Cash on Hand"))
+                               rc.Cancel_Btm.PerformClick()
+                               Return s
+                           End Function)
+        Assert.Equal(String.Join("|", Today.Year, "", "", 0, True, False, False, True), shown)
+    End Sub
+
+    <Fact>
+    Public Sub CreditMemoGridComputesLineAndTotals()
+        Prepare(8D)
+        Dim customer = NewCustomer()
+        Dim shown = Ui.Run(Function()
+                               MyProject.Forms.MainC_Frm.Entries_Btm.PerformClick()
+                               MyProject.Forms.MainC_Frm.CreditMemo_Btm2.PerformClick()
+                               Dim cm = MyProject.Forms.CM_Frm
+                               cm.New_Btm.PerformClick()
+                               Pick(cm.Customer_Cbx, customer)
+                               TypeCell(cm.DG_Entry, 0, 0, "3")
+                               TypeCell(cm.DG_Entry, 2, 0, "12.5")
+                               Dim line = cm.DG_Entry(3, 0).Value
+                               TypeCell(cm.DG_Entry, 1, 0, "Returned widget")
+                               cm.Validate_Btm.PerformClick()
+                               Dim s = String.Join("|", line, cm.CustomerName_Lbl.Text, cm.Subtotal_Lbl.Text, cm.Tax_Txt.Text, cm.Total_Lbl.Text)
+                               cm.Save_Btm.PerformClick()
+                               Return s & "|" & cm.TransID_Txt.Text
+                           End Function).Split("|"c)
+        Assert.Equal(37.5D, CDec(shown(0)))
+        Assert.Equal(customer & " Ltd", shown(1))
+        Assert.Equal({FormatCurrency(37.5), FormatCurrency(3), FormatCurrency(40.5)}, shown.Skip(2).Take(3).ToArray())
+        Assert.Equal(40.5D, CDec(Data.Value("select Total from CM where Trans_ID = ?", shown(5))))
+    End Sub
+
+    <Fact>
+    Public Sub InvoicingCollectionListsAndFiltersInvoices()
+        Prepare(0D)
+        Dim customer = NewCustomer()
+        Dim acc = Data.Value("select Acc_ID from COA where Account = ?", customer)
+        Dim day = Today.ToString("yyyy-MM-dd 00:00:00")
+        For Each inv In {"Open", "Paid"}
+            Data.Execute("insert into SI (Trans_ID, SI_No, Fiscal_Year, Trans_Date, SI_Date, Due_Date, CustomerAcc_ID, Status, Total, AmtPaid) values (?, '1', ?, ?, ?, ?, ?, ?, 100, 0)", acc & "-" & inv, CStr(Today.Year), day, day, day, acc, inv)
+        Next
+        Dim listed = Ui.Run(Function()
+                                MyProject.Forms.MainC_Frm.Sales_Btm.PerformClick()
+                                MyProject.Forms.MainC_Frm.InvoicingCollection_Btm.PerformClick()
+                                Dim ic = MyProject.Forms.InvoicingCollection_Frm
+                                ic.Customer_Cbx.Text = customer
+                                Dim all = ic.DG_Report.RowCount
+                                ic.Status_Cbx.SelectedItem = "Paid"
+                                Return all & "|" & ic.DG_Report(1, 0).Value & "|" & ic.DG_Report.RowCount
+                            End Function)
+        ' Two invoices and the totals row; then the paid one and the totals row.
+        Assert.Equal("3|" & acc & "-Paid|2", listed)
+    End Sub
+
+    <Fact>
+    Public Sub HomeButtonsOpenTheirForms()
+        Program.Start()
+        Dim opened = Ui.Run(Function()
+                                Dim home = MyProject.Forms.MainC_Frm
+                                home.Sales_Btm.PerformClick()
+                                home.SalesOrder_Btm.PerformClick()
+                                home.Entries_Btm.PerformClick()
+                                home.Button3.PerformClick()
+                                home.Analysis_Btm.PerformClick()
+                                home.SalesAnalysis_Btm2.PerformClick()
+                                Return Program.Main.MdiChildren.Select(Function(f) f.Name).ToList()
+                            End Function)
+        Assert.Contains("SO_Frm", opened)
+        Assert.Contains("JE_Frm", opened)
+        Assert.Contains("SalesAnalysis_Frm", opened)
+    End Sub
+
+    <Fact>
+    Public Sub SavedOptionIsReadBackAndNewUsersGetDefaults()
+        Program.Start()
+        Dim user = Ui.Run(Function() GlobalSubs.Username)
+        Dim got As Integer(), fresh As Integer()
+        Try
+            got = Ui.Run(Function()
+                             Dim name = "U" & Guid.NewGuid().ToString("N")
+                             Settings.SaveSettings(name, "Decimals", False, "", 4, 0)
+                             GlobalSubs.Username = name
+                             Settings.GetSettings()
+                             Return {Settings.Decimals}
+                         End Function)
+            fresh = Ui.Run(Function()
+                               GlobalSubs.Username = "U" & Guid.NewGuid().ToString("N")
+                               Settings.GetSettings()
+                               Return {Settings.Decimals, Settings.ExpandLevel}
+                           End Function)
+        Finally
+            Ui.Run(Sub()
+                       GlobalSubs.Username = user
+                       Settings.GetSettings()
+                   End Sub)
+        End Try
+        Assert.Equal({4}, got)
+        Assert.Equal({2, 1}, fresh)
+    End Sub
+
+    <Fact>
+    Public Sub PrintedSalesOrderCarriesTheCompanyName()
+        Program.Start()
+        Dim company = "Co " & Guid.NewGuid().ToString("N").Substring(0, 8)
+        Data.Execute("update InitialSettings set CompanyName = ?", company)
+        Prepare(0D)
+        Dim customer = NewCustomer()
+        Dim local = Ui.Run(Function() GlobalSubs.LocalFolderPath)
+        Dim template = Path.Combine(local, "Sales Order Template.xls")
+        If Not File.Exists(template) Then File.Copy(Path.Combine(Path.GetDirectoryName(GetType(EntryTests).Assembly.Location), "Sales Order Template.xls"), template)
+        Dim since = Now.AddSeconds(-1)
+        Ui.Run(Sub()
+                   MyProject.Forms.MainC_Frm.Sales_Btm.PerformClick()
+                   MyProject.Forms.MainC_Frm.SalesOrder_Btm.PerformClick()
+                   Dim so = MyProject.Forms.SO_Frm
+                   so.New_Btm.PerformClick()
+                   Pick(so.Customer_Cbx, customer)
+                   TypeCell(so.DG_Entry, 0, 0, "1")
+                   TypeCell(so.DG_Entry, 2, 0, "20")
+                   TypeCell(so.DG_Entry, 1, 0, "Widget")
+                   so.Validate_Btm.PerformClick()
+                   so.Save_Btm.PerformClick()
+                   so.ExportToExcel_Btm.PerformClick()
+               End Sub)
+        Dim shown = New DirectoryInfo(Path.GetTempPath()).GetFiles("Sales Order Template*.xls").Where(Function(f) f.LastWriteTime >= since).Single()
+        Using fs = shown.OpenRead()
+            Dim book = NPOI.SS.UserModel.WorkbookFactory.Create(fs)
+            Assert.Equal(company, book.GetSheetAt(0).GetRow(2).GetCell(0).StringCellValue)
+        End Using
+    End Sub
+
+End Class
