@@ -376,9 +376,10 @@ Partial Public Class ComparativeAnalysis_Frm
 
     Private Sub ClearFilterToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ClearFilterToolStripMenuItem.Click
         On Error Resume Next
-        ' Restores the statement saved when the filter was set: index 0 for Balance Sheet,
-        ' otherwise that statement by name (index 1 is a separator line in this list).
-        If FilterStatType = "Balance Sheet" Then
+        ' Restores the statement saved when the filter was set: index 0 for Balance Sheet (and for
+        ' the blank entry "Accounts only" selects), otherwise that statement by name (index 1 is a
+        ' separator line in this list).
+        If FilterStatType = "Balance Sheet" Or FilterStatType = "" Then
             Financials_Lst.SelectedIndex = 0
         Else
             Financials_Lst.Text = FilterStatType

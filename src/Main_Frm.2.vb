@@ -41,4 +41,19 @@ Partial Public Class Main_Frm
         ' On Error Resume Next, and the background stays unchanged.
         mdiClient.BackColor = Color.White
     End Sub
+
+    ''' <summary>
+    ''' The windows are brought forward with Show and Focus. Mono gives an MDI child (or a control on
+    ''' it) the focus without making the child the active one, so a child whose form or control gets
+    ''' the focus is activated here.
+    ''' </summary>
+    Private Sub mdiClient_ControlAdded(ByVal sender As Object, ByVal e As ControlEventArgs) Handles mdiClient.ControlAdded
+        ActivateOnFocus(e.Control, CType(e.Control, Form))
+    End Sub
+    Private Sub ActivateOnFocus(ByVal c As Control, ByVal child As Form)
+        AddHandler c.GotFocus, Sub() If ActiveMdiChild IsNot child Then child.Activate()
+        For Each ctl As Control In c.Controls
+            ActivateOnFocus(ctl, child)
+        Next
+    End Sub
 End Class

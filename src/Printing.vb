@@ -68,6 +68,7 @@ Public Class Printing
             PrintPreview.Document = PrintDoc
             PrintingSettings()
             PrintPreview.ShowDialog()
+            IsChart = False
         End If
     End Sub
     '...................
@@ -82,6 +83,8 @@ Public Class Printing
                 PrintDoc.PrintController = New StandardPrintController()
                 PrintDoc.Print()
             End If
+            ' The job is done: a chart set for it must not print in the next report's job.
+            IsChart = False
         End If
     End Sub
     '...................

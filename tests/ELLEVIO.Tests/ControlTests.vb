@@ -6,6 +6,10 @@ Imports System.IO
 ''' </summary>
 Public Class ControlTests
 
+    Public Sub New()
+        Program.Reset()
+    End Sub
+
     ''' <summary>The program's Control_Frm (use on the UI thread).</summary>
     Private Shared ReadOnly Property Frm As Control_Frm
         Get

@@ -1,6 +1,10 @@
 ''' <summary>The shipped database read and written through the program's own routines.</summary>
 Public Class DatabaseTests
 
+    Public Sub New()
+        Program.Reset()
+    End Sub
+
     <Fact>
     Public Sub GetInitialSettingsReadsTheShippedSettings()
         Program.OnNewDatabase(Sub()

@@ -5,6 +5,10 @@ Imports ELLEVIO.My
 ''' collection report and the home screen, driven through their own buttons and fields.</summary>
 Public Class EntryTests
 
+    Public Sub New()
+        Program.Reset()
+    End Sub
+
     ''' <summary>A customer account under the customer group beneath 101, with its address.</summary>
     Private Shared Function NewCustomer() As String
         Dim name = "Cust " & Guid.NewGuid().ToString("N").Substring(0, 8)

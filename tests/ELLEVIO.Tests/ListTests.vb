@@ -1,6 +1,10 @@
 ''' <summary>The document lists: SO_SI_List_Frm (orders, invoices) and DocList_Frm (transactions).</summary>
 Public Class ListTests
 
+    Public Sub New()
+        Program.Reset()
+    End Sub
+
     Private Shared ReadOnly Property Forms As Global.ELLEVIO.My.MyProject.MyForms
         Get
             Return Global.ELLEVIO.My.MyProject.Forms

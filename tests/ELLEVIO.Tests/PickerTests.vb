@@ -4,6 +4,10 @@
 ''' </summary>
 Public Class PickerTests
 
+    Public Sub New()
+        Program.Reset()
+    End Sub
+
     <Fact>
     Public Sub ChoosingAnAccountFromTheJournalGridFillsTheLine()
         Program.Start()

@@ -21,10 +21,13 @@ Public Module Program
         Return folder
     End Function
 
+    Private StartCulture As Globalization.CultureInfo
+
     ''' <summary>Starts the program once, on a new connected database.</summary>
     Public Sub Start()
         If Started Then Return
         Started = True
+        StartCulture = Ui.Run(Function() Threading.Thread.CurrentThread.CurrentCulture)
         Dim local = Path.Combine(Path.GetTempPath(), "ellevio-local-" & Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(local)
         Ui.DataFolder = NewDataFolder()
@@ -35,6 +38,27 @@ Public Module Program
                    Global.ELLEVIO.My.MyProject.Forms.Main_Frm.Show()
                End Sub)
         Ui.Pump()
+    End Sub
+
+    ''' <summary>Before each test: the program as a user finds it after the start, with the
+    ''' dialogs and windows that an earlier test left open closed.</summary>
+    Public Sub Reset()
+        Start()
+        Ui.OnDialog = Nothing
+        Ui.Answer = DialogResult.Yes
+        Ui.Run(Sub()
+                   For Each f In Application.OpenForms.Cast(Of Form).Reverse().ToList()
+                       If f IsNot Main AndAlso f.Name <> "MainC_Frm" AndAlso (f.Modal OrElse f.MdiParent Is Main) Then
+                           Try
+                               f.Close()
+                           Catch
+                           End Try
+                       End If
+                   Next
+                   Threading.Thread.CurrentThread.CurrentCulture = StartCulture
+               End Sub)
+        Ui.Pump(50)
+        Ui.Answer = DialogResult.No
     End Sub
 
     ''' <summary>Runs work with the program on a fresh copy of the shipped database, then points it

@@ -4,6 +4,10 @@
 ''' </summary>
 Public Class ReportTests
 
+    Public Sub New()
+        Program.Reset()
+    End Sub
+
     Private Shared ReadOnly Y As Integer = Today.Year
     Private Shared ReadOnly FY As String = CStr(Today.Year)
 

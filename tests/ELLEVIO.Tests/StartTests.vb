@@ -1,5 +1,9 @@
 Public Class StartTests
 
+    Public Sub New()
+        Program.Reset()
+    End Sub
+
     <Fact>
     Public Sub StartShowsTheHomeScreenAsMdiChild()
         Program.Start()

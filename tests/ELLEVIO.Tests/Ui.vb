@@ -93,7 +93,7 @@ Public Module Ui
     End Sub
 
     Private Sub Answerer_Tick(sender As Object, e As EventArgs) Handles Answerer.Tick
-        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+        For Each f As Form In Application.OpenForms.Cast(Of Form).Reverse().ToList()
             If f.GetType().Name = "MessageBoxForm" Then
                 Messages.Add(f.Text & ": " & MessageText(f))
                 f.DialogResult = Answer

@@ -1,0 +1,205 @@
+Imports System.Drawing
+Imports System.Drawing.Printing
+Imports Microsoft.VisualBasic.PowerPacks
+
+Public Class PrintTests
+
+    Public Sub New()
+        Program.Reset()
+    End Sub
+
+    ''' <summary>Renders the document of an open print preview as the preview does, then closes
+    ''' the preview; gives back the pages, and the settings of each page into printed.</summary>
+    Private Function PreviewPages(ByVal f As Form, Optional ByVal printed As List(Of PrintPageEventArgs) = Nothing) As PreviewPageInfo()
+        Dim doc = CType(f, PrintPreviewDialog).Document
+        Dim preview As New PreviewPrintController()
+        Dim record As PrintPageEventHandler = Sub(s, e) printed?.Add(e)
+        Dim controller = doc.PrintController
+        doc.PrintController = preview
+        AddHandler doc.PrintPage, record
+        ' Without a printer Print throws: no pages then, and the preview is closed all the same.
+        Try
+            doc.Print()
+        Catch
+        Finally
+            RemoveHandler doc.PrintPage, record
+            doc.PrintController = controller
+            f.Close()
+        End Try
+        Return preview.GetPreviewPageInfo()
+    End Function
+
+    ''' <summary>The dialog opened last: a dialog opened from another is handled, not its caller.</summary>
+    Private Function Topmost() As Form
+        Return Application.OpenForms.Cast(Of Form).Last(Function(x) x.Modal AndAlso x.Visible)
+    End Function
+
+    ''' <summary>The smallest rectangle holding every non-white pixel of a page image.</summary>
+    Private Function Inked(ByVal page As Bitmap) As Rectangle
+        Dim left = page.Width, top = page.Height, right = 0, bottom = 0
+        For y = 0 To page.Height - 1
+            For x = 0 To page.Width - 1
+                If page.GetPixel(x, y).ToArgb() <> Color.White.ToArgb() Then
+                    left = Math.Min(left, x) : top = Math.Min(top, y) : right = Math.Max(right, x) : bottom = Math.Max(bottom, y)
+                End If
+            Next
+        Next
+        Return Rectangle.FromLTRB(left, top, right + 1, bottom + 1)
+    End Function
+
+    ''' <summary>The horizontal lines a page image has across the pixel column x.</summary>
+    Private Function LinesAcross(ByVal page As Bitmap, ByVal x As Integer) As Integer
+        Dim lines = 0, dark = False
+        For y = 0 To page.Height - 1
+            Dim nowDark = page.GetPixel(x, y).GetBrightness() < 0.5
+            If nowDark AndAlso Not dark Then lines += 1
+            dark = nowDark
+        Next
+        Return lines
+    End Function
+
+    <Fact>
+    Public Sub ReportFormsOpenWithTheirLines()
+        Program.Start()
+        For Each button In Ui.Run(Function() New ToolStripItem() {Program.Main.ARAging_Btm, Program.Main.MonthlyResults_Btm, Program.Main.SalesAnalysis_Btm})
+            Dim drawn = Ui.Run(Function()
+                                   button.PerformClick()
+                                   Dim form = Program.Main.ActiveMdiChild
+                                   Dim found As ShapeContainer = Nothing
+                                   Dim walk As Action(Of Control) = Sub(c)
+                                                                        If TypeOf c Is ShapeContainer AndAlso c.Visible Then found = c
+                                                                        For Each child As Control In c.Controls : walk(child) : Next
+                                                                    End Sub
+                                   walk(form)
+                                   Dim line = found.Shapes.OfType(Of LineShape).First()
+                                   Dim image As New Bitmap(found.Width, found.Height)
+                                   found.DrawToBitmap(image, New Rectangle(0, 0, found.Width, found.Height))
+                                   form.Close()
+                                   Return form.Name & ": " & (image.GetPixel((line.X1 + line.X2) \ 2, (line.Y1 + line.Y2) \ 2).ToArgb() = line.BorderColor.ToArgb())
+                               End Function)
+            Assert.EndsWith(": True", drawn)
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub SnapshotPreviewsTheEntryFormsImage()
+        Program.Start()
+        Dim pages As PreviewPageInfo() = Nothing
+        Ui.OnDialog = Function(f)
+                          If TypeOf f IsNot PrintPreviewDialog Then Return False
+                          pages = PreviewPages(f)
+                          Return Not f.Visible
+                      End Function
+        Dim size = Ui.Run(Function()
+                              Program.Main.JE_Btm.PerformClick()
+                              Program.Main.Snapshot_Btm.PerformClick()
+                              Dim entry = Program.Main.ActiveMdiChild
+                              entry.Close()
+                              Return entry.Size
+                          End Function)
+        ' The image of the whole window, shrunk to fit inside the Snapshot's margins (25/100 in).
+        Dim image = Inked(pages(0).Image)
+        Assert.Equal(New Point(25, 25), image.Location)
+        Assert.Equal(size.Width / size.Height, image.Width / image.Height, 2)
+    End Sub
+
+    <Fact>
+    Public Sub ReportPrintPreviewHasTheRowsOnItsPages()
+        Program.Start()
+        Dim name = "PrintCust" & Guid.NewGuid().ToString("N").Substring(0, 6)
+        For i = 1 To 3
+            Data.Execute("insert into COA (Acc_ID, Account, ParentName) values (?, ?, 'Customers')", name & i, name & i)
+            Data.Execute("insert into SI (Trans_ID, SI_Date, CustomerAcc_ID, Total, AmtPaid) values (?, ?, ?, ?, 0)", name & i, Today.ToString("yyyy-MM-dd 00:00:00"), name & i, CStr(100 * i))
+        Next
+        Dim pages As PreviewPageInfo() = Nothing
+        Ui.OnDialog = Function(f)
+                          If TypeOf f IsNot PrintPreviewDialog Then Return False
+                          pages = PreviewPages(f)
+                          Return Not f.Visible
+                      End Function
+        Dim rows = Ui.Run(Function()
+                              Program.Main.ARAging_Btm.PerformClick()
+                              Dim report = Global.ELLEVIO.My.MyProject.Forms.ARAging_Frm
+                              report.Customer_Txt.Text = name
+                              report.Run_Btm.PerformClick()
+                              report.PrintPreview_Btm.PerformClick()
+                              Dim count = report.DG_Report.RowCount
+                              report.Close()
+                              Return count
+                          End Function)
+        ' Three customers and the totals row, each ruled across the left margin under the header.
+        Assert.Equal(4, rows)
+        Assert.Single(pages)
+        Assert.True(LinesAcross(pages(0).Image, 26) >= rows + 2)
+    End Sub
+
+    <Fact>
+    Public Sub PrintAfterPreviewSendsTheReportToTheFilePrinter()
+        Program.Start()
+        Dim folder = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), "PDF")
+        Dim before = If(IO.Directory.Exists(folder), IO.Directory.GetFiles(folder).Length, 0)
+        Ui.OnDialog = Function(f)
+                          If TypeOf f Is PrintPreviewDialog Then
+                              ' Closed on the tick after it has drawn its pages.
+                              If f.Tag IsNot Nothing Then f.Close() Else f.Tag = "drawn"
+                          ElseIf f.AcceptButton IsNot Nothing Then
+                              f.AcceptButton.PerformClick()
+                              Return True
+                          End If
+                          Return False
+                      End Function
+        Ui.Run(Sub()
+                   Program.Main.ARAging_Btm.PerformClick()
+                   Dim report = Global.ELLEVIO.My.MyProject.Forms.ARAging_Frm
+                   report.Run_Btm.PerformClick()
+                   report.PrintPreview_Btm.PerformClick()
+                   report.Print_Btm.PerformClick()
+                   report.Close()
+               End Sub)
+        ' The PDF printer (cups-pdf) writes the job into the user's PDF folder.
+        Dim until = Now.AddSeconds(30)
+        Do Until (IO.Directory.Exists(folder) AndAlso IO.Directory.GetFiles(folder).Length > before) OrElse Now > until
+            Threading.Thread.Sleep(500)
+        Loop
+        Assert.True(IO.Directory.GetFiles(folder).Length > before)
+    End Sub
+
+    <Fact>
+    Public Sub PageSetupMarginsAndOrientationTurnThePreviewPage()
+        Program.Start()
+        Dim printed As New List(Of PrintPageEventArgs)
+        Ui.OnDialog = Function(dialog)
+                          Dim f = Topmost()
+                          If TypeOf f Is PageSetup_Frm AndAlso f.Tag Is Nothing Then
+                              f.Tag = "set"
+                              With CType(f, PageSetup_Frm)
+                                  .TopMargin_Nud.Value = 1
+                                  .LeftMargin_Nud.Value = 1.5D
+                                  .Landscape_Rbt.Checked = True
+                                  .BeginInvoke(Sub() .PrintPreview_Btm.PerformClick())
+                              End With
+                          ElseIf TypeOf f Is PrintPreviewDialog Then
+                              PreviewPages(f, printed)
+                              Return Not f.Visible
+                          End If
+                          Return False
+                      End Function
+        Try
+            Ui.Run(Sub()
+                       Program.Main.ARAging_Btm.PerformClick()
+                       Global.ELLEVIO.My.MyProject.Forms.ARAging_Frm.Run_Btm.PerformClick()
+                       Global.ELLEVIO.My.MyProject.Forms.ARAging_Frm.PageSetup_Btm.PerformClick()
+                       Global.ELLEVIO.My.MyProject.Forms.ARAging_Frm.Close()
+                   End Sub)
+        Finally
+            Ui.Run(Sub()
+                       Printing.TopMargin = 0.5 : Printing.LeftMargin = 0.25 : Printing.Landscape = False
+                   End Sub)
+        End Try
+        Dim page = printed(0)
+        Assert.True(page.PageSettings.Landscape)
+        Assert.Equal(New Point(150, 100), page.MarginBounds.Location)
+        Assert.True(page.MarginBounds.Width > page.MarginBounds.Height)
+    End Sub
+
+End Class
