@@ -57,6 +57,9 @@ Public Module Program
                    Next
                    Threading.Thread.CurrentThread.CurrentCulture = StartCulture
                End Sub)
+        ' The shipped tax rate, which some tests change on the shared database.
+        Data.Execute("update InitialSettings set TaxRate = 0")
+        Ui.Run(Sub() InitialSettings.GetInitialSettings())
         Ui.Pump(50)
         Ui.Answer = DialogResult.No
     End Sub
