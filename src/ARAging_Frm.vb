@@ -650,9 +650,9 @@ ErrHandler:
 
         Data = 0
 
-        ' Each bucket's header (from column 2) becomes an X label, and its value comes from the totals row. The last
-        ' column is left out; it holds the overall balance, which would otherwise appear beside
-        ' its own parts.
+        ' Each bucket's header (from column 2) becomes an X label, and its value comes from the
+        ' totals row. The last column is left out; it holds the overall balance, which would
+        ' otherwise appear beside its own parts.
         For j = 2 To DG_Report.ColumnCount - 2
             Chart1.Legends.Add(DG_Report.Columns(j).HeaderText)
             DataSeries.Points.AddXY(DG_Report.Columns(j).HeaderText, DG_Report.Item(j, TotalRowIndex).Value)
