@@ -344,6 +344,7 @@ ErrorHandler:
                 Dr_Entry.DefaultCellStyle.BackColor = Color.White
                 Dr_Entry.RowTemplate.DefaultCellStyle.BackColor = Color.White
                 Dr_Entry.AllowUserToAddRows = True
+                AccID.ReadOnly = False : Account.ReadOnly = False : AccID2.ReadOnly = False : Account2.ReadOnly = False ' Edit locks them; Mono keeps a column's lock when the grid is unlocked.
                 Account.HeaderCell.Style.Font = headerFont
                 AccID.HeaderCell.Style.Font = headerFont
                 DrCR.HeaderCell.Style.Font = headerFont
@@ -398,6 +399,7 @@ ErrorHandler:
                 Cr_Entry.ClearSelection()
                 TransNo_Txt.Text = ""
                 TransDate_Dtp.Value = Today
+                DrAccount = "" : CrAccount = ""
                 TransactionType_Cbx.Text = ""
                 Origin_Lbl.Text = ""
                 DateCreated_Lbl.Text = ""

@@ -297,6 +297,7 @@ ErrorHandler:
             DG_Entry.RowTemplate.DefaultCellStyle.BackColor = Color.White
             ' New entries may add lines, unlike Edit, which turns this off.
             DG_Entry.AllowUserToAddRows = True
+            AccID.ReadOnly = False : Account.ReadOnly = False : DrCR.ReadOnly = False ' Edit locks them; Mono keeps a column's lock when the grid is unlocked.
             GridCtr_Pnl.BackColor = Color.LightGray
             ' Every control in the panel is treated as having FlatAppearance. Under Resume Next,
             ' one without it is just skipped.
