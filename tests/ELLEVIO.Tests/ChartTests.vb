@@ -8,8 +8,7 @@ Public Class ChartTests
     <Fact>
     Public Sub AgingChartHasAPointForEachAgeColumnWithTheGridsTotals()
         Data.OpenCalendarYear()
-        Dim id = "1010001" & (Now.Ticks Mod 100000000).ToString("00000000")
-        Data.Execute("insert into COA (Acc_ID, Account, Level, Parent, ParentName, Type, Stat_Type, Cat, Status, Tag) values (?, ?, 3, '1010001', 'General Customers', 'Account', 'Balance Sheet', 'Asset', 'Active', 'Customer')", id, "Chart " & id)
+        Dim id = Data.NewAccount("Chart " & Guid.NewGuid().ToString("N").Substring(0, 8), "1010001", "Customer")
         Data.Execute("insert into SI (Trans_ID, SI_No, Fiscal_Year, SI_Date, Due_Date, CustomerAcc_ID, Total, AmtPaid, Status) values (?, ?, ?, ?, ?, ?, 240, 0, 'Open')", "C-" & id, id, CStr(Today.Year), Today.AddDays(-45).ToString("yyyy-MM-dd 00:00:00"), Today.AddDays(-40).ToString("yyyy-MM-dd 00:00:00"), id)
         Ui.Run(Sub()
                    Program.Main.ARAging_Btm.PerformClick()

@@ -56,6 +56,12 @@ Public Module Data
         Return found(0).Values.First()
     End Function
 
+    ''' <summary>A new account (Type 'Account') named Name under the group Parent, made by the
+    ''' program's own routine, so that it is numbered as the chart of accounts numbers it; its Acc_ID.</summary>
+    Public Function NewAccount(ByVal Name As String, ByVal Parent As String, ByVal Tag As String) As String
+        Return Ui.Run(Function() Control_Frm.CreateAccount(Name, "", Parent, "Account", Tag))
+    End Function
+
     ''' <summary>Opens the current calendar year as the fiscal year (January to December), as the
     ''' fiscal-year settings leave it, and reloads the program's settings.</summary>
     Public Sub OpenCalendarYear()

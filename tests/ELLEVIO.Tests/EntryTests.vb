@@ -12,8 +12,7 @@ Public Class EntryTests
     ''' <summary>A customer account under the customer group beneath 101, with its address.</summary>
     Private Shared Function NewCustomer() As String
         Dim name = "Cust " & Guid.NewGuid().ToString("N").Substring(0, 8)
-        Dim id = "1010001" & (Now.Ticks Mod 100000000).ToString("00000000")
-        Data.Execute("insert into COA (Acc_ID, Account, [Level], Parent, ParentName, Type, Cat, Status, Tag) values (?, ?, 3, '1010001', 'General Customers', 'Account', 'Asset', 'Active', 'Customer')", id, name)
+        Dim id = Data.NewAccount(name, "1010001", "Customer")
         Data.Execute("insert into Customers_Details (Acc_ID, Customer_ID, CustCompanyName, CustStreet, CustCity, CustZipCode, CustPhoneNo) values (?, ?, ?, '1 Main St', 'Springfield', '12345', '555-0100')", id, "C" & id, name & " Ltd")
         Return name
     End Function
@@ -70,6 +69,28 @@ Public Class EntryTests
     End Sub
 
     <Fact>
+    Public Sub SalesInvoiceEditedThenDeletedMovesTheCustomersBalance()
+        Prepare(10D)
+        Dim customer = NewCustomer()
+        Dim id = SaveInvoice(customer, "2", "50")
+        Dim acc = Data.Value("select Acc_ID from COA where Account = ?", customer)
+        Ui.Run(Sub()
+                   Dim si = MyProject.Forms.SI_Frm
+                   si.Edit_Btm.PerformClick()
+                   TypeCell(si.DG_Entry, 0, 0, "3")
+                   si.Validate_Btm.PerformClick()
+                   si.Save_Btm.PerformClick()
+               End Sub)
+        Assert.Equal(165D, CDec(Data.Value("select Debit from GL where Trans_ID = ? and Acc_ID = ?", id, acc)))
+        Assert.Equal(165D, CDec(Data.Value("select Period12 from Balances where Acc_ID = ?", acc)))
+        Ui.Answer = DialogResult.Yes
+        Ui.Run(Sub() MyProject.Forms.SI_Frm.Delete_Btm.PerformClick())
+        Assert.Null(Data.Value("select Trans_ID from GL where Trans_ID = ?", id))
+        Assert.Null(Data.Value("select Trans_ID from SI where Trans_ID = ?", id))
+        Assert.Equal(0D, CDec(Data.Value("select Period12 from Balances where Acc_ID = ?", acc)))
+    End Sub
+
+    <Fact>
     Public Sub ReceiptIsAppliedToTheInvoice()
         Prepare(10D)
         Dim customer = NewCustomer()
@@ -92,6 +113,9 @@ Public Class EntryTests
         Assert.Equal("Partially Paid", Data.Value("select Status from SI where Trans_ID = ?", invoice))
         Assert.Equal("Applied", Data.Value("select Status from RC where Trans_ID = ?", receipt))
         Assert.Equal(invoice, Data.Value("select Inv_Trans_ID from RC_Details where Trans_ID = ?", receipt))
+        Dim acc = Data.Value("select Acc_ID from COA where Account = ?", customer)
+        Assert.Equal(40D, CDec(Data.Value("select Credit from GL where Trans_ID = ? and Acc_ID = ?", receipt, acc)))
+        Assert.Equal(70D, CDec(Data.Value("select Period12 from Balances where Acc_ID = ?", acc)))
     End Sub
 
     <Fact>
@@ -132,6 +156,10 @@ Public Class EntryTests
         Assert.Equal(customer & " Ltd", shown(1))
         Assert.Equal({FormatCurrency(37.5), FormatCurrency(3), FormatCurrency(40.5)}, shown.Skip(2).Take(3).ToArray())
         Assert.Equal(40.5D, CDec(Data.Value("select Total from CM where Trans_ID = ?", shown(5))))
+        Dim acc = Data.Value("select Acc_ID from COA where Account = ?", customer)
+        Assert.Equal(40.5D, CDec(Data.Value("select Credit from GL where Trans_ID = ? and Acc_ID = ?", shown(5), acc)))
+        Assert.Equal(3D, CDec(Data.Value("select Debit from GL where Trans_ID = ? and Acc_ID = '2030003'", shown(5))))
+        Assert.Equal(-40.5D, CDec(Data.Value("select Period12 from Balances where Acc_ID = ?", acc)))
     End Sub
 
     <Fact>

@@ -30,8 +30,7 @@ Public Class ExcelTests
     ''' returns tag and that folder. The form then shows the saved invoice.</summary>
     Private Shared Function SaveInvoice(ByVal lines As Integer) As String()
         Dim tag = Guid.NewGuid().ToString("N").Substring(0, 8)
-        Dim acc = "1010001" & (Now.Ticks Mod 100000000).ToString("00000000")
-        Data.Execute("insert into COA (Acc_ID, Account, [Level], Parent, ParentName, Type, Cat, Status, Tag) values (?, ?, 3, '1010001', 'General Customers', 'Account', 'Asset', 'Active', 'Customer')", acc, "Cust " & tag)
+        Dim acc = Data.NewAccount("Cust " & tag, "1010001", "Customer")
         Data.Execute("insert into Customers_Details (Acc_ID, Customer_ID, CustCompanyName, CustStreet, CustCity, CustZipCode, CustPhoneNo) values (?, ?, ?, '1 Main St', 'Springfield', '12345', '555-0100')", acc, "C" & tag, "Company " & tag)
         Dim folder = Path.Combine(Path.GetTempPath(), "si-" & tag)
         Directory.CreateDirectory(folder)

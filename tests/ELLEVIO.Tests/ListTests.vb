@@ -14,10 +14,10 @@ Public Class ListTests
     ''' <summary>A customer account of the test's own, under General Customers.</summary>
     Private Shared Function NewCustomer() As String
         Data.OpenCalendarYear()
-        Dim id = "1010001" & (Now.Ticks Mod 100000000).ToString("00000000")
-        Data.Execute("insert into COA (Acc_ID, Account, Level, Level0, Level1, Level2, Level3, Parent, ParentName, Type, Stat_Type, Cat, Status, OB, Tag) values (?, ?, 3, 1, 1, 1, 1, '1010001', 'General Customers', 'Account', 'Balance Sheet', 'Asset', 'Active', 0, 'Customer')", id, "Customer " & id)
-        Data.Execute("insert into Customers_Details (Acc_ID, Customer_ID, CustCompanyName) values (?, ?, ?)", id, id, "Customer " & id)
-        Return "Customer " & id
+        Dim name = "Customer " & Guid.NewGuid().ToString("N").Substring(0, 8)
+        Dim id = Data.NewAccount(name, "1010001", "Customer")
+        Data.Execute("insert into Customers_Details (Acc_ID, Customer_ID, CustCompanyName) values (?, ?, ?)", id, id, name)
+        Return name
     End Function
 
     ''' <summary>Enters a new order (a line of 2 x 10) in SO_Frm, saves it and closes the form.</summary>

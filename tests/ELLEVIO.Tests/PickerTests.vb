@@ -131,12 +131,7 @@ Public Class PickerTests
 
     ''' <summary>Adds an account (Type 'Account') under a seeded group; gives back its Acc_ID.</summary>
     Private Shared Function AddAccount(ByVal Name As String, ByVal Parent As String, ByVal Tag As String) As String
-        ' The next sibling number, as the chart of accounts numbers them.
-        Dim Last = Data.Value("select max(Acc_ID) as m from COA where Parent = ?", Parent)
-        Dim ID = If(IsDBNull(Last) OrElse Last Is Nothing, Parent & "0001", CStr(CLng(Last) + 1))
-        Data.Execute("insert into COA (Acc_ID, Account, Level, LevelA, Level0, Level1, Level2, Level3, Parent, ParentName, Type, Stat_Type, Cat, Status, Tag) " &
-                     "select ?, ?, Level + 1, LevelA, Level0, Level1, Level2, Level3, Acc_ID, Account, 'Account', Stat_Type, Cat, 'Active', ? from COA where Acc_ID = ?", ID, Name, Tag, Parent)
-        Return ID
+        Return Data.NewAccount(Name, Parent, Tag)
     End Function
 
     ''' <summary>On the next list shown: type the text, click the first row, then Select.</summary>

@@ -108,8 +108,7 @@ Public Class PrintTests
         Program.Start()
         Dim name = "PrintCust" & Guid.NewGuid().ToString("N").Substring(0, 6)
         For i = 1 To 3
-            Dim id = "1010001" & (Now.Ticks Mod 10000000).ToString("0000000") & i
-            Data.Execute("insert into COA (Acc_ID, Account, Level, Parent, ParentName, Type, Stat_Type, Cat, Status, Tag) values (?, ?, 3, '1010001', 'Customers', 'Account', 'Balance Sheet', 'Asset', 'Active', 'Customer')", id, name & i)
+            Dim id = Data.NewAccount(name & i, "1010001", "Customer")
             Data.Execute("insert into SI (Trans_ID, SI_Date, CustomerAcc_ID, Total, AmtPaid) values (?, ?, ?, ?, 0)", name & i, Today.ToString("yyyy-MM-dd 00:00:00"), id, CStr(100 * i))
         Next
         Dim pages As PreviewPageInfo() = Nothing

@@ -15,11 +15,8 @@ Public Class ReportScreenTests
     Private Shared ReadOnly FY As String = CStr(Today.Year)
 
     ''' <summary>A new account of its own under Parent, so other tests' entries never reach it.</summary>
-    Private Shared Function NewAccount(ByVal Parent As String, ByVal ParentName As String, ByVal Tag As String) As String
-        Dim id = Parent & New Random(Guid.NewGuid().GetHashCode()).Next(10000000, 99999999)
-        Data.Execute("insert into COA (Acc_ID, Account, Level, LevelA, Level0, Parent, ParentName, Type, Stat_Type, Cat, Status, Tag) values (?, ?, 2, 0, 1, ?, ?, 'Account', 'Balance Sheet', 'Asset', 'Active', ?)",
-                     id, Tag & " " & id, Parent, ParentName, Tag)
-        Return id
+    Private Shared Function NewAccount(ByVal Parent As String, ByVal Tag As String) As String
+        Return Data.NewAccount(Tag & " " & Guid.NewGuid().ToString("N").Substring(0, 8), Parent, Tag)
     End Function
 
     ''' <summary>The GL lines of one transaction ({Acc_ID, debit, credit} each) as the entry forms
@@ -59,7 +56,7 @@ Public Class ReportScreenTests
     Public Sub ARAgingSplitsTheCustomersBalanceByInvoiceAge()
         Program.Start()
         Data.OpenCalendarYear()
-        Dim cust = NewAccount("1010001", "General Customers", "Customer")
+        Dim cust = NewAccount("1010001", "Customer")
         Invoice(cust, Today, 100, 0)
         Invoice(cust, Today.AddDays(-45), 200, 40)
         Dim shown = Ui.Run(Function()
@@ -80,9 +77,9 @@ Public Class ReportScreenTests
     Public Sub CashBalanceRunsFromOpeningThroughInflowAndOutflow()
         Program.Start()
         Data.OpenCalendarYear()
-        Dim cash = NewAccount("102", "Cash and Banks", "Cash")
+        Dim cash = NewAccount("102", "Cash")
         Data.Execute("insert into Movements (Acc_ID, FiscalYear, OB) values (?, ?, 250)", cash, FY)
-        Dim rc = Receipt(NewAccount("1010001", "General Customers", "Customer"), cash, New Date(Y, 3, 5), 40, "Applied")
+        Dim rc = Receipt(NewAccount("1010001", "Customer"), cash, New Date(Y, 3, 5), 40, "Applied")
         Dim je = FY & "-JE-T" & Guid.NewGuid().ToString("N").Substring(0, 8)
         Post(je, New Date(Y, 4, 2), "JE", {"6010001", 100, 0}, {cash, 0, 100})
         Dim rows = Ui.Run(Function()
@@ -141,7 +138,7 @@ Public Class ReportScreenTests
     Public Sub SalesAnalysisShowsTheCustomersSalesByMonth()
         Program.Start()
         Data.OpenCalendarYear()
-        Dim cust = NewAccount("1010001", "General Customers", "Customer")
+        Dim cust = NewAccount("1010001", "Customer")
         Invoice(cust, New Date(Y, 4, 10), 300, 0)
         Invoice(cust, New Date(Y, 6, 20), 150, 0)
         Dim r = Ui.Run(Function()
@@ -160,7 +157,7 @@ Public Class ReportScreenTests
     Public Sub CustomerActivitySummaryCountsInvoicesAndReceipts()
         Program.Start()
         Data.OpenCalendarYear()
-        Dim cust = NewAccount("1010001", "General Customers", "Customer")
+        Dim cust = NewAccount("1010001", "Customer")
         Invoice(cust, New Date(Y, 3, 1), 100, 0)
         Invoice(cust, New Date(Y, 5, 1), 200, 50)
         Receipt(cust, "1020001", New Date(Y, 6, 1), 50, "Applied")
@@ -205,7 +202,7 @@ Public Class ReportScreenTests
     Public Sub HomeScreenQuickViewsOpenTheirReports()
         Program.Start()
         Data.OpenCalendarYear()
-        Dim cust = NewAccount("1010001", "General Customers", "Customer")
+        Dim cust = NewAccount("1010001", "Customer")
         Dim overdue = Invoice(cust, Today.AddDays(-40), 900000, 0)
         Dim unapplied = Receipt(cust, "1020001", Today, 25, "Unapplied")
         Dim view = Function(button As String) Ui.Run(Function()

@@ -12,11 +12,8 @@ Public Class ReportTests
     Private Shared ReadOnly FY As String = CStr(Today.Year)
 
     ''' <summary>A new account of its own under Parent (group Acc_ID), so other tests' entries never reach it.</summary>
-    Private Shared Function NewAccount(ByVal Parent As String, ByVal ParentName As String, ByVal Cat As String, ByVal Tag As String) As String
-        Dim id = Parent & (50000 + New Random(Guid.NewGuid().GetHashCode()).Next(50000))
-        Data.Execute("insert into COA (Acc_ID, Account, Level, LevelA, Level0, Level1, Level2, Level3, Parent, ParentName, Type, Stat_Type, Cat, Status, Tag) values (?, ?, 2, 0, 1, 2, 9, 0, ?, ?, 'Account', 'Balance Sheet', ?, 'Active', ?)",
-                     id, "Report test " & id, Parent, ParentName, Cat, Tag)
-        Return id
+    Private Shared Function NewAccount(ByVal Parent As String, ByVal Tag As String) As String
+        Return Data.NewAccount("Report test " & Guid.NewGuid().ToString("N").Substring(0, 8), Parent, Tag)
     End Function
 
     ''' <summary>
@@ -65,7 +62,7 @@ Public Class ReportTests
     Public Sub AccountStatementRunsTheBalanceThroughTwoMonths()
         Program.Start()
         Data.OpenCalendarYear()
-        Dim acc = NewAccount("102", "Cash and Banks", "Asset", "Cash")
+        Dim acc = NewAccount("102", "Cash")
         Data.Execute("insert into Movements (Acc_ID, FiscalYear, OB) values (?, ?, 250)", acc, FY)
         PostEntry(New Date(Y, 1, 15), {acc, "Dr", 1000}, {"5010001", "Cr", 1000})
         PostEntry(New Date(Y, 2, 10), {"6010001", "Dr", 300}, {acc, "Cr", 300})
@@ -83,7 +80,7 @@ Public Class ReportTests
     Public Sub AccountWithoutMovementShowsItsOpeningBalanceOnly()
         Program.Start()
         Data.OpenCalendarYear()
-        Dim acc = NewAccount("102", "Cash and Banks", "Asset", "Cash")
+        Dim acc = NewAccount("102", "Cash")
         Data.Execute("insert into Movements (Acc_ID, FiscalYear, OB) values (?, ?, 400)", acc, FY)
         Ui.Run(Sub() GlobalSubs.CalculateBalance(FY, acc))
 
@@ -97,7 +94,7 @@ Public Class ReportTests
     Public Sub CustomerStatementShowsInvoiceReceiptAndBalance()
         Program.Start()
         Data.OpenCalendarYear()
-        Dim cust = NewAccount("1010001", "General Customers", "Asset", "Customer")
+        Dim cust = NewAccount("1010001", "Customer")
         ' The GL lines SI_Frm.Save and RC_Frm.Save write, then the balance routine both call.
         Dim si = FY & "-SI-T" & cust, rc = FY & "-RC-T" & cust
         Dim gl = "insert into GL (Acc_ID, Trans_Type, Trans_ID, Trans_Date, Fiscal_Year, TransMonth, Debit, Credit, Line_Desc, Line_Position, DrCr) values (?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?)"

@@ -16,6 +16,9 @@ Public Module Ui
     ''' <summary>Called with each modal form other than a message box while it is open; it
     ''' returns True once it has dealt with (and closed) the form.</summary>
     Public OnDialog As Func(Of Form, Boolean)
+    ' When a modal form that no test deals with was first seen; it is closed after a while, so
+    ' that a test that did not expect it fails instead of waiting forever.
+    Private Unhandled As New Dictionary(Of Form, Date)
 
     ''' <summary>Runs work on the UI thread and waits for it.</summary>
     Public Sub Run(ByVal work As Action)
@@ -85,6 +88,14 @@ Public Module Ui
                                For Each f As Form In Application.OpenForms.Cast(Of Form).Reverse().ToList()
                                    f.Close()
                                Next
+                               ' Closed dialogs are not disposed; their finalizers would lay out their
+                               ' owners after drawing has shut down, which ends the run with an error.
+                               Dim forms = Global.ELLEVIO.My.MyProject.Forms
+                               For Each field In forms.GetType().GetFields(Reflection.BindingFlags.Public Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                                   TryCast(field.GetValue(forms), Form)?.Dispose()
+                               Next
+                               GC.Collect()
+                               GC.WaitForPendingFinalizers()
                                Application.ExitThread()
                            End Sub)
             UiThread.Join(5000)
@@ -105,6 +116,14 @@ Public Module Ui
                 Invoker.BeginInvoke(Sub()
                                         If Not handler(dialog) AndAlso OnDialog Is Nothing Then OnDialog = handler
                                     End Sub)
+            ElseIf f.Modal AndAlso f.Visible AndAlso OnDialog Is Nothing Then
+                If Not Unhandled.ContainsKey(f) Then Unhandled(f) = Now
+                If Now > Unhandled(f).AddSeconds(10) Then
+                    Unhandled.Remove(f)
+                    Messages.Add("Unexpected dialog: " & f.Name)
+                    Console.WriteLine("Unexpected dialog: " & f.Name & " after: " & String.Join(" | ", Messages.Skip(Math.Max(0, Messages.Count - 6))))
+                    f.Close()
+                End If
             End If
         Next
     End Sub
