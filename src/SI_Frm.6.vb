@@ -305,6 +305,7 @@ Partial Public Class SI_Frm
 
         ' Clearing the current cell stops a grid cell from appearing selected after the load.
         If Not DG_Entry.CurrentCell Is Nothing Then
+            DG_Entry.CancelEdit()
             DG_Entry.CurrentCell.Selected = False
             DG_Entry.CurrentCell = Nothing
         End If

@@ -388,6 +388,27 @@ Public Class EntryFormTests
     End Sub
 
     <Fact>
+    Public Sub InvoiceMadeFromTheOrderIsPostedAndFoundAgain()
+        Dim cust = NewCustomer()
+        Dim order = SaveOrder(cust(0))
+        Dim ids = Ui.Run(Function()
+                             Press(MyProject.Forms.SO_Frm.CreateInv_Btm)
+                             Dim si = MyProject.Forms.SI_Frm
+                             Press(si.Validate_Btm)
+                             Press(si.Save_Btm)
+                             Dim id = si.TransID_Txt.Text
+                             Press(si.New_Btm)
+                             Press(si.Cancel_Btm, DialogResult.Yes)
+                             si.TransNo_Txt.Text = id.Split("-"c)(2)
+                             PressEnter(si.TransNo_Txt)
+                             Return {id, si.TransID_Txt.Text, si.SalesOrder_Txt.Text}
+                         End Function)
+        Assert.Equal({ids(0), ids(0), order}, ids)
+        Assert.Equal("Invoiced", Data.Value("select Status from SO where Trans_ID = ?", order))
+        Assert.Equal(143D, CDec(Data.Value("select Debit from GL where Trans_ID = ? and Acc_ID = ?", ids(0), cust(1))))
+    End Sub
+
+    <Fact>
     Public Sub SalesOrderWithoutACustomerIsRefused()
         Dim count = Ui.Messages.Count
         Dim saveable = Ui.Run(Function()
