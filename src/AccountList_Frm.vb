@@ -66,7 +66,7 @@ Public Class AccountList_Frm
         DG_Accounts.Rows.Clear()
         CN.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & FolderPath & DBFileName & ";Jet OLEDB:Database Password=" & DBPass
         CN.Open()
-        OpenRecordset(RS, CN, SQL, Values.ToArray())
+        Control_Frm.OpenWithParams(RS, CN, SQL, Values.ToArray())
         For i = 0 To RS.RecordCount - 1
             DG_Accounts.Rows.Add(RS.Fields("Acc_ID").Value, RS.Fields("Account").Value, RS.Fields("ParentName").Value, RS.Fields("Type").Value, RS.Fields("Cat").Value, RS.Fields("Tag").Value)
             RS.MoveNext()
@@ -163,13 +163,4 @@ Public Class AccountList_Frm
         Me.Close()
     End Sub
 
-    Private Sub OpenRecordset(ByVal Rs As Recordset, ByVal Conn As Connection, ByVal Sql As String, ByVal ParamArray Values() As String)
-        Dim Cmd As New Command
-        Cmd.ActiveConnection = Conn
-        Cmd.CommandText = Sql
-        For Each Value As String In Values
-            Cmd.Parameters.Append(Cmd.CreateParameter("", DataTypeEnum.adVarWChar, ParameterDirectionEnum.adParamInput, 255, Value & ""))
-        Next
-        Rs.Open(Cmd, , CursorTypeEnum.adOpenStatic, LockTypeEnum.adLockOptimistic)
-    End Sub
 End Class

@@ -42,7 +42,7 @@ Public Class Control_Frm
     End Function
 
     ''' <summary>Opens RS on SQL whose ? markers take Values in order.</summary>
-    Private Shared Sub OpenWithParams(ByVal RS As Recordset, ByVal CN As Connection, ByVal SQL As String, ByVal ParamArray Values() As Object)
+    Friend Shared Sub OpenWithParams(ByVal RS As Recordset, ByVal CN As Connection, ByVal SQL As String, ByVal ParamArray Values() As Object)
         RS.Open(NewCommand(CN, SQL, Values), , CursorTypeEnum.adOpenStatic, LockTypeEnum.adLockOptimistic)
     End Sub
 

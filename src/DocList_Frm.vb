@@ -40,7 +40,7 @@ Public Class DocList_Frm
         DG_List.Rows.Clear()
         CN.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & FolderPath & DBFileName & ";Jet OLEDB:Database Password=" & DBPass
         CN.Open()
-        OpenRecordset(RS, CN, SQL, Values.ToArray())
+        Control_Frm.OpenWithParams(RS, CN, SQL, Values.ToArray())
         For i = 0 To RS.RecordCount - 1
             DG_List.Rows.Add(RS("Trans_ID").Value, RS("Type").Value, RS("Trans_Date").Value, RS("Trans_Desc").Value, RS("Amount").Value, RS("Created_By").Value, _
                              RS("Fiscal_Year").Value, RS("Trans_No").Value)
@@ -132,13 +132,4 @@ Public Class DocList_Frm
         Me.Close()
     End Sub
 
-    Private Sub OpenRecordset(ByVal Rs As Recordset, ByVal Conn As Connection, ByVal Sql As String, ByVal ParamArray Values() As String)
-        Dim Cmd As New Command
-        Cmd.ActiveConnection = Conn
-        Cmd.CommandText = Sql
-        For Each Value As String In Values
-            Cmd.Parameters.Append(Cmd.CreateParameter("", DataTypeEnum.adVarWChar, ParameterDirectionEnum.adParamInput, 255, Value & ""))
-        Next
-        Rs.Open(Cmd, , CursorTypeEnum.adOpenStatic, LockTypeEnum.adLockOptimistic)
-    End Sub
 End Class

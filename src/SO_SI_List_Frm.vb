@@ -90,7 +90,7 @@ Public Class SO_SI_List_Frm
         DG_List.Rows.Clear()
         CN.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & FolderPath & DBFileName & ";Jet OLEDB:Database Password=" & DBPass
         CN.Open()
-        OpenRecordset(RS, CN, SQL, Values.ToArray())
+        Control_Frm.OpenWithParams(RS, CN, SQL, Values.ToArray())
         For i = 0 To RS.RecordCount - 1
             DG_List.Rows.Add(RS("Trans_ID").Value, RS("Doc_No").Value, RS("Trans_Date").Value, RS("Account").Value, RS("Total").Value, RS("Due_Date").Value, _
                              RS("Status").Value, RS("SO_ID").Value, RS("AmtPaid").Value, RS("Fiscal_Year").Value, RS("Trans_No").Value)
@@ -164,13 +164,4 @@ Public Class SO_SI_List_Frm
         Me.Close()
     End Sub
 
-    Private Sub OpenRecordset(ByVal Rs As Recordset, ByVal Conn As Connection, ByVal Sql As String, ByVal ParamArray Values() As String)
-        Dim Cmd As New Command
-        Cmd.ActiveConnection = Conn
-        Cmd.CommandText = Sql
-        For Each Value As String In Values
-            Cmd.Parameters.Append(Cmd.CreateParameter("", DataTypeEnum.adVarWChar, ParameterDirectionEnum.adParamInput, 255, Value & ""))
-        Next
-        Rs.Open(Cmd, , CursorTypeEnum.adOpenStatic, LockTypeEnum.adLockOptimistic)
-    End Sub
 End Class
