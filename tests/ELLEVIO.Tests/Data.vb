@@ -62,6 +62,14 @@ Public Module Data
         Return Ui.Run(Function() Control_Frm.CreateAccount(Name, "", Parent, "Account", Tag))
     End Function
 
+    ''' <summary>A customer account named Name with its Customers_Details row (company "Name Ltd"
+    ''' and an address); its Acc_ID.</summary>
+    Public Function NewCustomer(ByVal Name As String) As String
+        Dim id = NewAccount(Name, "1010001", "Customer")
+        Execute("insert into Customers_Details (Acc_ID, Customer_ID, CustCompanyName, CustStreet, CustCity, CustZipCode, CustPhoneNo) values (?, ?, ?, '1 Main St', 'Springfield', '12345', '555-0100')", id, "C" & id, Name & " Ltd")
+        Return id
+    End Function
+
     ''' <summary>Opens the current calendar year as the fiscal year (January to December), as the
     ''' fiscal-year settings leave it, and reloads the program's settings.</summary>
     Public Sub OpenCalendarYear()

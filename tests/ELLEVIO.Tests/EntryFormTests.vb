@@ -50,15 +50,6 @@ Public Class EntryFormTests
         GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(box, {New KeyEventArgs(Keys.Enter)})
     End Sub
 
-    ''' <summary>Types into a grid cell as a user does; a drop-down cell takes the item picked from its list.</summary>
-    Private Shared Sub TypeCell(ByVal grid As DataGridView, ByVal col As Integer, ByVal row As Integer, ByVal text As String)
-        grid.CurrentCell = grid(col, row)
-        grid.BeginEdit(True)
-        Dim box = TryCast(grid.EditingControl, ComboBox)
-        If box IsNot Nothing AndAlso box.Items.Contains(text) Then box.SelectedIndex = box.Items.IndexOf(text) Else grid.EditingControl.Text = text
-        grid.EndEdit()
-    End Sub
-
     ''' <summary>Picks the account of a row through the form's Select Account button and the list.</summary>
     Private Shared Sub PickAccount(ByVal grid As DataGridView, ByVal row As Integer, ByVal button As Object, ByVal name As String)
         grid.CurrentCell = grid(0, row)
@@ -316,9 +307,8 @@ Public Class EntryFormTests
     End Function
 
     Private Shared Function NewCustomer() As String()
-        Dim c = NewAccount("1010001", "Asset", "Customer")
-        Data.Execute("insert into Customers_Details (Acc_ID, Customer_ID, CustCompanyName, CustStreet, CustCity, CustZipCode, CustPhoneNo) values (?, ?, ?, '1 Main St', 'Springfield', '12345', '555-0100')", c(1), "C" & c(1), c(0) & " Ltd")
-        Return c
+        Dim name = "Customer " & Guid.NewGuid().ToString("N").Substring(0, 8)
+        Return {name, Data.NewCustomer(name)}
     End Function
 
     Private Shared Function Order(ByVal id As String) As String

@@ -12,8 +12,7 @@ Public Class EntryTests
     ''' <summary>A customer account under the customer group beneath 101, with its address.</summary>
     Private Shared Function NewCustomer() As String
         Dim name = "Cust " & Guid.NewGuid().ToString("N").Substring(0, 8)
-        Dim id = Data.NewAccount(name, "1010001", "Customer")
-        Data.Execute("insert into Customers_Details (Acc_ID, Customer_ID, CustCompanyName, CustStreet, CustCity, CustZipCode, CustPhoneNo) values (?, ?, ?, '1 Main St', 'Springfield', '12345', '555-0100')", id, "C" & id, name & " Ltd")
+        Data.NewCustomer(name)
         Return name
     End Function
 
@@ -23,14 +22,6 @@ Public Class EntryTests
         Data.OpenCalendarYear()
         Data.Execute("update InitialSettings set TaxRate = ?", taxRate)
         Ui.Run(Sub() InitialSettings.GetInitialSettings())
-    End Sub
-
-    ''' <summary>Types text into a grid cell as a user does: enter the cell, type, leave the edit.</summary>
-    Private Shared Sub TypeCell(ByVal grid As DataGridView, ByVal col As Integer, ByVal row As Integer, ByVal text As String)
-        grid.CurrentCell = grid(col, row)
-        grid.BeginEdit(True)
-        grid.EditingControl.Text = text
-        grid.EndEdit()
     End Sub
 
     Private Shared Sub Pick(ByVal box As ComboBox, ByVal item As String)

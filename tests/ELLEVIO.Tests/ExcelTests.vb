@@ -54,13 +54,6 @@ Public Class ExcelTests
         Return {tag, folder}
     End Function
 
-    Private Shared Sub TypeCell(ByVal grid As DataGridView, ByVal col As Integer, ByVal row As Integer, ByVal text As String)
-        grid.CurrentCell = grid(col, row)
-        grid.BeginEdit(True)
-        grid.EditingControl.Text = text
-        grid.EndEdit()
-    End Sub
-
     ''' <summary>Runs a job and returns the one workbook it shows whose name starts with prefix.</summary>
     Private Shared Function Shown(ByVal prefix As String, ByVal job As Action) As ISheet
         Dim before = Directory.GetFiles(Path.GetTempPath(), prefix & "*.xls")

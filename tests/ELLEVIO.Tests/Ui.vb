@@ -47,6 +47,15 @@ Public Module Ui
             End Sub)
     End Sub
 
+    ''' <summary>Types into a grid cell as a user does; a drop-down cell takes the item picked from its list.</summary>
+    Public Sub TypeCell(ByVal grid As DataGridView, ByVal col As Integer, ByVal row As Integer, ByVal text As String)
+        grid.CurrentCell = grid(col, row)
+        grid.BeginEdit(True)
+        Dim box = TryCast(grid.EditingControl, ComboBox)
+        If box IsNot Nothing AndAlso box.Items.Contains(text) Then box.SelectedIndex = box.Items.IndexOf(text) Else grid.EditingControl.Text = text
+        grid.EndEdit()
+    End Sub
+
     ''' <summary>Lets the UI thread handle its pending events for a while.</summary>
     Public Sub Pump(Optional ByVal milliseconds As Integer = 200)
         Dim until = Now.AddMilliseconds(milliseconds)
