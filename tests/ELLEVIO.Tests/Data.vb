@@ -6,7 +6,8 @@ Imports ADODB
 ''' </summary>
 Public Module Data
 
-    Public Function Execute(ByVal sql As String, ByVal ParamArray values() As Object) As Integer
+    ''' <summary>A command on a new connection to the program's database, its ? markers bound to values.</summary>
+    Private Function NewCommand(ByVal sql As String, ByVal values() As Object) As Command
         Dim cn As New Connection
         cn.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & GlobalSubs.FolderPath & GlobalSubs.DBFileName
         cn.Open()
@@ -16,22 +17,19 @@ Public Module Data
         For Each v In values
             cmd.Parameters.Append(cmd.CreateParameter("", DataTypeEnum.adVarWChar, ParameterDirectionEnum.adParamInput, 255, v))
         Next
+        Return cmd
+    End Function
+
+    Public Function Execute(ByVal sql As String, ByVal ParamArray values() As Object) As Integer
+        Dim cmd = NewCommand(sql, values)
         cmd.Execute()
-        cn.Close()
+        cmd.ActiveConnection.Close()
         Return 0
     End Function
 
     ''' <summary>The rows of a query, each a dictionary of column name to value.</summary>
     Public Function Rows(ByVal sql As String, ByVal ParamArray values() As Object) As List(Of Dictionary(Of String, Object))
-        Dim cn As New Connection
-        cn.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & GlobalSubs.FolderPath & GlobalSubs.DBFileName
-        cn.Open()
-        Dim cmd As New Command
-        cmd.ActiveConnection = cn
-        cmd.CommandText = sql
-        For Each v In values
-            cmd.Parameters.Append(cmd.CreateParameter("", DataTypeEnum.adVarWChar, ParameterDirectionEnum.adParamInput, 255, v))
-        Next
+        Dim cmd = NewCommand(sql, values)
         Dim rs As New Recordset
         rs.Open(cmd, , CursorTypeEnum.adOpenStatic, LockTypeEnum.adLockOptimistic)
         Dim result As New List(Of Dictionary(Of String, Object))
@@ -46,7 +44,7 @@ Public Module Data
             rs.MoveNext()
         Loop
         rs.Close()
-        cn.Close()
+        cmd.ActiveConnection.Close()
         Return result
     End Function
 
