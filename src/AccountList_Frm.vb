@@ -13,7 +13,11 @@ Public Class AccountList_Frm
         On Error Resume Next
         Dim CN As New Connection, RS As New Recordset
 
-        ' The callers set AccTag and may lock GroupFilter_Cbx before ShowDialog, so both are kept.
+        ' GE_Frm sets AccTag and may lock GroupFilter_Cbx, and JE_Frm/GE_Frm clear ShowAccID, before
+        ' ShowDialog; their grid clicks set them without opening the list, so any other caller starts
+        ' without them. Callers with no FromForm set it to "" (a grid click sets it too).
+        If FromForm <> "GE_Frm" Then AccTag = "" : GroupFilter_Cbx.Enabled = True
+        If FromForm <> "GE_Frm" And FromForm <> "JE_Frm" Then ShowAccID = True
         GroupFilter_Cbx.Items.Clear()
         GroupFilter_Cbx.Items.Add("")
         CN.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & FolderPath & DBFileName & ";Jet OLEDB:Database Password=" & DBPass

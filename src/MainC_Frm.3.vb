@@ -149,6 +149,7 @@ Partial Class MainC_Frm
     Private Sub Accounts_Btm_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Accounts_Btm.Click
         On Error Resume Next
         ' ShowDialog blocks until the list closes, so Focus runs only afterwards.
+        AccountList_Frm.FromForm = ""
         AccountList_Frm.ShowDialog()
         AccountList_Frm.Focus()
     End Sub

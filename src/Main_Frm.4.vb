@@ -153,6 +153,7 @@ Partial Public Class Main_Frm
             Dim CNN01 As New ADODB.Connection, RS01 As New ADODB.Recordset
             Dim Str01 As String
             If SearchType_Lbl.Text = "Account" Then
+                AccountList_Frm.FromForm = ""
                 If Search_Txt.Text <> "" Then
                     ' Apostrophes are doubled so that a value containing one stays inside the
                     ' quoted literal. The text is matched against both the account name and

@@ -65,6 +65,7 @@ Partial Public Class Main_Frm
         On Error Resume Next
         ' List forms open modally with ShowDialog and no MdiParent, so the main window cannot be
         ' used until they close.
+        AccountList_Frm.FromForm = ""
         AccountList_Frm.ShowDialog()
         AccountList_Frm.Focus()
 

@@ -93,6 +93,7 @@ Partial Public Class Main_Frm
         Dim g_SQL As String
 
         If SearchType_Lbl.Text = "Account" Then
+            AccountList_Frm.FromForm = ""
             If Search_Txt.Text <> "" Then
 
                 ' Both the account name and the account ID are matched. Apostrophes are doubled so

@@ -112,6 +112,40 @@ Public Class PickerTests
     End Sub
 
     <Fact>
+    Public Sub AGridClickLeavesNothingForTheListsOtherCallers()
+        Program.Start()
+        Data.OpenCalendarYear()
+        Dim Forms = Ui.Run(Function() Global.ELLEVIO.My.MyProject.Forms)
+        Dim Listed As New List(Of Integer)
+        For Each Open As Action In {Sub() Forms.Main_Frm.AccountsList_Btm.PerformClick(),
+                                    Sub()
+                                        Forms.MainC_Frm.Sales_Btm.PerformClick()
+                                        Forms.MainC_Frm.SalesInvoice_Btm.PerformClick()
+                                        Forms.SI_Frm.New_Btm.PerformClick()
+                                        Forms.SI_Frm.FindAccount_Btm.PerformClick()
+                                    End Sub}
+            ' A click on an empty account cell of the guided entry's credit grid, in a new entry.
+            Ui.Run(Sub()
+                       Forms.MainC_Frm.Entries_Btm.PerformClick()
+                       Forms.MainC_Frm.Button4.PerformClick()
+                       Forms.GE_Frm.New_Btm.PerformClick()
+                       Forms.GE_Frm.TransactionType_Cbx.SelectedItem = "Expenses Payment"
+                       Forms.GE_Frm.Cr_Entry.CurrentCell = Forms.GE_Frm.Cr_Entry(1, 0)
+                       GetType(DataGridView).GetMethod("OnCellClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Forms.GE_Frm.Cr_Entry, {New DataGridViewCellEventArgs(1, 0)})
+                   End Sub)
+            Ui.OnDialog = Function(f)
+                              Listed.Add(CType(f, AccountList_Frm).DG_Accounts.Rows.Count)
+                              f.Close()
+                              Return True
+                          End Function
+            Ui.Run(Open)
+        Next
+        CancelEntry(Sub() Forms.SI_Frm.Cancel_Btm.PerformClick())
+        CancelEntry(Sub() Forms.GE_Frm.Cancel_Btm.PerformClick())
+        Assert.Equal({CInt(Data.Value("select count(*) as n from COA")), CInt(Data.Value("select count(*) as n from COA where Type = 'Account' and Cat = 'Revenue'"))}, Listed)
+    End Sub
+
+    <Fact>
     Public Sub ChoosingFromTheMainWindowOpensTheAccountStatement()
         Program.Start()
         Data.OpenCalendarYear()
