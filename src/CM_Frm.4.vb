@@ -141,10 +141,10 @@ Partial Public Class CM_Frm
             MemoTax = dbRecordset1.Fields.Item("Tax").Value
             Status_Lbl.Text = dbRecordset1.Fields.Item("Status").Value
 
-            ' The tax counts as overridden when it differs from subtotal × TaxRate / 100, compared
-            ' exactly with no rounding. For example, a subtotal of 200.00 at a rate of 7.5 gives
-            ' 15.00, so a stored 15.00 leaves the box unchecked and 14.99 checks it.
-            If MemoTax <> MemoSubtotal * (InitialSettings.TaxRate / 100) Then
+            ' The tax counts as overridden when it differs from subtotal × TaxRate / 100, rounded
+            ' to cents as Calculations rounds it. For example, a subtotal of 200.00 at a rate of
+            ' 7.5 gives 15.00, so a stored 15.00 leaves the box unchecked and 14.99 checks it.
+            If MemoTax <> Math.Round(MemoSubtotal * (InitialSettings.TaxRate / 100), 2) Then
                 TaxOverride_Chx.Checked = True
             Else
                 TaxOverride_Chx.Checked = False

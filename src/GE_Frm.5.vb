@@ -56,7 +56,7 @@ Partial Public Class GE_Frm
                 Else
                     DrValue = CType(Dr_Entry.Item(6, e.RowIndex).Value, Decimal)
                     Dr_Entry.Item(6, e.RowIndex).Value = DrValue
-                    SumAmount = CType(Dr_Entry.Item(3, e.RowIndex).Value + Dr_Entry.Item(5, e.RowIndex).Value, Decimal)
+                    SumAmount = CType(Dr_Entry.Item(3, e.RowIndex).Value, Decimal) + CType(Dr_Entry.Item(5, e.RowIndex).Value, Decimal)
                     If SumAmount <> DrValue Then
                         Dr_Entry.Item(3, e.RowIndex).Value = Dr_Entry.Item(6, e.RowIndex).Value
                         Dr_Entry.Item(5, e.RowIndex).Value = 0

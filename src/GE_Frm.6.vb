@@ -94,11 +94,11 @@ Partial Public Class GE_Frm
                     CrX = 0
                     DrX = 0
                     ' TaxAmount adds up the tax column of every posted debit-grid row.
-                    TaxAmount = TaxAmount + Dr_Entry.Item(5, I).Value
+                    If IsNumeric(Dr_Entry.Item(5, I).Value) Then TaxAmount = TaxAmount + Dr_Entry.Item(5, I).Value
 
                     ' The tax line always posts column 5 as a debit to TaxAccID, while DrCr copies
                     ' the base row's side.
-                    DrX = Dr_Entry.Item(5, I).Value
+                    If IsNumeric(Dr_Entry.Item(5, I).Value) Then DrX = Dr_Entry.Item(5, I).Value
 
                     GlobalX.AddNew()
 

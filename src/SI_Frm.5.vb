@@ -335,8 +335,8 @@ Partial Public Class SI_Frm
 
             ' The override box is ticked when the stored tax differs from subtotal × rate / 100.
             ' Example: subtotal 200 at rate 8 expects 16. A stored 16 leaves the box clear; any
-            ' other value ticks it. The check is exact equality, with no rounding.
-            If Not InvTax = InvSubtotal * (InitialSettings.TaxRate / 100) Then
+            ' other value ticks it. The expected tax is rounded to cents, as Calculations rounds it.
+            If Not InvTax = Math.Round(InvSubtotal * (InitialSettings.TaxRate / 100), 2) Then
                 TaxOverride_Chx.Checked = True
             Else
                 TaxOverride_Chx.Checked = False

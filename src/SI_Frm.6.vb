@@ -238,8 +238,8 @@ Partial Public Class SI_Frm
             Customer_Cbx.Text = GetAccount(rst1.Fields("CustomerAcc_ID").Value)
             SalesAcc_Cbx.Text = GetAccount(rst1.Fields("SalesAcc_ID").Value)
             CustomerID_Txt.Text = rst1.Fields("Customer_ID").Value
-            Job_Txt.Text = rst1.Fields("Salesperson").Value
-            Salesperson_Txt.Text = rst1.Fields("Job").Value
+            Job_Txt.Text = rst1.Fields("Job").Value
+            Salesperson_Txt.Text = rst1.Fields("Salesperson").Value
             PaymentTerms_Txt.Text = rst1.Fields("Payment_Terms").Value
             DueDate_Dtp.Value = rst1.Fields("Due_Date").Value
             ' Tax, subtotal and total come from the stored order as they are; they are not

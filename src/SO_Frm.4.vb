@@ -276,9 +276,9 @@ Partial Public Class SO_Frm
             InvTax = CDec(rstR("Tax").Value)
             Status_Lbl.Text = rstR("Status").Value
             ' Tax counts as overridden when it differs from the default rate. Example: a subtotal
-            ' of 200 at TaxRate 7.5 expects 15, so a stored 16 ticks the box. The comparison is
-            ' exact.
-            If InvTax <> InvSubtotal * (InitialSettings.TaxRate / 100) Then TaxOverride_Chx.Checked = True Else TaxOverride_Chx.Checked = False
+            ' of 200 at TaxRate 7.5 expects 15, so a stored 16 ticks the box. The expected tax is
+            ' rounded to cents, as Calculations rounds it.
+            If InvTax <> Math.Round(InvSubtotal * (InitialSettings.TaxRate / 100), 2) Then TaxOverride_Chx.Checked = True Else TaxOverride_Chx.Checked = False
         End If
         rstR.Close()
         conn1.Close()

@@ -468,4 +468,95 @@ Public Class EntryFormTests
         Assert.Equal({100D, 25D, 125D}, {Balance(shop(1)), Balance(fuel(1)), Balance(card(1))})
     End Sub
 
+    ''' <summary>An order, an invoice and a credit memo of 1 × 43.75 at 10% (tax 4.375, saved as 4.38),
+    ''' each found again by its number and edited to 2 × 43.75: each takes the tax of its new subtotal.</summary>
+    <Fact>
+    Public Sub SalesDocumentsFoundAndEditedTakeTheTaxOfTheirNewSubtotal()
+        Dim cust = NewCustomer()
+        SetTaxRate("10")
+        Dim opens As Func(Of Form)() = {Function() OpenNew(Of SO_Frm)(Function(h) h.Sales_Btm, Function(h) h.SalesOrder_Btm),
+                                        Function() OpenNew(Of SI_Frm)(Function(h) h.Sales_Btm, Function(h) h.SalesInvoice_Btm),
+                                        Function() OpenNew(Of CM_Frm)(Function(h) h.Entries_Btm, Function(h) h.CreditMemo_Btm2)}
+        For Each open In opens
+            Dim id = Ui.Run(Function()
+                                Dim f = open()
+                                Dim c = Function(name As String) CObj(f.Controls.Find(name, True)(0))
+                                Dim strip = CType(c("Control_Stp"), ToolStrip).Items
+                                c("Customer_Cbx").SelectedIndex = c("Customer_Cbx").Items.IndexOf(cust(0))
+                                TypeCell(c("DG_Entry"), 0, 0, "1")
+                                TypeCell(c("DG_Entry"), 2, 0, "43.75")
+                                TypeCell(c("DG_Entry"), 1, 0, "Widget")
+                                Press(strip("Validate_Btm"))
+                                Press(strip("Save_Btm"))
+                                c("TransNo_Txt").Text = c("TransID_Txt").Text.Split("-"c)(2)
+                                PressEnter(c("TransNo_Txt"))
+                                Press(strip("Edit_Btm"))
+                                TypeCell(c("DG_Entry"), 0, 0, "2")
+                                Press(strip("Validate_Btm"))
+                                Press(strip("Save_Btm"))
+                                Return CStr(c("TransID_Txt").Text)
+                            End Function)
+            Assert.Equal("87.5|8.75|96.25", String.Join("|", Data.Rows("select Subtotal, Tax, Total from " & id.Split("-"c)(1) & " where Trans_ID = ?", id).Single().Values))
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub InvoiceMadeFromTheOrderKeepsItsSalespersonAndJob()
+        Dim order = SaveOrder(NewCustomer()(0))
+        Dim id = Ui.Run(Function()
+                            Dim so = MyProject.Forms.SO_Frm
+                            Press(so.Edit_Btm)
+                            so.Salesperson_Txt.Text = "Carol"
+                            so.Job_Txt.Text = "Job-7"
+                            Press(so.Validate_Btm)
+                            Press(so.Save_Btm)
+                            PressEnter(so.TransNo_Txt)
+                            Press(so.CreateInv_Btm)
+                            Dim si = MyProject.Forms.SI_Frm
+                            Press(si.Validate_Btm)
+                            Press(si.Save_Btm)
+                            Return si.TransID_Txt.Text
+                        End Function)
+        Assert.Equal("Carol|Job-7", String.Join("|", Data.Rows("select Salesperson, Job from SI where Trans_ID = ?", id).Single().Values))
+    End Sub
+
+    ''' <summary>An "Expenses Payment" guided entry at 10% tax to a new expense account, its debit
+    ''' line typed by typeLine, paid by a credit from a new cash account; saved, the GL lines of it.</summary>
+    Private Shared Function SaveGuidedLine(ByVal credit As String, ByVal typeLine As Action(Of DataGridView)) As String()
+        Dim exp = NewAccount("601", "Expense", "Expense"), cash = NewAccount("102", "Asset", "Cash")
+        SetTaxRate("10")
+        Dim id = Ui.Run(Function()
+                            Dim ge = OpenNew(Of GE_Frm)(Function(h) h.Entries_Btm, Function(h) h.Button4)
+                            ge.TransactionType_Cbx.SelectedItem = "Expenses Payment"
+                            ge.TransDesc_Txt.Text = "Guided entry"
+                            PickAccount(ge.Dr_Entry, 0, ge.SelectDrAcc_Btm, exp(0))
+                            typeLine(ge.Dr_Entry)
+                            PickAccount(ge.Cr_Entry, 0, ge.SelectCrAcc_Btm, cash(0))
+                            TypeCell(ge.Cr_Entry, 3, 0, credit)
+                            Press(ge.Validate_Btm)
+                            Press(ge.Save_Btm)
+                            Return ge.TransID_Txt.Text
+                        End Function)
+        Return GL(id).Select(Function(l) l.Replace(exp(1), "exp").Replace(cash(1), "cash")).ToArray()
+    End Function
+
+    <Fact>
+    Public Sub GuidedEntryWithATaxCellLeftEmptyIsSaved()
+        Dim lines = SaveGuidedLine("100", Sub(g)
+                                              TypeCell(g, 3, 0, "100")
+                                              TypeCell(g, 5, 0, "")
+                                          End Sub)
+        Assert.Equal({"cash 0 100", "2030003 0 0", "3010001 100 0", "exp 100 0"}, lines)
+    End Sub
+
+    <Fact>
+    Public Sub GuidedEntryTotalTabbedThroughKeepsAmountAndTax()
+        Dim lines = SaveGuidedLine("226", Sub(g)
+                                              TypeCell(g, 3, 0, "200")
+                                              TypeCell(g, 5, 0, "26")
+                                              TypeCell(g, 6, 0, "226")
+                                          End Sub)
+        Assert.Equal({"cash 0 226", "2030003 26 0", "3010001 200 0", "exp 200 0"}, lines)
+    End Sub
+
 End Class
