@@ -342,12 +342,12 @@ Partial Public Class InvoicingCollection_Frm
                 If Status_Cbx.Text <> "Paid" And Status_Cbx.Text <> "Partially Paid" Then
                     If Status_Cbx.Text = "Outstanding" Then
                         ' Outstanding and Overdue are not stored statuses here; they come from
-                        ' comparing the due date with today. Both comparisons are strict, so an
-                        ' invoice due today matches neither filter. Any other status text adds no
+                        ' comparing the due date with today as the grid labels an Open invoice
+                        ' below, so one due today is Outstanding. Any other status text adds no
                         ' clause at all.
-                        ConditionStr = ConditionStr & " and SI.Due_Date > #" & Format(Today, "yyyy/MM/dd") & "# and SI.Status not in ('Paid', 'Partillay Paid') "
+                        ConditionStr = ConditionStr & " and SI.Due_Date >= #" & Format(Today, "yyyy/MM/dd") & "# and SI.Status not in ('Paid', 'Partially Paid') "
                     ElseIf Status_Cbx.Text = "Overdue" Then
-                        ConditionStr = ConditionStr & " and SI.Due_Date < #" & Format(Today, "yyyy/MM/dd") & "# and SI.Status not in ('Paid', 'Partillay Paid') "
+                        ConditionStr = ConditionStr & " and SI.Due_Date < #" & Format(Today, "yyyy/MM/dd") & "# and SI.Status not in ('Paid', 'Partially Paid') "
                     End If
                 Else
                     ConditionStr = ConditionStr & " and SI.Status = '" & ReplaceApost(Status_Cbx.Text) & "'"
@@ -597,6 +597,9 @@ Partial Public Class InvoicingCollection_Frm
                                 DG_Report.Item(9, ParentRow).Value = Rs2.Fields(2).Value
                                 DG_Report.Item(10, ParentRow).Value = Rs2.Fields(3).Value
                                 DG_Report.Item(10, ParentRow).Style.Alignment = DataGridViewContentAlignment.MiddleRight
+                                ' The receipt's own row carries the sum applied over all its lines.
+                                DG_Report.Item(10, K).Value += Rs2.Fields(3).Value
+                                DG_Report.Item(10, K).Style.Alignment = DataGridViewContentAlignment.MiddleRight
                                 For Z = 0 To DG_Report.ColumnCount - 1
                                     DG_Report.Item(Z, ParentRow).Style.BackColor = Color.GhostWhite
                                 Next
@@ -613,8 +616,7 @@ Partial Public Class InvoicingCollection_Frm
                 DG_Report.Item(0, DG_Report.RowCount - 1).Value = "Total"
                 ' The same pass for receipts: column 6 is the receipt amount and column 10 the
                 ' amount applied on the parent row. With several detail lines the parent's column
-                ' 10 stays empty and the child rows are skipped, so their amounts do not enter
-                ' AmtReceived.
+                ' 10 holds their sum and the child rows are skipped, so no amount is counted twice.
                 For I = 0 To DG_Report.RowCount - 2
                     If DG_Report.Item(1, I).Value <> "" Then
                         OverAllTotal += DG_Report.Item(6, I).Value

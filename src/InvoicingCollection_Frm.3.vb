@@ -88,10 +88,10 @@ Partial Public Class InvoicingCollection_Frm
 
             ' With no customer chosen, jobs from all customers are listed.
             If Customer_Cbx.Text <> "" Then
-                ' Single quotes are doubled to keep the name inside the SQL literal, so O'Brien
-                ' becomes 'O''Brien'. The Job <> '' test drops empty jobs. Null jobs also fail the
-                ' comparison, so they are left out too.
-                SQL = "select distinct " & SI_SO & ".Job from " & SI_SO & " where " & SI_SO & ".CustomerAcc = '" & Replace(Customer_Cbx.Text, "'", "''") & "' and " & SI_SO & ".Job <> '' "
+                ' The customer's account ID, which the entry forms store, is the ? parameter. The
+                ' Job <> '' test drops empty jobs. Null jobs also fail the comparison, so they are
+                ' left out too.
+                SQL = "select distinct " & SI_SO & ".Job from " & SI_SO & " where " & SI_SO & ".CustomerAcc_ID = ? and " & SI_SO & ".Job <> '' "
             Else
                 SQL = "select distinct " & SI_SO & ".Job from " & SI_SO & " where " & SI_SO & ".Job <> '' "
             End If
@@ -99,7 +99,7 @@ Partial Public Class InvoicingCollection_Frm
             DBConnection.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & GlobalSubs.FolderPath & GlobalSubs.DBFileName & ";Jet OLEDB:Database Password=DB_PASSWORD_PLACEHOLDER"
             DBConnection.Open()
 
-            TempRecordSet.Open(SQL, DBConnection, CursorTypeEnum.adOpenStatic, LockTypeEnum.adLockOptimistic)
+            Control_Frm.OpenWithParams(TempRecordSet, DBConnection, SQL, If(Customer_Cbx.Text <> "", {GetAcc_ID(Customer_Cbx.Text)}, {}))
             ' With no matching jobs, the list holds only the blank entry.
             If (TempRecordSet.RecordCount > 0) Then
                 TempRecordSet.MoveFirst()
@@ -148,9 +148,9 @@ Partial Public Class InvoicingCollection_Frm
             Salesperson_Cbx.Items.Add("")
 
             If Customer_Cbx.Text <> "" Then
-                ' Single quotes are doubled as in Populate_Job. Empty and Null salespeople are
-                ' left out of the list.
-                SQL = "select distinct " & SI_SO & ".Salesperson from " & SI_SO & " where " & SI_SO & ".CustomerAcc = '" & Replace(Customer_Cbx.Text, "'", "''") & "' and " & SI_SO & ".Salesperson <> '' "
+                ' The customer's account ID is the parameter, as in Populate_Job. Empty and Null
+                ' salespeople are left out of the list.
+                SQL = "select distinct " & SI_SO & ".Salesperson from " & SI_SO & " where " & SI_SO & ".CustomerAcc_ID = ? and " & SI_SO & ".Salesperson <> '' "
             Else
                 SQL = "select distinct " & SI_SO & ".Salesperson from " & SI_SO & " where " & SI_SO & ".Salesperson <> '' "
             End If
@@ -158,7 +158,7 @@ Partial Public Class InvoicingCollection_Frm
             DBConnection.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & GlobalSubs.FolderPath & GlobalSubs.DBFileName & ";Jet OLEDB:Database Password=DB_PASSWORD_PLACEHOLDER"
             DBConnection.Open()
 
-            TempRecordSet.Open(SQL, DBConnection, CursorTypeEnum.adOpenStatic, LockTypeEnum.adLockOptimistic)
+            Control_Frm.OpenWithParams(TempRecordSet, DBConnection, SQL, If(Customer_Cbx.Text <> "", {GetAcc_ID(Customer_Cbx.Text)}, {}))
             ' With no matching salespeople, the list holds only the blank entry.
             If (TempRecordSet.RecordCount > 0) Then
                 TempRecordSet.MoveFirst()

@@ -153,6 +153,15 @@ Public Class EntryTests
         Assert.Equal(-40.5D, CDec(Data.Value("select Period12 from Balances where Acc_ID = ?", acc)))
     End Sub
 
+    ''' <summary>The invoicing and collection report opened from the home screen, after work on it.</summary>
+    Private Shared Function OnInvoicingCollection(Of T)(ByVal work As Func(Of InvoicingCollection_Frm, T)) As T
+        Return Ui.Run(Function()
+                          MyProject.Forms.MainC_Frm.Sales_Btm.PerformClick()
+                          MyProject.Forms.MainC_Frm.InvoicingCollection_Btm.PerformClick()
+                          Return work(MyProject.Forms.InvoicingCollection_Frm)
+                      End Function)
+    End Function
+
     <Fact>
     Public Sub InvoicingCollectionListsAndFiltersInvoices()
         Prepare(0D)
@@ -162,17 +171,66 @@ Public Class EntryTests
         For Each inv In {"Open", "Paid"}
             Data.Execute("insert into SI (Trans_ID, SI_No, Fiscal_Year, Trans_Date, SI_Date, Due_Date, CustomerAcc_ID, Status, Total, AmtPaid) values (?, '1', ?, ?, ?, ?, ?, ?, 100, 0)", acc & "-" & inv, CStr(Today.Year), day, day, day, acc, inv)
         Next
-        Dim listed = Ui.Run(Function()
-                                MyProject.Forms.MainC_Frm.Sales_Btm.PerformClick()
-                                MyProject.Forms.MainC_Frm.InvoicingCollection_Btm.PerformClick()
-                                Dim ic = MyProject.Forms.InvoicingCollection_Frm
-                                ic.Customer_Cbx.Text = customer
-                                Dim all = ic.DG_Report.RowCount
-                                ic.Status_Cbx.SelectedItem = "Paid"
-                                Return all & "|" & ic.DG_Report(1, 0).Value & "|" & ic.DG_Report.RowCount
-                            End Function)
+        Dim listed = OnInvoicingCollection(Function(ic)
+                                               ic.Customer_Cbx.Text = customer
+                                               Dim all = ic.DG_Report.RowCount
+                                               ic.Status_Cbx.SelectedItem = "Paid"
+                                               Return all & "|" & ic.DG_Report(1, 0).Value & "|" & ic.DG_Report.RowCount
+                                           End Function)
         ' Two invoices and the totals row; then the paid one and the totals row.
         Assert.Equal("3|" & acc & "-Paid|2", listed)
+    End Sub
+
+    <Fact>
+    Public Sub InvoicingCollectionReceiptAppliedToTwoInvoicesIsFullyApplied()
+        Prepare(0D)
+        Dim customer = NewCustomer()
+        Dim acc = Data.Value("select Acc_ID from COA where Account = ?", customer)
+        Dim day = Today.ToString("yyyy-MM-dd 00:00:00")
+        Data.Execute("insert into RC (Trans_ID, RC_No, Fiscal_Year, Trans_Date, RC_Date, CustomerAcc_ID, Status, Amount) values (?, '1', ?, ?, ?, ?, 'Applied', 200)", acc & "-RC", CStr(Today.Year), day, day, acc)
+        For Each amt In {"110", "90"}
+            Data.Execute("insert into RC_Details (Trans_ID, Trans_Date, Inv_Trans_ID, AmtReceived, Line_Index) values (?, ?, ?, ?, ?)", acc & "-RC", day, acc & "-" & amt, amt, amt)
+        Next
+        Dim shown = OnInvoicingCollection(Function(ic)
+                                              ic.Type_Cbx.SelectedItem = "Receipts"
+                                              ic.Customer_Cbx.Text = customer
+                                              ' The receipt's row and the totals row: received, applied, unapplied.
+                                              Return {0, 3}.SelectMany(Function(r) {6, 10, 11}.Select(Function(c) CDec(ic.DG_Report(c, r).Value))).ToArray()
+                                          End Function)
+        Assert.Equal({200D, 200D, 0D, 200D, 200D, 0D}, shown)
+    End Sub
+
+    <Fact>
+    Public Sub InvoicingCollectionOutstandingAndOverdueListTheRowsSoLabelled()
+        Prepare(0D)
+        Dim customer = NewCustomer()
+        Dim acc = Data.Value("select Acc_ID from COA where Account = ?", customer)
+        For Each inv In {"Open|0", "Open|-1", "Partially Paid|1", "Partially Paid|-1"}
+            Dim f = inv.Split("|"c)
+            Data.Execute("insert into SI (Trans_ID, Fiscal_Year, Trans_Date, Due_Date, CustomerAcc_ID, Status, Total, AmtPaid) values (?, ?, ?, ?, ?, ?, 100, 0)", acc & "-" & inv, CStr(Today.Year), Today.ToString("yyyy-MM-dd 00:00:00"), Today.AddDays(CInt(f(1))).ToString("yyyy-MM-dd 00:00:00"), acc, f(0))
+        Next
+        Dim listed = OnInvoicingCollection(Function(ic)
+                                               ic.Customer_Cbx.Text = customer
+                                               Return {"Outstanding", "Overdue"}.Select(Function(status)
+                                                                                           ic.Status_Cbx.SelectedItem = status
+                                                                                           Return String.Join(",", ic.DG_Report.Rows.Cast(Of DataGridViewRow).Where(Function(r) CStr(r.Cells(1).Value) <> "").Select(Function(r) r.Cells(1).Value & " " & r.Cells(5).Value))
+                                                                                       End Function).ToArray()
+                                           End Function)
+        Assert.Equal({acc & "-Open|0 Outstanding", acc & "-Open|-1 Overdue"}, listed)
+    End Sub
+
+    <Fact>
+    Public Sub InvoicingCollectionJobAndSalespersonListsHoldTheCustomersOwn()
+        Prepare(0D)
+        Dim customer = NewCustomer()
+        Dim acc = Data.Value("select Acc_ID from COA where Account = ?", customer)
+        Data.Execute("insert into SI (Trans_ID, Fiscal_Year, Trans_Date, CustomerAcc_ID, Status, Total, Job, Salesperson) values (?, ?, ?, ?, 'Open', 100, ?, ?)", acc & "-J", CStr(Today.Year), Today.ToString("yyyy-MM-dd 00:00:00"), acc, "Job " & acc, "Rep " & acc)
+        Dim lists = OnInvoicingCollection(Function(ic)
+                                              ic.Customer_Cbx.Text = customer
+                                              ic.Type_Cbx.SelectedItem = "Receipts"
+                                              Return String.Join("|", ic.Job_Cbx.Items.Cast(Of Object)) & "/" & String.Join("|", ic.Salesperson_Cbx.Items.Cast(Of Object))
+                                          End Function)
+        Assert.Equal("|Job " & acc & "/|Rep " & acc, lists)
     End Sub
 
     <Fact>
