@@ -53,19 +53,22 @@ Partial Public Class GE_Frm
                 Next
             Next
 
+            ' On Mono the edited cell of the new row reads Nothing until the row is committed, after
+            ' this event, so the lookup runs again then (sender Nothing), on the cell edited.
+            If sender IsNot Nothing AndAlso Cr_Entry.Rows(e.RowIndex).IsNewRow Then Cr_Entry.BeginInvoke(New DataGridViewCellEventHandler(AddressOf Cr_Entry_CellEndEdit), Nothing, e) : Exit Sub
             If e.ColumnIndex = 0 And Cr_Entry.Columns(0).ReadOnly = False Then
-                If Cr_Entry.CurrentCell.Value <> "" Then
-                    str = "select * from COA where COA.Account ='" & GlobalSubs.ReplaceApost(Cr_Entry.CurrentCell.Value) & "' and COA.type = 'Account'"
+                If Cr_Entry.Item(e.ColumnIndex, e.RowIndex).Value <> "" Then
+                    str = "select * from COA where COA.Account ='" & GlobalSubs.ReplaceApost(Cr_Entry.Item(e.ColumnIndex, e.RowIndex).Value) & "' and COA.type = 'Account'"
                     conn.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" _
                                             & GlobalSubs.FolderPath & GlobalSubs.DBFileName & ";Jet OLEDB:Database Password=DB_PASSWORD_PLACEHOLDER"
                     conn.Open()
                     rs.Open(str, conn, 3, 3)
                     If rs.RecordCount = 0 Then
-                        Cr_Entry.CurrentCell.Style.ForeColor = Color.Red
-                        Cr_Entry.CurrentCell.Value = Nothing
+                        Cr_Entry.Item(e.ColumnIndex, e.RowIndex).Style.ForeColor = Color.Red
+                        Cr_Entry.Item(e.ColumnIndex, e.RowIndex).Value = Nothing
                     Else
-                        Cr_Entry.CurrentCell.Style.ForeColor = Color.Black
-                        Cr_Entry.Rows(Cr_Entry.CurrentCell.RowIndex).Cells(1).Value = rs.Fields("Acc_Id").Value
+                        Cr_Entry.Item(e.ColumnIndex, e.RowIndex).Style.ForeColor = Color.Black
+                        Cr_Entry.Item(1, e.RowIndex).Value = rs.Fields("Acc_Id").Value
                         Cr_Entry.Item(2, e.RowIndex).Value = "Cr"
                     End If
                     rs.Close()
@@ -77,18 +80,18 @@ Partial Public Class GE_Frm
                     Cr_Entry.Item(4, e.RowIndex).Value = Nothing
                 End If
             ElseIf e.ColumnIndex = 1 Then
-                If IsNumeric(Cr_Entry.CurrentCell.Value) Then
-                    str = "select * from COA where COA.Acc_ID ='" & Cr_Entry.CurrentCell.Value & "' and COA.type = 'Account'"
+                If IsNumeric(Cr_Entry.Item(e.ColumnIndex, e.RowIndex).Value) Then
+                    str = "select * from COA where COA.Acc_ID ='" & Cr_Entry.Item(e.ColumnIndex, e.RowIndex).Value & "' and COA.type = 'Account'"
                     conn.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" _
                                             & GlobalSubs.FolderPath & GlobalSubs.DBFileName & ";Jet OLEDB:Database Password=DB_PASSWORD_PLACEHOLDER"
                     conn.Open()
                     rs.Open(str, conn, 3, 3)
                     If rs.RecordCount = 0 Then
-                        Cr_Entry.CurrentCell.Style.ForeColor = Color.Red
-                        Settings.SearchTxt = Cr_Entry.CurrentCell.Value
+                        Cr_Entry.Item(e.ColumnIndex, e.RowIndex).Style.ForeColor = Color.Red
+                        Settings.SearchTxt = Cr_Entry.Item(e.ColumnIndex, e.RowIndex).Value
                     Else
-                        Cr_Entry.CurrentCell.Style.ForeColor = Color.Black
-                        Cr_Entry.Rows(Cr_Entry.CurrentCell.RowIndex).Cells(0).Value = rs.Fields("Account").Value
+                        Cr_Entry.Item(e.ColumnIndex, e.RowIndex).Style.ForeColor = Color.Black
+                        Cr_Entry.Item(0, e.RowIndex).Value = rs.Fields("Account").Value
                         Cr_Entry.Item(2, e.RowIndex).Value = "Cr"
                     End If
                     rs.Close()

@@ -92,23 +92,26 @@ Partial Public Class GE_Frm
                     End If
                 Next
             Next
+            ' On Mono the edited cell of the new row reads Nothing until the row is committed, after
+            ' this event, so the lookup runs again then (sender Nothing), on the cell edited.
+            If sender IsNot Nothing AndAlso Dr_Entry.Rows(e.RowIndex).IsNewRow Then Dr_Entry.BeginInvoke(New DataGridViewCellEventHandler(AddressOf Dr_Entry_CellEndEdit), Nothing, e) : Exit Sub
             If e.ColumnIndex = 0 And Dr_Entry.Columns.Item(0).ReadOnly = False Then
-                If Dr_Entry.CurrentCell.Value <> "" Then
+                If Dr_Entry(e.ColumnIndex, e.RowIndex).Value <> "" Then
                     Dim StrSQL As String
                     ' The account name goes in as a parameter. Only COA rows whose type is
                     ' 'Account' can match.
                     StrSQL = "select * from COA where COA.Account = ? and COA.type = 'Account'"
                     ObjCon.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & GlobalSubs.FolderPath & GlobalSubs.DBFileName & ";Jet OLEDB:Database Password=YOUR_DB_PASSWORD"
                     ObjCon.Open()
-                    ObjRs.Open(CreateCommand(ObjCon, StrSQL, CStr(Dr_Entry.CurrentCell.Value)), Type.Missing, CursorTypeEnum.adOpenStatic, LockTypeEnum.adLockOptimistic)
+                    ObjRs.Open(CreateCommand(ObjCon, StrSQL, CStr(Dr_Entry(e.ColumnIndex, e.RowIndex).Value)), Type.Missing, CursorTypeEnum.adOpenStatic, LockTypeEnum.adLockOptimistic)
                     ' An unknown name is shown red and cleared. A match copies its Acc_Id into
                     ' column 1 and marks the row "Dr".
                     If ObjRs.RecordCount = 0 Then
-                        Dr_Entry.CurrentCell.Style.ForeColor = Color.Red
-                        Dr_Entry.CurrentCell.Value = Nothing
+                        Dr_Entry(e.ColumnIndex, e.RowIndex).Style.ForeColor = Color.Red
+                        Dr_Entry(e.ColumnIndex, e.RowIndex).Value = Nothing
                     Else
-                        Dr_Entry.CurrentCell.Style.ForeColor = Color.Black
-                        Dr_Entry.Rows.Item(Dr_Entry.CurrentCell.RowIndex).Cells(1).Value = ObjRs(CStr("Acc_Id")).Value
+                        Dr_Entry(e.ColumnIndex, e.RowIndex).Style.ForeColor = Color.Black
+                        Dr_Entry(1, e.RowIndex).Value = ObjRs(CStr("Acc_Id")).Value
                         Dr_Entry(2, e.RowIndex).Value = "Dr"
                     End If
                     ObjRs.Close()
@@ -120,19 +123,19 @@ Partial Public Class GE_Frm
                     Dr_Entry(5, e.RowIndex).Value = Nothing
                 End If
             ElseIf e.ColumnIndex = 1 Then
-                If IsNumeric(Dr_Entry.CurrentCell.Value) Then
+                If IsNumeric(Dr_Entry(e.ColumnIndex, e.RowIndex).Value) Then
                     Dim StrSQL As String
                     StrSQL = "select * from COA where COA.Acc_ID = ? and COA.type = 'Account'"
                     ObjCon.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & GlobalSubs.FolderPath & GlobalSubs.DBFileName & ";Jet OLEDB:Database Password=YOUR_DB_PASSWORD"
                     ObjCon.Open()
-                    ObjRs.Open(CreateCommand(ObjCon, StrSQL, CStr(Dr_Entry.CurrentCell.Value)), Type.Missing, CursorTypeEnum.adOpenStatic, LockTypeEnum.adLockOptimistic)
+                    ObjRs.Open(CreateCommand(ObjCon, StrSQL, CStr(Dr_Entry(e.ColumnIndex, e.RowIndex).Value)), Type.Missing, CursorTypeEnum.adOpenStatic, LockTypeEnum.adLockOptimistic)
                     ' An unknown ID is cleared without the red marking used for names. A match
                     ' fills the account name in column 0.
                     If ObjRs.RecordCount = 0 Then
-                        Dr_Entry.CurrentCell.Value = Nothing
+                        Dr_Entry(e.ColumnIndex, e.RowIndex).Value = Nothing
                     Else
-                        Dr_Entry.CurrentCell.Style.ForeColor = Color.Black
-                        Dr_Entry.Rows.Item(Dr_Entry.CurrentCell.RowIndex).Cells(0).Value = ObjRs(CStr("Account")).Value
+                        Dr_Entry(e.ColumnIndex, e.RowIndex).Style.ForeColor = Color.Black
+                        Dr_Entry(0, e.RowIndex).Value = ObjRs(CStr("Account")).Value
                         Dr_Entry(2, e.RowIndex).Value = "Dr"
                     End If
                     ObjRs.Close()

@@ -81,12 +81,15 @@ Partial Public Class JE_Frm
             Next
 
             ' Populate blank corresponding field, AccID or Account Name based on validated Account
+            ' On Mono the edited cell of the new row reads Nothing until the row is committed, after
+            ' this event, so the lookup runs again then (sender Nothing), on the cell edited.
+            If sender IsNot Nothing AndAlso DG_Entry.Rows(e.RowIndex).IsNewRow Then DG_Entry.BeginInvoke(New DataGridViewCellEventHandler(AddressOf DG_Entry_CellEndEdit), Nothing, e) : Exit Sub
             If e.ColumnIndex = 0 Then
                 ' An emptied account name clears the rest of the row, so no line keeps an amount
                 ' without an account.
-                If DG_Entry.CurrentCell.Value <> "" Then
+                If DG_Entry(e.ColumnIndex, e.RowIndex).Value <> "" Then
 
-                    strSQL = "select * from COA where COA.Account ='" & ReplaceApost(DG_Entry.CurrentCell.Value) & "' and COA.type = 'Account'"
+                    strSQL = "select * from COA where COA.Account ='" & ReplaceApost(DG_Entry(e.ColumnIndex, e.RowIndex).Value) & "' and COA.type = 'Account'"
 
                     Conn.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & GlobalSubs.FolderPath & DBFileName & ";Jet OLEDB:Database Password=<DB_PASSWORD>"
                     Conn.Open()
@@ -95,13 +98,13 @@ Partial Public Class JE_Frm
                     ' An unknown account is shown in red and its value is removed, so unmatched
                     ' names never stay in the row.
                     If RS.RecordCount = 0 Then
-                        DG_Entry.CurrentCell.Style.ForeColor = Color.Red
-                        DG_Entry.CurrentCell.Value = Nothing
+                        DG_Entry(e.ColumnIndex, e.RowIndex).Style.ForeColor = Color.Red
+                        DG_Entry(e.ColumnIndex, e.RowIndex).Value = Nothing
                     Else
-                        DG_Entry.CurrentCell.Style.ForeColor = Color.Black
+                        DG_Entry(e.ColumnIndex, e.RowIndex).Style.ForeColor = Color.Black
 
                         ' Get data into datagrid
-                        DG_Entry.Rows(DG_Entry.CurrentCell.RowIndex).Cells(1).Value = RS.Fields("Acc_Id").Value
+                        DG_Entry(1, e.RowIndex).Value = RS.Fields("Acc_Id").Value
                     End If
                     RS.Close()
                     Conn.Close()
@@ -115,23 +118,23 @@ Partial Public Class JE_Frm
 
             ElseIf e.ColumnIndex = 1 Then
                 ' An ID of 0 counts as cleared and empties the rest of the row.
-                If DG_Entry.CurrentCell.Value <> 0 Then
+                If DG_Entry(e.ColumnIndex, e.RowIndex).Value <> 0 Then
 
                     ' Single quotes are doubled so the value stays inside the SQL literal.
-                    strSQL = "select * from COA where COA.Acc_ID ='" & Replace(DG_Entry.CurrentCell.Value & "", "'", "''") & "' and COA.type = 'Account'"
+                    strSQL = "select * from COA where COA.Acc_ID ='" & Replace(DG_Entry(e.ColumnIndex, e.RowIndex).Value & "", "'", "''") & "' and COA.type = 'Account'"
 
                     Conn.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & GlobalSubs.FolderPath & DBFileName & ";Jet OLEDB:Database Password=<DB_PASSWORD>"
                     Conn.Open()
 
                     RS.Open(strSQL, Conn, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockOptimistic) ' open recordset in edit mode
                     If RS.RecordCount = 0 Then
-                        DG_Entry.CurrentCell.Style.ForeColor = Color.Red
-                        DG_Entry.CurrentCell.Value = Nothing
+                        DG_Entry(e.ColumnIndex, e.RowIndex).Style.ForeColor = Color.Red
+                        DG_Entry(e.ColumnIndex, e.RowIndex).Value = Nothing
                     Else
-                        DG_Entry.CurrentCell.Style.ForeColor = Color.Black
+                        DG_Entry(e.ColumnIndex, e.RowIndex).Style.ForeColor = Color.Black
 
                         ' Get data into datagrid
-                        DG_Entry.Rows(DG_Entry.CurrentCell.RowIndex).Cells(0).Value = RS.Fields("Account").Value
+                        DG_Entry(0, e.RowIndex).Value = RS.Fields("Account").Value
                     End If
                     RS.Close()
                     Conn.Close()
@@ -539,6 +542,7 @@ Partial Public Class JE_Frm
 
 
         ' Enable all controls according to EditMode
+        DG_Entry.CancelEdit() ' Before new rows go off: Mono otherwise keeps the entry row's addition pending, and New then shows no entry row.
         DG_Entry.AllowUserToAddRows = False
         TransNavigation_Pnl.Enabled = True
         FindTrans_Btm.Enabled = True

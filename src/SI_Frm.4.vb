@@ -185,6 +185,7 @@ Partial Public Class SI_Frm
         InvoiceNo_Txt.BackColor = Color.WhiteSmoke
         Tax_Txt.BackColor = Color.WhiteSmoke
         TransDesc_Lbl.BackColor = Color.Transparent
+        DG_Entry.CancelEdit() ' Before new rows go off: Mono otherwise keeps the entry row's addition pending, and New then shows no entry row.
         DG_Entry.AllowUserToAddRows = False
         DG_Entry.BackgroundColor = Color.WhiteSmoke
         DG_Entry.RowsDefaultCellStyle.BackColor = Color.WhiteSmoke
@@ -475,8 +476,8 @@ Partial Public Class SI_Frm
         Dim tmpColumn As DataGridViewColumn
         Dim TmpFont1 As System.Drawing.Font
         TmpFont1 = New Font("Level0f", 8.25, FontStyle.Regular)
-        DG_Entry.AllowUserToAddRows = False
         DG_Entry.CancelEdit()
+        DG_Entry.AllowUserToAddRows = False
         DG_Entry.ClearSelection()
         DG_Entry.Rows.Clear()
         DG_Entry.ReadOnly = True

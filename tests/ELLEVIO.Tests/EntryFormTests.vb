@@ -25,7 +25,7 @@ Public Class EntryFormTests
     End Sub
 
     ''' <summary>An account (Type 'Account') under a seeded group; gives back its name and Acc_ID.</summary>
-    Private Shared Function NewAccount(ByVal parent As String, ByVal cat As String, ByVal tag As String) As String()
+    Friend Shared Function NewAccount(ByVal parent As String, ByVal cat As String, ByVal tag As String) As String()
         Dim name = cat & " " & Guid.NewGuid().ToString("N").Substring(0, 8)
         Return {name, Data.NewAccount(name, parent, tag)}
     End Function
@@ -40,7 +40,7 @@ Public Class EntryFormTests
     End Function
 
     ''' <summary>Clicks a button as a user can: only while it is enabled.</summary>
-    Private Shared Sub Press(ByVal button As Object, Optional ByVal answer As DialogResult = DialogResult.No)
+    Friend Shared Sub Press(ByVal button As Object, Optional ByVal answer As DialogResult = DialogResult.No)
         Ui.Answer = answer
         If button.Enabled Then button.PerformClick()
         Ui.Answer = DialogResult.No
@@ -66,7 +66,7 @@ Public Class EntryFormTests
 
     ''' <summary>Opens a form from the home screen (its section button, then its own) and starts a new
     ''' entry, cancelling one left unsaved.</summary>
-    Private Shared Function OpenNew(Of T As Form)(ByVal section As Func(Of MainC_Frm, Button), ByVal opener As Func(Of MainC_Frm, Button)) As T
+    Friend Shared Function OpenNew(Of T As Form)(ByVal section As Func(Of MainC_Frm, Button), ByVal opener As Func(Of MainC_Frm, Button)) As T
         section(MyProject.Forms.MainC_Frm).PerformClick()
         opener(MyProject.Forms.MainC_Frm).PerformClick()
         Dim f = Program.Main.MdiChildren.OfType(Of T)().Single()
@@ -77,7 +77,7 @@ Public Class EntryFormTests
     End Function
 
     ''' <summary>A journal entry of Dr debit / Cr credit lines; validated, saved, its Trans_ID.</summary>
-    Private Shared Function SaveJournal(ByVal debit As String, ByVal credit As String, ByVal amount As String, Optional ByVal creditAmount As String = Nothing) As String
+    Friend Shared Function SaveJournal(ByVal debit As String, ByVal credit As String, ByVal amount As String, Optional ByVal creditAmount As String = Nothing) As String
         Return Ui.Run(Function()
                           Dim je = OpenNew(Of JE_Frm)(Function(h) h.Entries_Btm, Function(h) h.Button3)
                           je.TransDesc_Txt.Text = "Journal " & amount
@@ -289,7 +289,7 @@ Public Class EntryFormTests
     End Sub
 
     ''' <summary>A sales order at 10% tax to a new customer: 2 × 50 and 1 × 30; saved, its Trans_ID.</summary>
-    Private Shared Function SaveOrder(ByVal customer As String) As String
+    Friend Shared Function SaveOrder(ByVal customer As String) As String
         SetTaxRate("10")
         Return Ui.Run(Function()
                           Dim so = OpenNew(Of SO_Frm)(Function(h) h.Sales_Btm, Function(h) h.SalesOrder_Btm)
@@ -306,7 +306,7 @@ Public Class EntryFormTests
                       End Function)
     End Function
 
-    Private Shared Function NewCustomer() As String()
+    Friend Shared Function NewCustomer() As String()
         Dim name = "Customer " & Guid.NewGuid().ToString("N").Substring(0, 8)
         Return {name, Data.NewCustomer(name)}
     End Function
