@@ -964,13 +964,6 @@ Hell:
 
     Private Sub FromDate_Dtp_ValueChanged(sender As Object, e As EventArgs) Handles FromDate_Dtp.ValueChanged
         On Error Resume Next
-        ' Moving ToDate raises ToDate_Dtp_ValueChanged, which checks the fiscal year and may run
-        ' the report on its own.
-        If FromDate_Dtp.Value > ToDate_Dtp.Value Then
-            ToDate_Dtp.Value = FromDate_Dtp.Value
-            Main_Frm.Status_Lbl.Text = "Invalid Date Selection!"
-            Main_Frm.InfoTimer.Enabled = True
-        End If
         Dim SqlStr As String
         Dim ProdRs As New ADODB.Recordset
         Dim ProdCon As New ADODB.Connection
@@ -994,6 +987,13 @@ Hell:
             End If
             ProdRs.Close()
             ProdCon.Close()
+        End If
+        ' Moving ToDate raises ToDate_Dtp_ValueChanged, which checks the fiscal year and may run
+        ' the report on its own.
+        If FromDate_Dtp.Value > ToDate_Dtp.Value Then
+            ToDate_Dtp.Value = FromDate_Dtp.Value
+            Main_Frm.Status_Lbl.Text = "Invalid Date Selection!"
+            Main_Frm.InfoTimer.Enabled = True
         End If
         If AutoRefresh Then
             Run()

@@ -240,13 +240,13 @@ Err:    DBCheckCommunicated()
     Private Sub Print_Btm_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Print_Btm.Click
 
         On Error Resume Next
-        PageSetup_Frm.GridToPrint = Me.DG_Entry
+        Printing.GridToPrint = Me.DG_Entry
         Printing.DocType = "Entry"
         Printing.EntryType = UCase(Me.Text)
-        PageSetup_Frm.EntryID = Me.TransID_Txt.Text
-        PageSetup_Frm.EntryDate = Me.TransDate_Dtp.Text
+        Printing.EntryID = Me.TransID_Txt.Text
+        Printing.EntryDate = Me.TransDate_Dtp.Text
         Printing.EntryAmt = Me.TransAmount
-        PageSetup_Frm.EntryDescr = Me.TransDesc_Txt.Text
+        Printing.EntryDescr = Me.TransDesc_Txt.Text
 
         Printing.InitiatePrintDialog()
     End Sub

@@ -146,7 +146,7 @@ Partial Public Class MainC_Frm
         ClearControl()
         Control_Frm.MdiParent = Main_Frm
         Control_Frm.Show()
-        Control_Frm.Focus()
+        Control_Frm.Activate()
     End Sub
 
     Private Sub Entries_Btm_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Entries_Btm.Click

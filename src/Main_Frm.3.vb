@@ -143,6 +143,7 @@ Partial Public Class Main_Frm
             If Client_Version.Contains(Current_Version) = False And DBConnected = True Then
                 MsgBox("ELLEVIO needs to make some updates. Please download and install the latest version from our Website", MsgBoxStyle.OkOnly, "ELLEVIO")
                 Process.Start(URL & "/ellevio-download.html")
+                CloseForVerUpdate = True
                 Application.Exit()
             End If
         End If
@@ -462,13 +463,13 @@ Partial Public Class Main_Frm
 
     ''' <summary>
     ''' MdiParent is set before Show so the shared default instance opens inside the main window.
-    ''' Show on an open form only brings it forward.
+    ''' Show on an open form does not bring it forward (nor does Focus on Mono); Activate does.
     ''' </summary>
     Private Sub Control_Btm_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Control_Btm.Click
         On Error Resume Next
         Control_Frm.MdiParent = Me
         Control_Frm.Show()
-        Control_Frm.Focus()
+        Control_Frm.Activate()
     End Sub
 
     Private Sub SalesSO_Tsb_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)

@@ -407,6 +407,31 @@ Public Class ControlTests
                       End Sub)
     End Sub
 
+    ''' <summary>Control > Initial Setup > Local Settings, Sales > Sales Invoice, Control > Options,
+    ''' the Sales Invoice again (the home screen for its button): then the toolbar's Control button
+    ''' (which the Control menu's items click) and the home screen's Control button bring Control to the front.</summary>
+    <Fact>
+    Public Sub AnOpenControlWindowComesToTheFront()
+        Program.Start()
+        Dim front = Ui.Run(Function()
+                               Dim m = Program.Main, home = Global.ELLEVIO.My.MyProject.Forms.MainC_Frm.Control_Btm
+                               Return New Object() {m.Control_Btm, home}.Select(Function(button)
+                                                                                    m.CloseAllToolStripMenuItem.PerformClick()
+                                                                                    m.InitialSetup_Smn.PerformClick()
+                                                                                    Frm.LocalSettings_Btm.Focus()
+                                                                                    Frm.LocalSettings_Btm.PerformClick()
+                                                                                    m.SI_Btm.PerformClick()
+                                                                                    m.OptionsToolStripMenuItem.PerformClick()
+                                                                                    m.OpenedForms_Btm.PerformClick()
+                                                                                    m.OpenedForms_Btm.DropDownItems("SI_Frm").PerformClick()
+                                                                                    If button Is home Then m.Home_Btm.PerformClick()
+                                                                                    button.PerformClick()
+                                                                                    Return m.ActiveMdiChild Is Frm
+                                                                                End Function).ToArray()
+                           End Function)
+        Assert.Equal({True, True}, front)
+    End Sub
+
     <Fact>
     Public Sub AnOptionSavedIsReadBackByGetSettings()
         Program.Start()

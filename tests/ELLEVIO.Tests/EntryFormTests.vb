@@ -77,7 +77,7 @@ Public Class EntryFormTests
     End Function
 
     ''' <summary>A journal entry of Dr debit / Cr credit lines; validated, saved, its Trans_ID.</summary>
-    Private Shared Function SaveJournal(ByVal debit As String, ByVal credit As String, ByVal amount As String, Optional ByVal creditAmount As String = Nothing) As String
+    Friend Shared Function SaveJournal(ByVal debit As String, ByVal credit As String, ByVal amount As String, Optional ByVal creditAmount As String = Nothing) As String
         Return Ui.Run(Function()
                           Dim je = OpenNew(Of JE_Frm)(Function(h) h.Entries_Btm, Function(h) h.Button3)
                           je.TransDesc_Txt.Text = "Journal " & amount

@@ -11,7 +11,7 @@ Public Class PrintTests
     ''' <summary>Renders the document of an open print preview as the preview does, then closes
     ''' the preview; gives back the pages, and the settings of each page into printed.</summary>
     Private Function PreviewPages(ByVal f As Form, Optional ByVal printed As List(Of PrintPageEventArgs) = Nothing) As PreviewPageInfo()
-        Dim doc = CType(f, PrintPreviewDialog).Document
+        Dim doc = If(TryCast(f, PrintPreviewDialog)?.Document, Printing.PrintDoc)
         Dim preview As New PreviewPrintController()
         Dim record As PrintPageEventHandler = Sub(s, e) printed?.Add(e)
         Dim controller = doc.PrintController
@@ -162,6 +162,35 @@ Public Class PrintTests
             Threading.Thread.Sleep(500)
         Loop
         Assert.True(IO.Directory.GetFiles(folder).Length > before)
+    End Sub
+
+    <Fact>
+    Public Sub FilePrintOfAJournalEntryPrintsWhatItsPreviewShows()
+        Program.Start()
+        Data.OpenCalendarYear()
+        EntryFormTests.SaveJournal(Ui.Run(Function() GlobalSubs.GetAccount("6010001")), Ui.Run(Function() GlobalSubs.GetAccount("1020001")), "42")
+        ' The page that OK in the print dialog would print (the dialog is closed unprinted), then the
+        ' preview's; without the time and page number, which differ from one rendering to the next.
+        Dim pages As New List(Of String)
+        Ui.OnDialog = Function(f)
+                          Dim png As New IO.MemoryStream()
+                          PreviewPages(f)(0).Image.Save(png, Imaging.ImageFormat.Png)
+                          pages.Add(Convert.ToBase64String(png.ToArray()))
+                          Return False
+                      End Function
+        Try
+            Ui.Run(Sub()
+                       Printing.AndTime = 0 : Printing.PageNoHeader = 0
+                       Program.Main.Print_Tsm.PerformClick()
+                       Program.Main.PrintPreview_Tsm.PerformClick()
+                   End Sub)
+        Finally
+            Ui.Run(Sub()
+                       Printing.AndTime = 1 : Printing.PageNoHeader = 2
+                   End Sub)
+        End Try
+        Assert.Equal(2, pages.Count)
+        Assert.True(pages(0) = pages(1))
     End Sub
 
     <Fact>

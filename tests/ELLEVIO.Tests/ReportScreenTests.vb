@@ -100,6 +100,29 @@ Public Class ReportScreenTests
         Assert.Equal({"Ending Balance as of " & New Date(Y, 12, 31), 190D}, {rows.Last()(0), CDec(rows.Last()(4))})
     End Sub
 
+    <Fact>
+    Public Sub CashBalanceFromDateOutOfTheYearIsBroughtBackWithOneMessage()
+        Program.Start()
+        Data.OpenCalendarYear()
+        Dim count = Ui.Messages.Count
+        Dim from = Ui.Run(Function()
+                              Program.Main.CashBalance_Btm.PerformClick()
+                              Dim f = MyProject.Forms.CashBalance_Frm
+                              f.CashAccounts_Cbx.SelectedIndex = 0
+                              f.Date_Rbn.Checked = True
+                              ' A second message means the loop: the date is then put back by hand, so that the test ends.
+                              Dim guard As New Timer With {.Interval = 50, .Enabled = True}
+                              AddHandler guard.Tick, Sub() If Ui.Messages.Count > count + 1 Then f.FromDate_Dtp.Value = New Date(Y, 6, 1)
+                              f.FromDate_Dtp.Value = New Date(Y + 1, 3, 1)
+                              guard.Dispose()
+                              Dim d = f.FromDate_Dtp.Value
+                              f.Close()
+                              Return d
+                          End Function)
+        Assert.Equal(1, Ui.Messages.Skip(count).Count(Function(text) text.Contains("Fiscal Year!")))
+        Assert.Equal(New Date(Y, 1, 1), from)
+    End Sub
+
     ''' <summary>Revenue and net income after tax of June and May, as the comparative P&amp;L shows
     ''' them; then a filter to one selected row, cleared, gives back the P&amp;L.</summary>
     Private Shared Function ComparativeProfitAndLoss() As Decimal()
