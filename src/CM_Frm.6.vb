@@ -614,7 +614,7 @@ CheckError:
 
 #End Region
 
-    Private Sub Cancel_Btm_EnabledChanged(sender As Object, e As EventArgs)
+    Private Sub Cancel_Btm_EnabledChanged(sender As Object, e As EventArgs) Handles Cancel_Btm.EnabledChanged
 
         ' 	The following code runs  when cancel button becomes enabled or disabled
 

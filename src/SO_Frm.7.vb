@@ -340,7 +340,7 @@ FunctionError:
     ''' Exports and invoice creation are offered only when a saved transaction is shown and Cancel
     ''' is disabled, meaning no edit is in progress.
     ''' </summary>
-    Private Sub Cancel_Btm_EnabledChanged(sender As Object, e As EventArgs)
+    Private Sub Cancel_Btm_EnabledChanged(sender As Object, e As EventArgs) Handles Cancel_Btm.EnabledChanged
         On Error Resume Next
         If Not TransID_Txt.Text = "" And Cancel_Btm.Enabled = False Then
             ExportToExcel_Btm.Enabled = True

@@ -469,7 +469,8 @@ Public Class EntryFormTests
     End Sub
 
     ''' <summary>An order, an invoice and a credit memo of 1 × 43.75 at 10% (tax 4.375, saved as 4.38),
-    ''' each found again by its number and edited to 2 × 43.75: each takes the tax of its new subtotal.</summary>
+    ''' each found again by its number and edited to 2 × 43.75: each takes the tax of its new subtotal,
+    ''' and its exports are offered again.</summary>
     <Fact>
     Public Sub SalesDocumentsFoundAndEditedTakeTheTaxOfTheirNewSubtotal()
         Dim cust = NewCustomer()
@@ -494,6 +495,8 @@ Public Class EntryFormTests
                                 TypeCell(c("DG_Entry"), 0, 0, "2")
                                 Press(strip("Validate_Btm"))
                                 Press(strip("Save_Btm"))
+                                ' The saved edit can be exported again.
+                                Assert.True(strip("ExportToExcel_Btm").Enabled)
                                 Return CStr(c("TransID_Txt").Text)
                             End Function)
             Assert.Equal("87.5|8.75|96.25", String.Join("|", Data.Rows("select Subtotal, Tax, Total from " & id.Split("-"c)(1) & " where Trans_ID = ?", id).Single().Values))
@@ -510,7 +513,6 @@ Public Class EntryFormTests
                             so.Job_Txt.Text = "Job-7"
                             Press(so.Validate_Btm)
                             Press(so.Save_Btm)
-                            PressEnter(so.TransNo_Txt)
                             Press(so.CreateInv_Btm)
                             Dim si = MyProject.Forms.SI_Frm
                             Press(si.Validate_Btm)
