@@ -383,7 +383,7 @@ Partial Public Class CM_Frm
         Control_Frm.Close()
         Control_Frm.MdiParent = Main_Frm
         Control_Frm.Show()
-        Control_Frm.Focus()
+        Control_Frm.Activate()
         Control_Frm.InitialSetup_Btm.PerformClick()
         Control_Frm.LocalSettings_Btm.PerformClick()
         Control_Frm.TaxRate_Txt.Focus()

@@ -1255,7 +1255,7 @@ Hell:
                             If MsgBox("This document can't be displayed now as another entry is currently in progress! Please save or cancel this entry first." & vbCrLf & vbCrLf & "Would like to go to this entry?", MsgBoxStyle.YesNoCancel, "Receipt") = MsgBoxResult.Yes Then
                                 RC_Frm.MdiParent = Main_Frm
                                 RC_Frm.Show()
-                                RC_Frm.Focus()
+                                RC_Frm.Activate()
                             End If
                             Exit Sub
                         End If
@@ -1269,7 +1269,7 @@ Hell:
                             RC_Frm.TransNo_Txt.Text = DocRs.Fields("Trans_No").Value
                             RC_Frm.TransNo = DocRs.Fields("Trans_No").Value
                             RC_Frm.FindEntry()
-                            RC_Frm.Focus()
+                            RC_Frm.Activate()
 
                             DocRs.Close()
                         End If
@@ -1279,7 +1279,7 @@ Hell:
                                 If MsgBox("This document can't be displayed now as another entry is currently in progress! Please save or cancel this entry first." & vbCrLf & vbCrLf & "Would like to go to this entry?", MsgBoxStyle.YesNoCancel, "Receipt") = MsgBoxResult.Yes Then
                                     JE_Frm.MdiParent = Main_Frm
                                     JE_Frm.Show()
-                                    JE_Frm.Focus()
+                                    JE_Frm.Activate()
                                 End If
                                 Exit Sub
                             End If
@@ -1292,7 +1292,7 @@ Hell:
                                 JE_Frm.TransNo_Txt.Text = DocRs.Fields("Trans_No").Value
                                 JE_Frm.TransNo = DocRs.Fields("Trans_No").Value
                                 JE_Frm.FindEntry()
-                                JE_Frm.Focus()
+                                JE_Frm.Activate()
 
                                 DocRs.Close()
                             End If
@@ -1302,7 +1302,7 @@ Hell:
                                     If MsgBox("This document can't be displayed now as another entry is currently in progress! Please save or cancel this entry first." & vbCrLf & vbCrLf & "Would like to go to this entry?", MsgBoxStyle.YesNoCancel, "Receipt") = MsgBoxResult.Yes Then
                                         GE_Frm.MdiParent = Main_Frm
                                         GE_Frm.Show()
-                                        GE_Frm.Focus()
+                                        GE_Frm.Activate()
                                     End If
                                     Exit Sub
                                 End If
@@ -1315,7 +1315,7 @@ Hell:
                                     GE_Frm.TransNo_Txt.Text = DocRs.Fields("Trans_No").Value
                                     GE_Frm.TransNo = DocRs.Fields("Trans_No").Value
                                     GE_Frm.FindEntry()
-                                    GE_Frm.Focus()
+                                    GE_Frm.Activate()
 
 
                                     DocRs.Close()

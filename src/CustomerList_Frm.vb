@@ -57,7 +57,7 @@ Public Class CustomerList_Frm
                 Me.Close()
                 CustStatement_Frm.MdiParent = Main_Frm
                 CustStatement_Frm.Show()
-                CustStatement_Frm.Focus()
+                CustStatement_Frm.Activate()
                 CustStatement_Frm.AccID_Txt.Text = AccID
                 CustStatement_Frm.AccCheckType = "ID"
                 CustStatement_Frm.CheckAccount()

@@ -102,6 +102,8 @@ Partial Public Class GE_Frm
                     Cr_Entry.Item(4, e.RowIndex).Value = Nothing
                 End If
             End If
+            ' Tab may have moved on into a cell written here and opened its editor with the old value.
+            If sender Is Nothing Then Cr_Entry.RefreshEdit()
             Calculate()
         End If
     End Sub

@@ -147,6 +147,8 @@ Partial Public Class GE_Frm
                     Dr_Entry(5, e.RowIndex).Value = Nothing
                 End If
             End If
+            ' Tab may have moved on into a cell written here and opened its editor with the old value.
+            If sender Is Nothing Then Dr_Entry.RefreshEdit()
             ' Runs after every edit so both total labels follow the grid.
             Calculate()
         End If

@@ -145,7 +145,7 @@ Public Class GlobalSubs
             Control_Frm.Close()
             Control_Frm.MdiParent = Main_Frm
             Control_Frm.Show()
-            Control_Frm.Focus()
+            Control_Frm.Activate()
             Control_Frm.InitialSetup_Btm.PerformClick()
             Control_Frm.DBConfig_Btm.PerformClick()
         Else
@@ -154,7 +154,7 @@ Public Class GlobalSubs
                 Control_Frm.Close()
                 Control_Frm.MdiParent = Main_Frm
                 Control_Frm.Show()
-                Control_Frm.Focus()
+                Control_Frm.Activate()
                 Control_Frm.InitialSetup_Btm.PerformClick()
                 Control_Frm.DBConfig_Btm.PerformClick()
             End If

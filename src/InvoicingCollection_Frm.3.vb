@@ -229,7 +229,7 @@ Partial Public Class InvoicingCollection_Frm
                             If MsgBox("This document can't be displayed now as another entry is currently in progress! Please save or cancel this entry first." & vbCrLf & vbCrLf & "Would like to go to this entry?", MsgBoxStyle.YesNoCancel, "Sales Order") = MsgBoxResult.Yes Then
                                 SO_Frm.MdiParent = Main_Frm
                                 SO_Frm.Show()
-                                SO_Frm.Focus()
+                                SO_Frm.Activate()
                             End If
                             Exit Sub
                         Else
@@ -250,7 +250,7 @@ Partial Public Class InvoicingCollection_Frm
                                 SO_Frm.TransNo_Txt.Text = TempRecordSet.Fields("Trans_No").Value
                                 SO_Frm.TransNo = TempRecordSet.Fields("Trans_No").Value
                                 SO_Frm.FindEntry()
-                                SO_Frm.Focus()
+                                SO_Frm.Activate()
                                 TempRecordSet.Close()
                             End If
                         End If
@@ -259,7 +259,7 @@ Partial Public Class InvoicingCollection_Frm
                             If MsgBox("This document can't be displayed now as another entry is currently in progress! Please save or cancel this entry first." & vbCrLf & vbCrLf & "Would like to go to this entry?", MsgBoxStyle.YesNoCancel, "Sales Invoice") = MsgBoxResult.Yes Then
                                 SI_Frm.MdiParent = Main_Frm
                                 SI_Frm.Show()
-                                SI_Frm.Focus()
+                                SI_Frm.Activate()
                             End If
                             Exit Sub
                         Else
@@ -273,7 +273,7 @@ Partial Public Class InvoicingCollection_Frm
                                 SI_Frm.TransNo_Txt.Text = TempRecordSet.Fields("Trans_No").Value
                                 SI_Frm.TransNo = TempRecordSet.Fields("Trans_No").Value
                                 SI_Frm.FindEntry()
-                                SI_Frm.Focus()
+                                SI_Frm.Activate()
                                 TempRecordSet.Close()
                             End If
                         End If
@@ -284,7 +284,7 @@ Partial Public Class InvoicingCollection_Frm
                             If MsgBox("This document can't be displayed now as another entry is currently in progress! Please save or cancel this entry first." & vbCrLf & vbCrLf & "Would like to go to this entry?", MsgBoxStyle.YesNoCancel, "Sales Invoice") = MsgBoxResult.Yes Then
                                 SI_Frm.MdiParent = Main_Frm
                                 SI_Frm.Show()
-                                SI_Frm.Focus()
+                                SI_Frm.Activate()
                             End If
                             Exit Sub
                         Else
@@ -299,7 +299,7 @@ Partial Public Class InvoicingCollection_Frm
                                 SI_Frm.TransNo_Txt.Text = TempRecordSet.Fields("Trans_No").Value
                                 SI_Frm.TransNo = TempRecordSet.Fields("Trans_No").Value
                                 SI_Frm.FindEntry()
-                                SI_Frm.Focus()
+                                SI_Frm.Activate()
                                 TempRecordSet.Close()
                             End If
                         End If
@@ -308,7 +308,7 @@ Partial Public Class InvoicingCollection_Frm
                             If MsgBox("This document can't be displayed now as another entry is currently in progress! Please save or cancel this entry first." & vbCrLf & vbCrLf & "Would like to go to this entry?", MsgBoxStyle.YesNoCancel, "Receipt") = MsgBoxResult.Yes Then
                                 RC_Frm.MdiParent = Main_Frm
                                 RC_Frm.Show()
-                                RC_Frm.Focus()
+                                RC_Frm.Activate()
                             End If
                             Exit Sub
                         Else
@@ -323,7 +323,7 @@ Partial Public Class InvoicingCollection_Frm
                                 RC_Frm.TransNo_Txt.Text = TempRecordSet.Fields("Trans_No").Value
                                 RC_Frm.TransNo = TempRecordSet.Fields("Trans_No").Value
                                 RC_Frm.FindEntry()
-                                RC_Frm.Focus()
+                                RC_Frm.Activate()
                                 TempRecordSet.Close()
                             End If
                         End If
@@ -334,7 +334,7 @@ Partial Public Class InvoicingCollection_Frm
                             If MsgBox("This document can't be displayed now as another entry is currently in progress! Please save or cancel this entry first." & vbCrLf & vbCrLf & "Would like to go to this entry?", MsgBoxStyle.YesNoCancel, "Receipt") = MsgBoxResult.Yes Then
                                 RC_Frm.MdiParent = Main_Frm
                                 RC_Frm.Show()
-                                RC_Frm.Focus()
+                                RC_Frm.Activate()
                             End If
                             Exit Sub
                         Else
@@ -348,7 +348,7 @@ Partial Public Class InvoicingCollection_Frm
                                 RC_Frm.TransNo_Txt.Text = TempRecordSet.Fields("Trans_No").Value
                                 RC_Frm.TransNo = TempRecordSet.Fields("Trans_No").Value
                                 RC_Frm.FindEntry()
-                                RC_Frm.Focus()
+                                RC_Frm.Activate()
                                 TempRecordSet.Close()
                             End If
                         End If
@@ -357,7 +357,7 @@ Partial Public Class InvoicingCollection_Frm
                             If MsgBox("This document can't be displayed now as another entry is currently in progress! Please save or cancel this entry first." & vbCrLf & vbCrLf & "Would like to go to this entry?", MsgBoxStyle.YesNoCancel, "Sales Invoice") = MsgBoxResult.Yes Then
                                 SI_Frm.MdiParent = Main_Frm
                                 SI_Frm.Show()
-                                SI_Frm.Focus()
+                                SI_Frm.Activate()
                             End If
                             Exit Sub
                         Else
@@ -372,7 +372,7 @@ Partial Public Class InvoicingCollection_Frm
                                 SI_Frm.TransNo_Txt.Text = TempRecordSet.Fields("Trans_No").Value
                                 SI_Frm.TransNo = TempRecordSet.Fields("Trans_No").Value
                                 SI_Frm.FindEntry()
-                                SI_Frm.Focus()
+                                SI_Frm.Activate()
                                 TempRecordSet.Close()
                             End If
                         End If

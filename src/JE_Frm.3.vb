@@ -148,6 +148,8 @@ Partial Public Class JE_Frm
 
             End If
 
+            ' Tab may have moved on into a cell written here and opened its editor with the old value.
+            If sender Is Nothing Then DG_Entry.RefreshEdit()
             ' Calculate Column totals
             Calculate()
 

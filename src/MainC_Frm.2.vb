@@ -14,7 +14,7 @@ Partial Public Class MainC_Frm
             ' separate top-level window.
             Control_Frm.MdiParent = Main_Frm
             Control_Frm.Show()
-            Control_Frm.Focus()
+            Control_Frm.Activate()
         End If
     End Sub
 
@@ -88,7 +88,7 @@ Partial Public Class MainC_Frm
         On Error Resume Next
         Control_Frm.MdiParent = Main_Frm
         Control_Frm.Show()
-        Control_Frm.Focus()
+        Control_Frm.Activate()
     End Sub
 
     Private Sub Sales_Btm_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Sales_Btm.Click
@@ -121,7 +121,7 @@ Partial Public Class MainC_Frm
         ' brings an open one to the front.
         SO_Frm.MdiParent = Main_Frm
         SO_Frm.Show()
-        SO_Frm.Focus()
+        SO_Frm.Activate()
     End Sub
 
 
@@ -129,14 +129,14 @@ Partial Public Class MainC_Frm
         On Error Resume Next
         SI_Frm.MdiParent = Main_Frm
         SI_Frm.Show()
-        SI_Frm.Focus()
+        SI_Frm.Activate()
     End Sub
 
     Private Sub Receipt_Btm_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Receipt_Btm.Click
         On Error Resume Next
         RC_Frm.MdiParent = Main_Frm
         RC_Frm.Show()
-        RC_Frm.Focus()
+        RC_Frm.Activate()
     End Sub
 
     Private Sub Control_Btm_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Control_Btm.Click
@@ -191,14 +191,14 @@ Partial Public Class MainC_Frm
         On Error Resume Next
         InvoicingCollection_Frm.MdiParent = Main_Frm
         InvoicingCollection_Frm.Show()
-        InvoicingCollection_Frm.Focus()
+        InvoicingCollection_Frm.Activate()
     End Sub
 
     Private Sub JE_Btm_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles JE_Btm.Click, Button3.Click
         On Error Resume Next
         JE_Frm.MdiParent = Main_Frm
         JE_Frm.Show()
-        JE_Frm.Focus()
+        JE_Frm.Activate()
     End Sub
 
 End Class

@@ -63,21 +63,21 @@ Partial Class MainC_Frm
         On Error Resume Next
         CustStatement_Frm.MdiParent = Main_Frm
         CustStatement_Frm.Show()
-        CustStatement_Frm.Focus()
+        CustStatement_Frm.Activate()
     End Sub
 
     Private Sub DE_Btm_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles GE_Btm.Click, Button4.Click
         On Error Resume Next
         GE_Frm.MdiParent = Main_Frm
         GE_Frm.Show()
-        GE_Frm.Focus()
+        GE_Frm.Activate()
     End Sub
 
     Private Sub SalesReport_Btm_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SalesAnalysis_Btm.Click
         On Error Resume Next
         SalesAnalysis_Frm.MdiParent = Main_Frm
         SalesAnalysis_Frm.Show()
-        SalesAnalysis_Frm.Focus()
+        SalesAnalysis_Frm.Activate()
     End Sub
 
     Private Sub Analysis_Btm_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Analysis_Btm.Click
@@ -101,49 +101,49 @@ Partial Class MainC_Frm
         On Error Resume Next
         SalesAnalysis_Frm.MdiParent = Main_Frm
         SalesAnalysis_Frm.Show()
-        SalesAnalysis_Frm.Focus()
+        SalesAnalysis_Frm.Activate()
     End Sub
 
     Private Sub ProfitAndLoss_Btm_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ProfitAndLoss_Btm.Click
         On Error Resume Next
         ProfitAndLoss_Frm.MdiParent = Main_Frm
         ProfitAndLoss_Frm.Show()
-        ProfitAndLoss_Frm.Focus()
+        ProfitAndLoss_Frm.Activate()
     End Sub
 
     Private Sub SalesOrder_Btm2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SalesOrder_Btm2.Click
         On Error Resume Next
         SO_Frm.MdiParent = Main_Frm
         SO_Frm.Show()
-        SO_Frm.Focus()
+        SO_Frm.Activate()
     End Sub
 
     Private Sub SalesInvoice_Btm2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SalesInvoice_Btm2.Click
         On Error Resume Next
         SI_Frm.MdiParent = Main_Frm
         SI_Frm.Show()
-        SI_Frm.Focus()
+        SI_Frm.Activate()
     End Sub
 
     Private Sub Receipt_Btm2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Receipt_Btm2.Click
         On Error Resume Next
         RC_Frm.MdiParent = Main_Frm
         RC_Frm.Show()
-        RC_Frm.Focus()
+        RC_Frm.Activate()
     End Sub
 
     Private Sub CustStatement_Btm2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CustStatement_Btm2.Click
         On Error Resume Next
         CustStatement_Frm.MdiParent = Main_Frm
         CustStatement_Frm.Show()
-        CustStatement_Frm.Focus()
+        CustStatement_Frm.Activate()
     End Sub
 
     Private Sub InvoicingCollection_Btm2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles InvoicingCollection_Btm2.Click
         On Error Resume Next
         InvoicingCollection_Frm.MdiParent = Main_Frm
         InvoicingCollection_Frm.Show()
-        InvoicingCollection_Frm.Focus()
+        InvoicingCollection_Frm.Activate()
     End Sub
 
     Private Sub Accounts_Btm_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Accounts_Btm.Click
@@ -319,7 +319,7 @@ Partial Class MainC_Frm
         SalesAnalysis_Frm.ReportBy_Cbx.Text = "Customer"
         ' The Integer is converted to the text "10" on assignment.
         SalesAnalysis_Frm.ShowTop_Txt.Text = 10
-        SalesAnalysis_Frm.Focus()
+        SalesAnalysis_Frm.Activate()
     End Sub
 
     Private Sub ViewPnL_Btm_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ViewPnL_Btm.Click
@@ -334,7 +334,7 @@ Partial Class MainC_Frm
         ' the choice.
         FinancialStatements_Frm.Reset_Btm.PerformClick()
         FinancialStatements_Frm.Stat_Type_Lst.SelectedIndex = 1
-        FinancialStatements_Frm.Focus()
+        FinancialStatements_Frm.Activate()
     End Sub
 
     Private Sub ViewBS_Btm_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ViewBS_Btm.Click
@@ -346,7 +346,7 @@ Partial Class MainC_Frm
         FinancialStatements_Frm.Show()
         FinancialStatements_Frm.Reset_Btm.PerformClick()
         FinancialStatements_Frm.Stat_Type_Lst.SelectedIndex = 0
-        FinancialStatements_Frm.Focus()
+        FinancialStatements_Frm.Activate()
     End Sub
 
     Private Sub ChartMonthlySalesr_Btm_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ViewChartMtlySalesr_Btm.Click
@@ -358,7 +358,7 @@ Partial Class MainC_Frm
         SalesAnalysis_Frm.Show()
         SalesAnalysis_Frm.ReportBy_Cbx.Text = "Account"
         SalesAnalysis_Frm.Chart_Btn.Checked = True
-        SalesAnalysis_Frm.Focus()
+        SalesAnalysis_Frm.Activate()
     End Sub
 
     Private Sub UnpaidInvoices_Btm_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ViewUnpaidSI_Btm.Click
@@ -373,7 +373,7 @@ Partial Class MainC_Frm
         InvoicingCollection_Frm.Reset()
         InvoicingCollection_Frm.Type_Cbx.Text = "Invoices"
         InvoicingCollection_Frm.Status_Cbx.Text = "Overdue"
-        InvoicingCollection_Frm.Focus()
+        InvoicingCollection_Frm.Activate()
     End Sub
 
     Private Sub NewAccount_Btm_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NewAccount_Btm.Click
@@ -383,7 +383,7 @@ Partial Class MainC_Frm
 
         Control_Frm.MdiParent = Main_Frm
         Control_Frm.Show()
-        Control_Frm.Focus()
+        Control_Frm.Activate()
         ' Starting a new account while an edit or create is open would replace the entry in
         ' progress, so the request is refused and reported in the status bar instead.
         If Control_Frm.EditMode = False And Control_Frm.CreateMode = False Then
@@ -407,7 +407,7 @@ Partial Class MainC_Frm
 
         Control_Frm.MdiParent = Main_Frm
         Control_Frm.Show()
-        Control_Frm.Focus()
+        Control_Frm.Activate()
         If Control_Frm.EditMode = False And Control_Frm.CreateMode = False Then
             Control_Frm.Tools_Btm.PerformClick()
             Control_Frm.Accounts_Btm.PerformClick()
@@ -426,7 +426,7 @@ Partial Class MainC_Frm
 
         SO_Frm.MdiParent = Main_Frm
         SO_Frm.Show()
-        SO_Frm.Focus()
+        SO_Frm.Activate()
         ' New is clicked only when no entry is being edited; otherwise the open entry is kept and
         ' a status message is shown.
         If SO_Frm.EditMode = False Then
@@ -444,7 +444,7 @@ Partial Class MainC_Frm
 
         SI_Frm.MdiParent = Main_Frm
         SI_Frm.Show()
-        SI_Frm.Focus()
+        SI_Frm.Activate()
         If SI_Frm.EditMode = False Then
             SI_Frm.New_Btm.PerformClick()
         Else
@@ -460,7 +460,7 @@ Partial Class MainC_Frm
 
         RC_Frm.MdiParent = Main_Frm
         RC_Frm.Show()
-        RC_Frm.Focus()
+        RC_Frm.Activate()
         If RC_Frm.EditMode = False Then
             RC_Frm.New_Btm.PerformClick()
         Else
@@ -476,7 +476,7 @@ Partial Class MainC_Frm
 
         JE_Frm.MdiParent = Main_Frm
         JE_Frm.Show()
-        JE_Frm.Focus()
+        JE_Frm.Activate()
         If JE_Frm.EditMode = False Then
             JE_Frm.New_Btm.PerformClick()
         Else
@@ -492,7 +492,7 @@ Partial Class MainC_Frm
 
         GE_Frm.MdiParent = Main_Frm
         GE_Frm.Show()
-        GE_Frm.Focus()
+        GE_Frm.Activate()
         If GE_Frm.EditMode = False Then
             GE_Frm.New_Btm.PerformClick()
         Else
@@ -510,14 +510,14 @@ Partial Class MainC_Frm
             Control_Frm.Close()
             Control_Frm.MdiParent = Main_Frm
             Control_Frm.Show()
-            Control_Frm.Focus()
+            Control_Frm.Activate()
             Control_Frm.InitialSetup_Btm.PerformClick()
             Control_Frm.CompanyInfo_Btm.PerformClick()
             Control_Frm.CompanyName_Txt.Focus()
         Else
             ' With an entry open, the form is brought forward untouched so the user can save
             ' first.
-            Control_Frm.Focus()
+            Control_Frm.Activate()
             Console.Beep()
             Main_Frm.Status_Lbl.Text = "An entry is currently in progress! Please save your entry and try again."
             Main_Frm.InfoTimer.Enabled = True

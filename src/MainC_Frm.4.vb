@@ -19,7 +19,7 @@ Partial Class MainC_Frm
             ' MdiParent is set before Show so the form opens inside the main window.
             Control_Frm.MdiParent = Main_Frm
             Control_Frm.Show()
-            Control_Frm.Focus()
+            Control_Frm.Activate()
             ' PerformClick does nothing unless the button can be selected (visible and enabled).
             ' So the form must already be shown, and the section button is clicked before the item
             ' inside it.
@@ -29,7 +29,7 @@ Partial Class MainC_Frm
         Else
             ' Brings the form with the unsaved entry forward so the user can see what blocks the
             ' request.
-            Control_Frm.Focus()
+            Control_Frm.Activate()
 
             Console.Beep()
             Main_Frm.Status_Lbl.Text = "An entry is currently in progress! Please save your entry and try again."
@@ -46,14 +46,14 @@ Partial Class MainC_Frm
             Control_Frm.Close()
             Control_Frm.MdiParent = Main_Frm
             Control_Frm.Show()
-            Control_Frm.Focus()
+            Control_Frm.Activate()
 
             Control_Frm.InitialSetup_Btm.PerformClick()
             Control_Frm.Imports_Btm.PerformClick()
             Control_Frm.ImportCustAcc_Btm.PerformClick()
 
         Else
-            Control_Frm.Focus()
+            Control_Frm.Activate()
 
             Console.Beep()
             Main_Frm.Status_Lbl.Text = "An entry is currently in progress! Please save your entry and try again."
@@ -78,7 +78,7 @@ Partial Class MainC_Frm
         ' opens.
         InvoicingCollection_Frm.Type_Cbx.Text = "Receipts"
         InvoicingCollection_Frm.Status_Cbx.Text = "Unapplied"
-        InvoicingCollection_Frm.Focus()
+        InvoicingCollection_Frm.Activate()
 
     End Sub
 
@@ -90,14 +90,14 @@ Partial Class MainC_Frm
             Control_Frm.Close()
             Control_Frm.MdiParent = Main_Frm
             Control_Frm.Show()
-            Control_Frm.Focus()
+            Control_Frm.Activate()
 
             Control_Frm.InitialSetup_Btm.PerformClick()
             Control_Frm.Imports_Btm.PerformClick()
             Control_Frm.OB_Btm.PerformClick()
 
         Else
-            Control_Frm.Focus()
+            Control_Frm.Activate()
 
             Console.Beep()
             Main_Frm.Status_Lbl.Text = "An entry is currently in progress! Please save your entry and try again."
@@ -114,13 +114,13 @@ Partial Class MainC_Frm
             Control_Frm.Close()
             Control_Frm.MdiParent = Main_Frm
             Control_Frm.Show()
-            Control_Frm.Focus()
+            Control_Frm.Activate()
 
             Control_Frm.InitialSetup_Btm.PerformClick()
             Control_Frm.DBConfig_Btm.PerformClick()
 
         Else
-            Control_Frm.Focus()
+            Control_Frm.Activate()
 
             Console.Beep()
             Main_Frm.Status_Lbl.Text = "An entry is currently in progress! Please save your entry and try again."
@@ -134,7 +134,7 @@ Partial Class MainC_Frm
 
         AccStatement_Frm.MdiParent = Main_Frm
         AccStatement_Frm.Show()
-        AccStatement_Frm.Focus()
+        AccStatement_Frm.Activate()
 
     End Sub
 
@@ -143,7 +143,7 @@ Partial Class MainC_Frm
 
         FinancialStatements_Frm.MdiParent = Main_Frm
         FinancialStatements_Frm.Show()
-        FinancialStatements_Frm.Focus()
+        FinancialStatements_Frm.Activate()
 
     End Sub
 
@@ -167,7 +167,7 @@ Partial Class MainC_Frm
 
         CM_Frm.MdiParent = Main_Frm
         CM_Frm.Show()
-        CM_Frm.Focus()
+        CM_Frm.Activate()
 
     End Sub
 
@@ -179,14 +179,14 @@ Partial Class MainC_Frm
             Control_Frm.Close()
             Control_Frm.MdiParent = Main_Frm
             Control_Frm.Show()
-            Control_Frm.Focus()
+            Control_Frm.Activate()
 
             ' Backup and restore sit under the Tools section, not under Initial Setup.
             Control_Frm.Tools_Btm.PerformClick()
             Control_Frm.BackupRestore_Btm.PerformClick()
 
         Else
-            Control_Frm.Focus()
+            Control_Frm.Activate()
 
             Console.Beep()
             Main_Frm.Status_Lbl.Text = "An entry is currently in progress! Please save your entry and try again."
@@ -200,7 +200,7 @@ Partial Class MainC_Frm
 
         ARAging_Frm.MdiParent = Main_Frm
         ARAging_Frm.Show()
-        ARAging_Frm.Focus()
+        ARAging_Frm.Activate()
 
     End Sub
 
@@ -213,7 +213,7 @@ Partial Class MainC_Frm
 
         FinancialSummary_Frm.MdiParent = Main_Frm
         FinancialSummary_Frm.Show()
-        FinancialSummary_Frm.Focus()
+        FinancialSummary_Frm.Activate()
 
     End Sub
 
@@ -226,7 +226,7 @@ Partial Class MainC_Frm
 
         CustActivitySummary_Frm.MdiParent = Main_Frm
         CustActivitySummary_Frm.Show()
-        CustActivitySummary_Frm.Focus()
+        CustActivitySummary_Frm.Activate()
     End Sub
 
     Private Sub CashBalance_Btm_Click(sender As Object, e As EventArgs) Handles CashBalance_Btm.Click
@@ -234,7 +234,7 @@ Partial Class MainC_Frm
 
         CashBalance_Frm.MdiParent = Main_Frm
         CashBalance_Frm.Show()
-        CashBalance_Frm.Focus()
+        CashBalance_Frm.Activate()
     End Sub
 
     Private Sub ComparitiveAnalysis_Btm_Click(sender As Object, e As EventArgs) Handles ComparitiveAnalysis_Btm.Click
@@ -242,6 +242,6 @@ Partial Class MainC_Frm
 
         ComparativeAnalysis_Frm.MdiParent = Main_Frm
         ComparativeAnalysis_Frm.Show()
-        ComparativeAnalysis_Frm.Focus()
+        ComparativeAnalysis_Frm.Activate()
     End Sub
 End Class

@@ -95,11 +95,11 @@ Partial Public Class Main_Frm
                     Control_Frm.Close()
                     Control_Frm.MdiParent = Me
                     Control_Frm.Show()
-                    Control_Frm.Focus()
+                    Control_Frm.Activate()
                     Control_Frm.InitialSetup_Btm.PerformClick()
                     Control_Frm.DBConfig_Btm.PerformClick()
                 Else
-                    Control_Frm.Focus()
+                    Control_Frm.Activate()
                     Console.Beep()
                     Status_Lbl.Text = "An entry is currently in progress! Please save your entry and try again."
                     ' InfoTimer clears this message after about 25 ticks.
@@ -385,14 +385,14 @@ Partial Public Class Main_Frm
         On Error Resume Next
 
         DocumentationIndex_Frm.Show()
-        DocumentationIndex_Frm.Focus()
+        DocumentationIndex_Frm.Activate()
         DocumentationIndex_Frm.WindowState = FormWindowState.Normal
     End Sub
 
     Private Sub ContentsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles HelpIndex_Tsm.Click
         On Error Resume Next
         DocumentationIndex_Frm.Show()
-        DocumentationIndex_Frm.Focus()
+        DocumentationIndex_Frm.Activate()
         DocumentationIndex_Frm.WindowState = FormWindowState.Normal
     End Sub
     Private Sub ContactUsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Support_Tsm.Click
@@ -444,7 +444,7 @@ Partial Public Class Main_Frm
     Private Sub ToolStripButton9_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         On Error Resume Next
         DocumentationIndex_Frm.Show()
-        DocumentationIndex_Frm.Focus()
+        DocumentationIndex_Frm.Activate()
         DocumentationIndex_Frm.WindowState = FormWindowState.Normal
     End Sub
 
@@ -476,42 +476,42 @@ Partial Public Class Main_Frm
         On Error Resume Next
         SO_Frm.MdiParent = Me
         SO_Frm.Show()
-        SO_Frm.Focus()
+        SO_Frm.Activate()
     End Sub
 
     Private Sub SalesStatusReportToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         On Error Resume Next
         InvoicingCollection_Frm.MdiParent = Me
         InvoicingCollection_Frm.Show()
-        InvoicingCollection_Frm.Focus()
+        InvoicingCollection_Frm.Activate()
     End Sub
 
     Private Sub SalesRC_Tsb_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         On Error Resume Next
         RC_Frm.MdiParent = Me
         RC_Frm.Show()
-        RC_Frm.Focus()
+        RC_Frm.Activate()
     End Sub
 
     Private Sub EntriesJE_Tsb_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         On Error Resume Next
         JE_Frm.MdiParent = Me
         JE_Frm.Show()
-        JE_Frm.Focus()
+        JE_Frm.Activate()
     End Sub
 
     Private Sub Ledger_Btm_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         On Error Resume Next
         AccStatement_Frm.MdiParent = Me
         AccStatement_Frm.Show()
-        AccStatement_Frm.Focus()
+        AccStatement_Frm.Activate()
     End Sub
 
     Private Sub ToolStripMenuItem2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         On Error Resume Next
         CustStatement_Frm.MdiParent = Me
         CustStatement_Frm.Show()
-        CustStatement_Frm.Focus()
+        CustStatement_Frm.Activate()
     End Sub
 
     Private Sub Main_FrmSizeChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.SizeChanged
@@ -547,56 +547,56 @@ Partial Public Class Main_Frm
         On Error Resume Next
         SO_Frm.MdiParent = Me
         SO_Frm.Show()
-        SO_Frm.Focus()
+        SO_Frm.Activate()
     End Sub
 
     Private Sub ToolStripMenuItem5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SI_Btm.Click
         On Error Resume Next
         SI_Frm.MdiParent = Me
         SI_Frm.Show()
-        SI_Frm.Focus()
+        SI_Frm.Activate()
     End Sub
 
     Private Sub Receipt_Btm_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Receipt_Btm.Click
         On Error Resume Next
         RC_Frm.MdiParent = Me
         RC_Frm.Show()
-        RC_Frm.Focus()
+        RC_Frm.Activate()
     End Sub
 
     Private Sub CustStatement_Btm_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CustStatement_Btm.Click
         On Error Resume Next
         CustStatement_Frm.MdiParent = Me
         CustStatement_Frm.Show()
-        CustStatement_Frm.Focus()
+        CustStatement_Frm.Activate()
     End Sub
 
     Private Sub SalesColecTracking_Btm_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles InvoicingColecTracking_Btm.Click
         On Error Resume Next
         InvoicingCollection_Frm.MdiParent = Me
         InvoicingCollection_Frm.Show()
-        InvoicingCollection_Frm.Focus()
+        InvoicingCollection_Frm.Activate()
     End Sub
 
     Private Sub JE_Btm_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles JE_Btm.Click
         On Error Resume Next
         JE_Frm.MdiParent = Me
         JE_Frm.Show()
-        JE_Frm.Focus()
+        JE_Frm.Activate()
     End Sub
 
     Private Sub SummaryReport_Btm_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CustomerStatement_Btm.Click
         On Error Resume Next
         CustStatement_Frm.MdiParent = Me
         CustStatement_Frm.Show()
-        CustStatement_Frm.Focus()
+        CustStatement_Frm.Activate()
     End Sub
 
     Private Sub AccountLedger_Btm_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AccountStatement_Btm.Click
         On Error Resume Next
         AccStatement_Frm.MdiParent = Me
         AccStatement_Frm.Show()
-        AccStatement_Frm.Focus()
+        AccStatement_Frm.Activate()
     End Sub
 
 

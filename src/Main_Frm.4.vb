@@ -194,7 +194,7 @@ Partial Public Class Main_Frm
                     If RS01.RecordCount = 1 Then
                         CustStatement_Frm.MdiParent = Me
                         CustStatement_Frm.Show()
-                        CustStatement_Frm.Focus()
+                        CustStatement_Frm.Activate()
                         CustStatement_Frm.AccID_Txt.Text = RS01("Acc_ID").Value
                         CustStatement_Frm.AccCheckType = "ID"
                         CustStatement_Frm.CheckAccount()
@@ -219,7 +219,7 @@ Partial Public Class Main_Frm
                     If RS01.RecordCount = 1 Then
                         SO_Frm.MdiParent = Me
                         SO_Frm.Show()
-                        SO_Frm.Focus()
+                        SO_Frm.Activate()
                         ' FindEntry runs only after both the transaction number and its fiscal
                         ' year are filled in.
                         SO_Frm.TransNo_Txt.Text = RS01("Trans_No").Value
@@ -245,7 +245,7 @@ Partial Public Class Main_Frm
                     If RS01.RecordCount = 1 Then
                         SI_Frm.MdiParent = Me
                         SI_Frm.Show()
-                        SI_Frm.Focus()
+                        SI_Frm.Activate()
                         SI_Frm.TransNo_Txt.Text = RS01("Trans_No").Value
                         SI_Frm.TransNo = RS01("Trans_No").Value
                         SI_Frm.FiscalYear_Cbx.Text = RS01("Fiscal_Year").Value
@@ -274,7 +274,7 @@ Partial Public Class Main_Frm
                         If RS01("Type").Value = "JE" Then
                             JE_Frm.MdiParent = Me
                             JE_Frm.Show()
-                            JE_Frm.Focus()
+                            JE_Frm.Activate()
                             JE_Frm.TransNo_Txt.Text = RS01("Trans_No").Value
                             JE_Frm.TransNo = RS01("Trans_No").Value
                             JE_Frm.FiscalYear_Cbx.Text = RS01("Fiscal_Year").Value
@@ -282,7 +282,7 @@ Partial Public Class Main_Frm
                         ElseIf RS01("Type").Value = "GE" Then
                             GE_Frm.MdiParent = Me
                             GE_Frm.Show()
-                            GE_Frm.Focus()
+                            GE_Frm.Activate()
                             GE_Frm.TransNo_Txt.Text = RS01("Trans_No").Value
                             GE_Frm.TransNo = RS01("Trans_No").Value
                             GE_Frm.FiscalYear_Cbx.Text = RS01("Fiscal_Year").Value
@@ -290,7 +290,7 @@ Partial Public Class Main_Frm
                         ElseIf RS01("Type").Value = "SI" Then
                             SI_Frm.MdiParent = Me
                             SI_Frm.Show()
-                            SI_Frm.Focus()
+                            SI_Frm.Activate()
                             SI_Frm.TransNo_Txt.Text = RS01("Trans_No").Value
                             SI_Frm.TransNo = RS01("Trans_No").Value
                             SI_Frm.FiscalYear_Cbx.Text = RS01("Fiscal_Year").Value
@@ -298,7 +298,7 @@ Partial Public Class Main_Frm
                         ElseIf RS01("Type").Value = "SO" Then
                             SO_Frm.MdiParent = Me
                             SO_Frm.Show()
-                            SO_Frm.Focus()
+                            SO_Frm.Activate()
                             SO_Frm.TransNo_Txt.Text = RS01("Trans_No").Value
                             SO_Frm.TransNo = RS01("Trans_No").Value
                             SO_Frm.FiscalYear_Cbx.Text = RS01("Fiscal_Year").Value
@@ -306,7 +306,7 @@ Partial Public Class Main_Frm
                         ElseIf RS01("Type").Value = "RC" Then
                             RC_Frm.MdiParent = Me
                             RC_Frm.Show()
-                            RC_Frm.Focus()
+                            RC_Frm.Activate()
                             RC_Frm.TransNo_Txt.Text = RS01("Trans_No").Value
                             RC_Frm.TransNo = RS01("Trans_No").Value
                             RC_Frm.FiscalYear_Cbx.Text = RS01("Fiscal_Year").Value
@@ -314,7 +314,7 @@ Partial Public Class Main_Frm
                         ElseIf RS01("Type").Value = "CM" Then
                             CM_Frm.MdiParent = Me
                             CM_Frm.Show()
-                            CM_Frm.Focus()
+                            CM_Frm.Activate()
                             CM_Frm.TransNo_Txt.Text = RS01("Trans_No").Value
                             CM_Frm.TransNo = RS01("Trans_No").Value
                             CM_Frm.FiscalYear_Cbx.Text = RS01("Fiscal_Year").Value
@@ -403,21 +403,21 @@ Partial Public Class Main_Frm
         ' its children.
         FinancialStatements_Frm.MdiParent = Me
         FinancialStatements_Frm.Show()
-        FinancialStatements_Frm.Focus()
+        FinancialStatements_Frm.Activate()
     End Sub
 
     Private Sub SalesReport_Btm_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SalesAnalysis_Btm.Click
         On Error Resume Next
         SalesAnalysis_Frm.MdiParent = Me
         SalesAnalysis_Frm.Show()
-        SalesAnalysis_Frm.Focus()
+        SalesAnalysis_Frm.Activate()
     End Sub
 
     Private Sub DE_Btm_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles GE_Btm.Click
         On Error Resume Next
         GE_Frm.MdiParent = Me
         GE_Frm.Show()
-        GE_Frm.Focus()
+        GE_Frm.Activate()
     End Sub
 
 End Class

@@ -11,7 +11,7 @@ Partial Public Class Main_Frm
         ' another.
         ProfitAndLoss_Frm.MdiParent = Me
         ProfitAndLoss_Frm.Show()
-        ProfitAndLoss_Frm.Focus()
+        ProfitAndLoss_Frm.Activate()
 
     End Sub
 
@@ -20,7 +20,7 @@ Partial Public Class Main_Frm
         On Error Resume Next
         InvoicingCollection_Frm.MdiParent = Me
         InvoicingCollection_Frm.Show()
-        InvoicingCollection_Frm.Focus()
+        InvoicingCollection_Frm.Activate()
 
     End Sub
 
@@ -29,7 +29,7 @@ Partial Public Class Main_Frm
         On Error Resume Next
         SO_Frm.MdiParent = Me
         SO_Frm.Show()
-        SO_Frm.Focus()
+        SO_Frm.Activate()
 
     End Sub
 
@@ -38,7 +38,7 @@ Partial Public Class Main_Frm
         On Error Resume Next
         SI_Frm.MdiParent = Me
         SI_Frm.Show()
-        SI_Frm.Focus()
+        SI_Frm.Activate()
 
     End Sub
 
@@ -47,7 +47,7 @@ Partial Public Class Main_Frm
         On Error Resume Next
         RC_Frm.MdiParent = Me
         RC_Frm.Show()
-        RC_Frm.Focus()
+        RC_Frm.Activate()
 
     End Sub
 
@@ -56,7 +56,7 @@ Partial Public Class Main_Frm
         On Error Resume Next
         SalesAnalysis_Frm.MdiParent = Me
         SalesAnalysis_Frm.Show()
-        SalesAnalysis_Frm.Focus()
+        SalesAnalysis_Frm.Activate()
 
     End Sub
 
@@ -509,7 +509,7 @@ Partial Public Class Main_Frm
 
         SO_Frm.MdiParent = Me
         SO_Frm.Show()
-        SO_Frm.Focus()
+        SO_Frm.Activate()
 
         ' An entry already in edit mode is kept rather than restarted. The status label shows the
         ' notice and InfoTimer is enabled.
@@ -532,7 +532,7 @@ Partial Public Class Main_Frm
 
         SI_Frm.MdiParent = Me
         SI_Frm.Show()
-        SI_Frm.Focus()
+        SI_Frm.Activate()
 
         If Not SI_Frm.EditMode Then
             SI_Frm.New_Btm.PerformClick()
@@ -553,7 +553,7 @@ Partial Public Class Main_Frm
 
         RC_Frm.MdiParent = Me
         RC_Frm.Show()
-        RC_Frm.Focus()
+        RC_Frm.Activate()
 
         If Not RC_Frm.EditMode Then
             RC_Frm.New_Btm.PerformClick()
@@ -574,7 +574,7 @@ Partial Public Class Main_Frm
 
         JE_Frm.MdiParent = Me
         JE_Frm.Show()
-        JE_Frm.Focus()
+        JE_Frm.Activate()
 
         If Not JE_Frm.EditMode Then
             JE_Frm.New_Btm.PerformClick()
@@ -595,7 +595,7 @@ Partial Public Class Main_Frm
 
         GE_Frm.MdiParent = Me
         GE_Frm.Show()
-        GE_Frm.Focus()
+        GE_Frm.Activate()
 
         If Not GE_Frm.EditMode Then
             GE_Frm.New_Btm.PerformClick()
@@ -614,7 +614,7 @@ Partial Public Class Main_Frm
 
         Control_Frm.MdiParent = Me
         Control_Frm.Show()
-        Control_Frm.Focus()
+        Control_Frm.Activate()
 
         ' VB "And" evaluates both flags. The navigation runs only when Control_Frm is neither
         ' editing nor creating. Otherwise an entry in progress is left untouched and the status

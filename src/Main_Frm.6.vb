@@ -12,7 +12,7 @@ Partial Public Class Main_Frm
         ' skip the check, so the connection settings stay reachable without a working database.
         Control_Frm.MdiParent = Me
         Control_Frm.Show()
-        Control_Frm.Focus()
+        Control_Frm.Activate()
 
         ' Only drives Control_Frm into a new customer when it holds no entry in edit or create
         ' mode, so an unsaved entry is never overwritten.
@@ -44,7 +44,7 @@ Partial Public Class Main_Frm
         SalesAnalysis_Frm.Show()
         SalesAnalysis_Frm.ReportBy_Cbx.Text = "Account"
         SalesAnalysis_Frm.Chart_Btn.Checked = True
-        SalesAnalysis_Frm.Focus()
+        SalesAnalysis_Frm.Activate()
 
     End Sub
 
@@ -62,7 +62,7 @@ Partial Public Class Main_Frm
         SalesAnalysis_Frm.ReportBy_Cbx.Text = "Customer"
         ' An Integer assigned to Text; VB converts it to "10".
         SalesAnalysis_Frm.ShowTop_Txt.Text = 10
-        SalesAnalysis_Frm.Focus()
+        SalesAnalysis_Frm.Activate()
 
     End Sub
 
@@ -80,7 +80,7 @@ Partial Public Class Main_Frm
         InvoicingCollection_Frm.Reset()
         InvoicingCollection_Frm.Type_Cbx.Text = "Invoices"
         InvoicingCollection_Frm.Status_Cbx.Text = "Overdue"
-        InvoicingCollection_Frm.Focus()
+        InvoicingCollection_Frm.Activate()
 
     End Sub
 
@@ -97,7 +97,7 @@ Partial Public Class Main_Frm
         ' Index 0 is taken as the balance sheet and 1 as profit and loss, so this depends on the
         ' item order in Stat_Type_Lst.
         FinancialStatements_Frm.Stat_Type_Lst.SelectedIndex = 0
-        FinancialStatements_Frm.Focus()
+        FinancialStatements_Frm.Activate()
 
     End Sub
 
@@ -112,7 +112,7 @@ Partial Public Class Main_Frm
         FinancialStatements_Frm.Show()
         FinancialStatements_Frm.Reset_Btm.PerformClick()
         FinancialStatements_Frm.Stat_Type_Lst.SelectedIndex = 1
-        FinancialStatements_Frm.Focus()
+        FinancialStatements_Frm.Activate()
 
     End Sub
 
@@ -128,7 +128,7 @@ Partial Public Class Main_Frm
         InvoicingCollection_Frm.Reset()
         InvoicingCollection_Frm.Type_Cbx.Text = "Receipts"
         InvoicingCollection_Frm.Status_Cbx.Text = "Unapplied"
-        InvoicingCollection_Frm.Focus()
+        InvoicingCollection_Frm.Activate()
 
     End Sub
 
@@ -146,11 +146,11 @@ Partial Public Class Main_Frm
 
             Control_Frm.MdiParent = Me
             Control_Frm.Show()
-            Control_Frm.Focus()
+            Control_Frm.Activate()
             Control_Frm.InitialSetup_Btm.PerformClick()
             Control_Frm.FYSettings_Btm.PerformClick()
         Else
-            Control_Frm.Focus()
+            Control_Frm.Activate()
             Console.Beep()
             Status_Lbl.Text = _
                 "An entry is currently in progress! Please save your entry and try again."
@@ -169,12 +169,12 @@ Partial Public Class Main_Frm
 
             Control_Frm.MdiParent = Me
             Control_Frm.Show()
-            Control_Frm.Focus()
+            Control_Frm.Activate()
             Control_Frm.InitialSetup_Btm.PerformClick()
             Control_Frm.Imports_Btm.PerformClick()
             Control_Frm.New_Btm.PerformClick()
         Else
-            Control_Frm.Focus()
+            Control_Frm.Activate()
             Console.Beep()
             Status_Lbl.Text = _
                 "An entry is currently in progress! Please save your entry and try again."
@@ -193,12 +193,12 @@ Partial Public Class Main_Frm
 
             Control_Frm.MdiParent = Me
             Control_Frm.Show()
-            Control_Frm.Focus()
+            Control_Frm.Activate()
             Control_Frm.InitialSetup_Btm.PerformClick()
             Control_Frm.CompanyInfo_Btm.PerformClick()
             Control_Frm.CompanyName_Txt.Focus()
         Else
-            Control_Frm.Focus()
+            Control_Frm.Activate()
             Console.Beep()
             Status_Lbl.Text = _
                 "An entry is currently in progress! Please save your entry and try again."
@@ -217,12 +217,12 @@ Partial Public Class Main_Frm
 
             Control_Frm.MdiParent = Me
             Control_Frm.Show()
-            Control_Frm.Focus()
+            Control_Frm.Activate()
             Control_Frm.InitialSetup_Btm.PerformClick()
             Control_Frm.Imports_Btm.PerformClick()
             Control_Frm.ImportCustAcc_Btm.PerformClick()
         Else
-            Control_Frm.Focus()
+            Control_Frm.Activate()
             Console.Beep()
             Status_Lbl.Text = _
                 "An entry is currently in progress! Please save your entry and try again."
@@ -241,12 +241,12 @@ Partial Public Class Main_Frm
 
             Control_Frm.MdiParent = Me
             Control_Frm.Show()
-            Control_Frm.Focus()
+            Control_Frm.Activate()
             Control_Frm.InitialSetup_Btm.PerformClick()
             Control_Frm.Imports_Btm.PerformClick()
             Control_Frm.OB_Btm.PerformClick()
         Else
-            Control_Frm.Focus()
+            Control_Frm.Activate()
             Console.Beep()
             Status_Lbl.Text = _
                 "An entry is currently in progress! Please save your entry and try again."
@@ -313,11 +313,11 @@ Partial Public Class Main_Frm
 
             Control_Frm.MdiParent = Me
             Control_Frm.Show()
-            Control_Frm.Focus()
+            Control_Frm.Activate()
             Control_Frm.InitialSetup_Btm.PerformClick()
             Control_Frm.DBConfig_Btm.PerformClick()
         Else
-            Control_Frm.Focus()
+            Control_Frm.Activate()
             Console.Beep()
             Status_Lbl.Text = _
                 "An entry is currently in progress! Please save your entry and try again."
@@ -501,7 +501,7 @@ Partial Public Class Main_Frm
 
         CM_Frm.MdiParent = Me
         CM_Frm.Show()
-        CM_Frm.Focus()
+        CM_Frm.Activate()
 
     End Sub
 
@@ -517,11 +517,11 @@ Partial Public Class Main_Frm
 
             Control_Frm.MdiParent = Me
             Control_Frm.Show()
-            Control_Frm.Focus()
+            Control_Frm.Activate()
             Control_Frm.Tools_Btm.PerformClick()
             Control_Frm.BackupRestore_Btm.PerformClick()
         Else
-            Control_Frm.Focus()
+            Control_Frm.Activate()
             Console.Beep()
             Status_Lbl.Text = _
                 "An entry is currently in progress! Please save your entry and try again."
@@ -536,7 +536,7 @@ Partial Public Class Main_Frm
 
         ARAging_Frm.MdiParent = Me
         ARAging_Frm.Show()
-        ARAging_Frm.Focus()
+        ARAging_Frm.Activate()
 
     End Sub
 
@@ -595,7 +595,7 @@ Partial Public Class Main_Frm
 
         FinancialSummary_Frm.MdiParent = Me
         FinancialSummary_Frm.Show()
-        FinancialSummary_Frm.Focus()
+        FinancialSummary_Frm.Activate()
 
     End Sub
 

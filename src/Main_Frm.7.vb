@@ -57,20 +57,20 @@ Partial Public Class Main_Frm
         ' MdiParent is set before Show so the report opens inside this window.
         CustActivitySummary_Frm.MdiParent = Me
         CustActivitySummary_Frm.Show()
-        CustActivitySummary_Frm.Focus()
+        CustActivitySummary_Frm.Activate()
     End Sub
     Private Sub CashBalance_Btm_Click(sender As Object, e As EventArgs) Handles CashBalance_Btm.Click
         On Error Resume Next
         CashBalance_Frm.MdiParent = Me
         CashBalance_Frm.Show()
-        CashBalance_Frm.Focus()
+        CashBalance_Frm.Activate()
 
     End Sub
     Private Sub Comparative_Analysis_Btm_Click(sender As Object, e As EventArgs) Handles Comparative_Analysis_Btm.Click
         On Error Resume Next
         ComparativeAnalysis_Frm.MdiParent = Me
         ComparativeAnalysis_Frm.Show()
-        ComparativeAnalysis_Frm.Focus()
+        ComparativeAnalysis_Frm.Activate()
     End Sub
 
     Private Sub Search_Txt_Click(sender As Object, e As EventArgs) Handles Search_Txt.Click
@@ -141,7 +141,7 @@ Partial Public Class Main_Frm
                 If g_rs.RecordCount = 1 Then
                     CustStatement_Frm.MdiParent = Me
                     CustStatement_Frm.Show()
-                    CustStatement_Frm.Focus()
+                    CustStatement_Frm.Activate()
                     CustStatement_Frm.AccID_Txt.Text = g_rs!Acc_ID.Value
                     CustStatement_Frm.AccCheckType = "ID"
                     CustStatement_Frm.CheckAccount()
@@ -172,7 +172,7 @@ Partial Public Class Main_Frm
                 If g_rs.RecordCount = 1 Then
                     SO_Frm.MdiParent = Me
                     SO_Frm.Show()
-                    SO_Frm.Focus()
+                    SO_Frm.Activate()
                     ' The number and fiscal year are copied from the matched row before FindEntry
                     ' is called on the entry screen.
                     SO_Frm.TransNo_Txt.Text = g_rs!Trans_No.Value
@@ -207,7 +207,7 @@ Partial Public Class Main_Frm
 
                     SI_Frm.MdiParent = Me
                     SI_Frm.Show()
-                    SI_Frm.Focus()
+                    SI_Frm.Activate()
                     SI_Frm.TransNo_Txt.Text = g_rs!Trans_No.Value
                     SI_Frm.TransNo = g_rs!Trans_No.Value
                     SI_Frm.FiscalYear_Cbx.Text = g_rs!Fiscal_Year.Value
@@ -243,7 +243,7 @@ Partial Public Class Main_Frm
 
                         JE_Frm.MdiParent = Me
                         JE_Frm.Show()
-                        JE_Frm.Focus()
+                        JE_Frm.Activate()
                         JE_Frm.TransNo_Txt.Text = g_rs!Trans_No.Value
                         JE_Frm.TransNo = g_rs!Trans_No.Value
                         JE_Frm.FiscalYear_Cbx.Text = g_rs!Fiscal_Year.Value
@@ -252,7 +252,7 @@ Partial Public Class Main_Frm
 
                         GE_Frm.MdiParent = Me
                         GE_Frm.Show()
-                        GE_Frm.Focus()
+                        GE_Frm.Activate()
                         GE_Frm.TransNo_Txt.Text = g_rs!Trans_No.Value
                         GE_Frm.TransNo = g_rs!Trans_No.Value
                         GE_Frm.FiscalYear_Cbx.Text = g_rs!Fiscal_Year.Value
@@ -261,7 +261,7 @@ Partial Public Class Main_Frm
 
                         SI_Frm.MdiParent = Me
                         SI_Frm.Show()
-                        SI_Frm.Focus()
+                        SI_Frm.Activate()
                         SI_Frm.TransNo_Txt.Text = g_rs!Trans_No.Value
                         SI_Frm.TransNo = g_rs!Trans_No.Value
                         SI_Frm.FiscalYear_Cbx.Text = g_rs!Fiscal_Year.Value
@@ -270,7 +270,7 @@ Partial Public Class Main_Frm
 
                         SO_Frm.MdiParent = Me
                         SO_Frm.Show()
-                        SO_Frm.Focus()
+                        SO_Frm.Activate()
                         SO_Frm.TransNo_Txt.Text = g_rs!Trans_No.Value
                         SO_Frm.TransNo = g_rs!Trans_No.Value
                         SO_Frm.FiscalYear_Cbx.Text = g_rs!Fiscal_Year.Value
@@ -279,7 +279,7 @@ Partial Public Class Main_Frm
 
                         RC_Frm.MdiParent = Me
                         RC_Frm.Show()
-                        RC_Frm.Focus()
+                        RC_Frm.Activate()
                         RC_Frm.TransNo_Txt.Text = g_rs!Trans_No.Value
                         RC_Frm.TransNo = g_rs!Trans_No.Value
                         RC_Frm.FiscalYear_Cbx.Text = g_rs!Fiscal_Year.Value
@@ -288,7 +288,7 @@ Partial Public Class Main_Frm
 
                         CM_Frm.MdiParent = Me
                         CM_Frm.Show()
-                        CM_Frm.Focus()
+                        CM_Frm.Activate()
                         CM_Frm.TransNo_Txt.Text = g_rs!Trans_No.Value
                         CM_Frm.TransNo = g_rs!Trans_No.Value
                         CM_Frm.FiscalYear_Cbx.Text = g_rs!Fiscal_Year.Value

@@ -138,7 +138,7 @@ Partial Public Class SI_Frm
 
             SO_Frm.MdiParent = Main_Frm
             SO_Frm.Show()
-            SO_Frm.Focus()
+            SO_Frm.Activate()
             SO_Frm.TransNo = _SOTransNo
             SO_Frm.FiscalYear = _SOFiscalYear
             SO_Frm.TransType = "SO"
@@ -284,7 +284,7 @@ L0:
         Control_Frm.Close()
         Control_Frm.MdiParent = Main_Frm
         Control_Frm.Show()
-        Control_Frm.Focus()
+        Control_Frm.Activate()
         ' Initial setup is opened first, then the local settings page that holds TaxRate_Txt.
         Control_Frm.InitialSetup_Btm.PerformClick()
         Control_Frm.LocalSettings_Btm.PerformClick()

@@ -397,7 +397,7 @@ err_:
         On Error Resume Next
         SI_Frm.MdiParent = Main_Frm
         SI_Frm.Show()
-        SI_Frm.Focus()
+        SI_Frm.Activate()
         ' Order matters: the invoice form is reset first, then given this order's ID, and only
         ' then does FindSO run.
         SI_Frm.CreateNew()

@@ -125,7 +125,7 @@ Partial Public Class SO_Frm
 
         Control_Frm.MdiParent = Main_Frm
         Control_Frm.Show()
-        Control_Frm.Focus()
+        Control_Frm.Activate()
         ' InitialSetup is clicked before LocalSettings, and only then does focus move to the tax
         ' rate field.
         Control_Frm.InitialSetup_Btm.PerformClick()

@@ -223,6 +223,25 @@ Public Class EntryFormTests
                       End Function)
     End Function
 
+    ''' <summary>A journal entry in progress, its grid holding the focus, comes to the front again
+    ''' from the home screen's Journal Entry button.</summary>
+    <Fact>
+    Public Sub JournalEntryInProgressComesToTheFrontFromTheHomeScreen()
+        Dim front = Ui.Run(Function()
+                               Dim je = OpenNew(Of JE_Frm)(Function(h) h.Entries_Btm, Function(h) h.Button3)
+                               je.TransDesc_Txt.Text = "in progress"
+                               TypeCell(je.DG_Entry, 0, 0, "Cash on Hand")
+                               je.DG_Entry.CurrentCell = je.DG_Entry(3, 0)
+                               je.DG_Entry.BeginEdit(True)
+                               je.DG_Entry.EditingControl.Focus()
+                               Program.Main.Home_Btm.PerformClick()
+                               MyProject.Forms.MainC_Frm.Entries_Btm.PerformClick()
+                               MyProject.Forms.MainC_Frm.Button3.PerformClick()
+                               Return Program.Main.ActiveMdiChild Is je
+                           End Function)
+        Assert.True(front)
+    End Sub
+
     <Fact>
     Public Sub GuidedEntryPostsItsTaxLineAndIsFoundAgain()
         Dim exp = NewAccount("601", "Expense", "Expense"), cash = NewAccount("102", "Asset", "Cash")

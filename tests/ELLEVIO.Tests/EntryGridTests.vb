@@ -79,4 +79,33 @@ Public Class EntryGridTests
         Assert.Equal({exp(0), cash(1)}, found)
     End Sub
 
+    ''' <summary>An account name typed or picked in the entry row and left with Tab: the ID that the
+    ''' lookup writes into the cell Tab has opened stays once the user leaves that cell.</summary>
+    <Fact>
+    Public Sub AccountNamesLeftWithTabFromTheEntryRowsKeepTheirIds()
+        Dim ids = Ui.Run(Function()
+                             Dim je = T.OpenNew(Of JE_Frm)(Function(h) h.Entries_Btm, Function(h) h.Button3)
+                             Dim typed = TabFromName(je.DG_Entry, "Cash on Hand", False)
+                             Dim ge = T.OpenNew(Of GE_Frm)(Function(h) h.Entries_Btm, Function(h) h.Button4)
+                             ge.TransactionType_Cbx.SelectedItem = "Expenses Payment"
+                             Return {typed, TabFromName(ge.Dr_Entry, "General Expenses", True), TabFromName(ge.Cr_Entry, "Bank Account", False)}
+                         End Function)
+        Assert.Equal({"1020001", "6010001", "1020002"}, ids)
+    End Sub
+
+    ''' <summary>As a user does: enters the entry row's name cell, types or picks the name, presses Tab
+    ''' and leaves the ID cell it moves to; gives back that cell's value.</summary>
+    Private Shared Function TabFromName(ByVal grid As DataGridView, ByVal name As String, ByVal pick As Boolean) As String
+        Dim row = grid.NewRowIndex
+        grid.Focus()
+        grid.CurrentCell = grid(0, row)
+        grid.BeginEdit(True)
+        Dim box = CType(grid.EditingControl, ComboBox)
+        If pick Then box.SelectedIndex = box.Items.IndexOf(name) Else box.Text = name
+        GetType(DataGridView).GetMethod("ProcessDialogKey", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(grid, {Keys.Tab})
+        Application.DoEvents()
+        grid.CurrentCell = grid(3, row)
+        Return CStr(grid(1, row).Value)
+    End Function
+
 End Class
