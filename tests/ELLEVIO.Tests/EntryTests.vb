@@ -9,13 +9,6 @@ Public Class EntryTests
         Program.Reset()
     End Sub
 
-    ''' <summary>A customer account under the customer group beneath 101, with its address.</summary>
-    Private Shared Function NewCustomer() As String
-        Dim name = "Cust " & Guid.NewGuid().ToString("N").Substring(0, 8)
-        Data.NewCustomer(name)
-        Return name
-    End Function
-
     ''' <summary>An open year and the tax rate, as the program reads them.</summary>
     Private Shared Sub Prepare(ByVal taxRate As Decimal)
         Program.Start()
@@ -48,9 +41,8 @@ Public Class EntryTests
     <Fact>
     Public Sub SalesInvoiceNewThenSaveStoresTheInvoice()
         Prepare(10D)
-        Dim customer = NewCustomer()
+        Dim cust = EntryFormTests.NewCustomer(), customer = cust(0), acc = cust(1)
         Dim id = SaveInvoice(customer, "2", "50")
-        Dim acc = Data.Value("select Acc_ID from COA where Account = ?", customer)
         Assert.NotEqual("", id)
         Assert.Equal(110D, CDec(Data.Value("select Total from SI where Trans_ID = ?", id)))
         Assert.Equal(110D, CDec(Data.Value("select Debit from GL where Trans_ID = ? and Acc_ID = ?", id, acc)))
@@ -62,9 +54,8 @@ Public Class EntryTests
     <Fact>
     Public Sub SalesInvoiceEditedThenDeletedMovesTheCustomersBalance()
         Prepare(10D)
-        Dim customer = NewCustomer()
+        Dim cust = EntryFormTests.NewCustomer(), customer = cust(0), acc = cust(1)
         Dim id = SaveInvoice(customer, "2", "50")
-        Dim acc = Data.Value("select Acc_ID from COA where Account = ?", customer)
         Ui.Run(Sub()
                    Dim si = MyProject.Forms.SI_Frm
                    si.Edit_Btm.PerformClick()
@@ -84,7 +75,7 @@ Public Class EntryTests
     <Fact>
     Public Sub ReceiptIsAppliedToTheInvoice()
         Prepare(10D)
-        Dim customer = NewCustomer()
+        Dim cust = EntryFormTests.NewCustomer(), customer = cust(0), acc = cust(1)
         Dim invoice = SaveInvoice(customer, "2", "50")
         Dim receipt = Ui.Run(Function()
                                  MyProject.Forms.MainC_Frm.Sales_Btm.PerformClick()
@@ -104,7 +95,6 @@ Public Class EntryTests
         Assert.Equal("Partially Paid", Data.Value("select Status from SI where Trans_ID = ?", invoice))
         Assert.Equal("Applied", Data.Value("select Status from RC where Trans_ID = ?", receipt))
         Assert.Equal(invoice, Data.Value("select Inv_Trans_ID from RC_Details where Trans_ID = ?", receipt))
-        Dim acc = Data.Value("select Acc_ID from COA where Account = ?", customer)
         Assert.Equal(40D, CDec(Data.Value("select Credit from GL where Trans_ID = ? and Acc_ID = ?", receipt, acc)))
         Assert.Equal(70D, CDec(Data.Value("select Period12 from Balances where Acc_ID = ?", acc)))
     End Sub
@@ -127,7 +117,7 @@ Public Class EntryTests
     <Fact>
     Public Sub CreditMemoGridComputesLineAndTotals()
         Prepare(8D)
-        Dim customer = NewCustomer()
+        Dim cust = EntryFormTests.NewCustomer(), customer = cust(0), acc = cust(1)
         Dim shown = Ui.Run(Function()
                                MyProject.Forms.MainC_Frm.Entries_Btm.PerformClick()
                                MyProject.Forms.MainC_Frm.CreditMemo_Btm2.PerformClick()
@@ -147,7 +137,6 @@ Public Class EntryTests
         Assert.Equal(customer & " Ltd", shown(1))
         Assert.Equal({FormatCurrency(37.5), FormatCurrency(3), FormatCurrency(40.5)}, shown.Skip(2).Take(3).ToArray())
         Assert.Equal(40.5D, CDec(Data.Value("select Total from CM where Trans_ID = ?", shown(5))))
-        Dim acc = Data.Value("select Acc_ID from COA where Account = ?", customer)
         Assert.Equal(40.5D, CDec(Data.Value("select Credit from GL where Trans_ID = ? and Acc_ID = ?", shown(5), acc)))
         Assert.Equal(3D, CDec(Data.Value("select Debit from GL where Trans_ID = ? and Acc_ID = '2030003'", shown(5))))
         Assert.Equal(-40.5D, CDec(Data.Value("select Period12 from Balances where Acc_ID = ?", acc)))
@@ -165,8 +154,7 @@ Public Class EntryTests
     <Fact>
     Public Sub InvoicingCollectionListsAndFiltersInvoices()
         Prepare(0D)
-        Dim customer = NewCustomer()
-        Dim acc = Data.Value("select Acc_ID from COA where Account = ?", customer)
+        Dim cust = EntryFormTests.NewCustomer(), customer = cust(0), acc = cust(1)
         Dim day = Today.ToString("yyyy-MM-dd 00:00:00")
         For Each inv In {"Open", "Paid"}
             Data.Execute("insert into SI (Trans_ID, SI_No, Fiscal_Year, Trans_Date, SI_Date, Due_Date, CustomerAcc_ID, Status, Total, AmtPaid) values (?, '1', ?, ?, ?, ?, ?, ?, 100, 0)", acc & "-" & inv, CStr(Today.Year), day, day, day, acc, inv)
@@ -184,8 +172,7 @@ Public Class EntryTests
     <Fact>
     Public Sub InvoicingCollectionReceiptAppliedToTwoInvoicesIsFullyApplied()
         Prepare(0D)
-        Dim customer = NewCustomer()
-        Dim acc = Data.Value("select Acc_ID from COA where Account = ?", customer)
+        Dim cust = EntryFormTests.NewCustomer(), customer = cust(0), acc = cust(1)
         Dim day = Today.ToString("yyyy-MM-dd 00:00:00")
         Data.Execute("insert into RC (Trans_ID, RC_No, Fiscal_Year, Trans_Date, RC_Date, CustomerAcc_ID, Status, Amount) values (?, '1', ?, ?, ?, ?, 'Applied', 200)", acc & "-RC", CStr(Today.Year), day, day, acc)
         For Each amt In {"110", "90"}
@@ -203,8 +190,7 @@ Public Class EntryTests
     <Fact>
     Public Sub InvoicingCollectionOutstandingAndOverdueListTheRowsSoLabelled()
         Prepare(0D)
-        Dim customer = NewCustomer()
-        Dim acc = Data.Value("select Acc_ID from COA where Account = ?", customer)
+        Dim cust = EntryFormTests.NewCustomer(), customer = cust(0), acc = cust(1)
         For Each inv In {"Open|0", "Open|-1", "Partially Paid|1", "Partially Paid|-1"}
             Dim f = inv.Split("|"c)
             Data.Execute("insert into SI (Trans_ID, Fiscal_Year, Trans_Date, Due_Date, CustomerAcc_ID, Status, Total, AmtPaid) values (?, ?, ?, ?, ?, ?, 100, 0)", acc & "-" & inv, CStr(Today.Year), Today.ToString("yyyy-MM-dd 00:00:00"), Today.AddDays(CInt(f(1))).ToString("yyyy-MM-dd 00:00:00"), acc, f(0))
@@ -222,8 +208,7 @@ Public Class EntryTests
     <Fact>
     Public Sub InvoicingCollectionJobAndSalespersonListsHoldTheCustomersOwn()
         Prepare(0D)
-        Dim customer = NewCustomer()
-        Dim acc = Data.Value("select Acc_ID from COA where Account = ?", customer)
+        Dim cust = EntryFormTests.NewCustomer(), customer = cust(0), acc = cust(1)
         Data.Execute("insert into SI (Trans_ID, Fiscal_Year, Trans_Date, CustomerAcc_ID, Status, Total, Job, Salesperson) values (?, ?, ?, ?, 'Open', 100, ?, ?)", acc & "-J", CStr(Today.Year), Today.ToString("yyyy-MM-dd 00:00:00"), acc, "Job " & acc, "Rep " & acc)
         Dim lists = OnInvoicingCollection(Function(ic)
                                               ic.Customer_Cbx.Text = customer
@@ -285,7 +270,7 @@ Public Class EntryTests
         Dim company = "Co " & Guid.NewGuid().ToString("N").Substring(0, 8)
         Data.Execute("update InitialSettings set CompanyName = ?", company)
         Prepare(0D)
-        Dim customer = NewCustomer()
+        Dim customer = EntryFormTests.NewCustomer()(0)
         Dim local = Ui.Run(Function() GlobalSubs.LocalFolderPath)
         Dim template = Path.Combine(local, "Sales Order Template.xls")
         If Not File.Exists(template) Then File.Copy(Path.Combine(Path.GetDirectoryName(GetType(EntryTests).Assembly.Location), "Sales Order Template.xls"), template)
