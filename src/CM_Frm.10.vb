@@ -6,6 +6,7 @@ Partial Public Class CM_Frm
         On Error GoTo Err_
 
         Dim start_time As DateTime = DateTime.Now
+        Dim WorkbookOpened As Boolean = False
         Dim template_file_name As String = LocalFolderPath & "\Credit Memo Template.xls"
         Dim Pdf_File As String = SIFolder & "\Credit Memo - " & TransID_Txt.Text & ".pdf"
         Dim Export_File As String = Pdf_File
@@ -28,6 +29,7 @@ Partial Public Class CM_Frm
                 ExcelApplication = New Microsoft.Office.Interop.Excel.Application()
                 ExcelWorkbook = ExcelApplication.Workbooks.Open(template_file_name, , False)
             End If
+            WorkbookOpened = True
 
             ExcelWorkbook.Worksheets(1).cells(3, 1).value = InitialSettings.CompanyName
             ExcelWorkbook.Worksheets(1).cells(4, 1).value = CompanyStreet_Lbl.Text
@@ -145,8 +147,17 @@ Partial Public Class CM_Frm
 
         Exit Sub
 Err_:
-        ' Every failure after On Error ends here with the same message, and the workbook is left
-        ' as it was.
+        ' Every failure after On Error ends here with the same message. A workbook this run opened
+        ' is closed without saving, and Excel is ended.
+        On Error GoTo -1
+        On Error Resume Next
+        If WorkbookOpened Then
+            ExcelWorkbook.Close(SaveChanges:=False)
+            ExcelWorkbook = Nothing
+        End If
+        If Not ExcelApplication Is Nothing Then
+            Call End_Excel_App(start_time, DateTime.Now)
+        End If
         MsgBox("An error has occurred. Please try again later!", vbOKOnly, Me.Text)
     End Sub
 End Class
