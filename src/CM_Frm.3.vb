@@ -382,6 +382,8 @@ Partial Public Class CM_Frm
             End If
 200:
         End If
+        T.Close()
+        CN.Close()
     End Sub
     ''' <summary>
     ''' One handler serves both date pickers and tells them apart by control Name. Renaming either
