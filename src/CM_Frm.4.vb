@@ -121,8 +121,8 @@ Partial Public Class CM_Frm
         dbRecordset1.Open(dbCommand, dbConnection1, ADODB.CursorTypeEnum.adOpenDynamic, _
                             ADODB.LockTypeEnum.adLockOptimistic)
 
-        ' When there is no CM row, the memo fields and MemoSubtotal, MemoTax and MemoTotal keep
-        ' their earlier values, and the totals below are formatted from those.
+        ' When there is no CM row, the memo fields are cleared and MemoSubtotal, MemoTax and
+        ' MemoTotal are set to zero before the totals below are formatted.
         If dbRecordset1.RecordCount > 0 Then
             Edit_Btm.Enabled = True
             Delete_Btm.Enabled = True
@@ -150,6 +150,22 @@ Partial Public Class CM_Frm
                 TaxOverride_Chx.Checked = False
             End If
 
+        Else
+            Customer_Cbx.Text = ""
+            CustomerName_Lbl.Text = ""
+            CustomerStreetNo_Lbl.Text = ""
+            CustomerCity_Lbl.Text = ""
+            CustomerZipCode_Lbl.Text = ""
+            CustomerPhoneNo_Lbl.Text = ""
+            SalesAcc_Cbx.Text = ""
+            MemoNo_Txt.Text = ""
+            CustomerID_Txt.Text = ""
+            Job_Txt.Text = ""
+            Status_Lbl.Text = ""
+            MemoSubtotal = 0
+            MemoTotal = 0
+            MemoTax = 0
+            TaxOverride_Chx.Checked = False
         End If
 
         dbRecordset1.Close()
@@ -215,6 +231,10 @@ ExitHandler:
 ' If the database is reported as disconnected after the check, the form is disposed. Otherwise a
 ' generic message is shown.
 ErrHandler:
+        If Not dbRecordset1 Is Nothing AndAlso dbRecordset1.State <> ADODB.ObjectStateEnum.adStateClosed Then dbRecordset1.Close()
+        If Not dbRecordset2 Is Nothing AndAlso dbRecordset2.State <> ADODB.ObjectStateEnum.adStateClosed Then dbRecordset2.Close()
+        If Not dbConnection1 Is Nothing AndAlso dbConnection1.State <> ADODB.ObjectStateEnum.adStateClosed Then dbConnection1.Close()
+        If Not dbConnection2 Is Nothing AndAlso dbConnection2.State <> ADODB.ObjectStateEnum.adStateClosed Then dbConnection2.Close()
         DBCheckCommunicated()
         If DBConnected = False Then
             Me.Dispose()
@@ -428,8 +448,8 @@ ErrHandler:
     End Sub
     ''' <summary>
     ''' Accepts digits, '-', a single '.', Backspace, Enter and Escape, and drops every other key. A
-    ''' '.' is rejected when the text already contains one. A '0' is rejected while the text starts
-    ''' with '0'.
+    ''' '.' is rejected when the text keeps one outside the selection. A '0' is rejected when the
+    ''' resulting text would start with '00'.
     ''' </summary>
     Private Sub Tax_Txt_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles Tax_Txt.KeyPress
         On Error Resume Next
@@ -438,7 +458,7 @@ ErrHandler:
             If e.KeyChar = "-" Then
                 e.Handled = False
             ElseIf e.KeyChar = "." Then
-                If Tax_Txt.Text.Contains(".") Then
+                If Tax_Txt.Text.Contains(".") AndAlso Not Tax_Txt.SelectedText.Contains(".") Then
                     e.Handled = True
                 Else
                     e.Handled = False
@@ -454,7 +474,7 @@ ErrHandler:
             End If
         Else
             If e.KeyChar = "0" Then
-                If Tax_Txt.Text.StartsWith("0") Then
+                If Tax_Txt.Text.Remove(Tax_Txt.SelectionStart, Tax_Txt.SelectionLength).Insert(Tax_Txt.SelectionStart, "0").StartsWith("00") Then
                     e.Handled = True
                 End If
             Else

@@ -85,6 +85,13 @@ Namespace ADODB
             Conn = Nothing
         End Sub
 
+        ''' <summary>1 (adStateOpen) while open, else 0.</summary>
+        Public ReadOnly Property State As Integer
+            Get
+                Return If(IsOpen, 1, 0)
+            End Get
+        End Property
+
         Public ReadOnly Property RecordCount As Integer
             Get
                 Return Rows.Count - If(Deleted, 1, 0)
