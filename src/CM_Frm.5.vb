@@ -363,6 +363,8 @@ Partial Public Class CM_Frm
                                 MsgBox("Transaction date cannot be changed to a date in a fiscal year other than the original Fiscal Year of that entry!" & vbNewLine & vbNewLine & "Please select a date that falls under the same Fiscal Year", MsgBoxStyle.OkOnly, Me.Text)
                                 Console.Beep()
                                 TransDate_Dtp.Focus()
+                                rs.Close()
+                                myConnection.Close()
                                 Exit Sub
                             End If
                         End If
@@ -374,6 +376,8 @@ Partial Public Class CM_Frm
 
                         MsgBox("The selected date falls in a close Fscal Year. No Entries can be made to a close Fiscal Year!" & vbNewLine & "Please select another date in an open Fiscal year", MsgBoxStyle.OkOnly, Me.Text)
                         TransDate_Dtp.Focus()
+                        rs.Close()
+                        myConnection.Close()
 
                         Exit Sub
                     End If
@@ -387,6 +391,8 @@ Partial Public Class CM_Frm
             ' Reached when no fiscal year range holds the date.
             MsgBox("Please select a valid date that falls in an open Fiscal Year!", MsgBoxStyle.OkOnly, Me.Text)
             TransDate_Dtp.Focus()
+            rs.Close()
+            myConnection.Close()
 
             Exit Sub
 
@@ -504,7 +510,7 @@ Partial Public Class CM_Frm
 
                 Else
 
-                    DG_Entry.Item(3, i).Value = DG_Entry.Item(0, i).Value * DG_Entry.Item(2, i).Value
+                    If IsNumeric(DG_Entry.Item(2, i).Value) Then DG_Entry.Item(3, i).Value = DG_Entry.Item(0, i).Value * DG_Entry.Item(2, i).Value
 
                     DG_Entry.Item(0, i).Style.BackColor = Color.White
 
@@ -584,6 +590,8 @@ Partial Public Class CM_Frm
         Exit Sub
 
 L1:
+        If rs.State <> ObjectStateEnum.adStateClosed Then rs.Close()
+        If myConnection.State <> ObjectStateEnum.adStateClosed Then myConnection.Close()
         MsgBox("An error has occurred. Please try again later!", MsgBoxStyle.OkOnly, Me.Text)
     End Sub
 
