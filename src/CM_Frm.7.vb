@@ -49,7 +49,7 @@ Partial Public Class CM_Frm
         MemoNo_Txt.BackColor = Color.White
         CustomerID_Txt.BackColor = Color.White
         TaxOverride_Chx.Enabled = True
-        If TaxOverride_Chx.Checked = True Then Tax_Txt.BackColor = Color.White : Tax_Txt.ReadOnly = False Else Tax_Txt.BackColor = Color.WhiteSmoke : Tax_Txt.ReadOnly = False
+        If TaxOverride_Chx.Checked = True Then Tax_Txt.BackColor = Color.White : Tax_Txt.ReadOnly = False Else Tax_Txt.BackColor = Color.WhiteSmoke : Tax_Txt.ReadOnly = True
         Job_Txt.ReadOnly = False
         Job_Txt.ReadOnly = False
         Job_Txt.BackColor = Color.White
