@@ -1,6 +1,8 @@
 Partial Public Class CM_Frm
     Inherits System.Windows.Forms.Form
 
+    Private ReadOnly RegularLevel0fFont As New Font("Level0f", 8.25, FontStyle.Regular)
+
     Private Sub Edit_Btm_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Edit_Btm.Click
         On Error Resume Next
         ' The lock is checked from the transaction date. The message shows the FiscalYear field,
@@ -80,7 +82,7 @@ Partial Public Class CM_Frm
         ' Cell styles set earlier take precedence over the grid defaults, so each existing cell is
         ' painted white as well.
         For R = 0 To DG_Entry.RowCount - 1 : For C = 0 To DG_Entry.Columns.Count - 1 : DG_Entry.Item(C, R).Style.BackColor = Color.White : Next : Next
-        Dim F As New Font("Level0f", 8.25, FontStyle.Regular)
+        Dim F As Font = RegularLevel0fFont
         Item.HeaderCell.Style.Font = F
         UnitPrice.HeaderCell.Style.Font = F
         Qty.HeaderCell.Style.Font = F
@@ -189,7 +191,7 @@ Partial Public Class CM_Frm
     End Sub
     Private Sub TransNo_Txt_LostFocus(ByVal sender As Object, ByVal e As EventArgs) Handles TransNo_Txt.LostFocus
         On Error Resume Next
-        Dim F As New Font("Level0f", 8.25, FontStyle.Regular)
+        Dim F As Font = RegularLevel0fFont
         TransNo_Lbl.BackColor = Color.Transparent
         TransNo_Lbl.Font = F
         TransNo_Lbl.ForeColor = Color.Black
