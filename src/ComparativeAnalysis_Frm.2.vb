@@ -126,6 +126,7 @@ Partial Public Class ComparativeAnalysis_Frm
         FiscalYearP1_Cbx.Items.Clear()
         FiscalYearP2_Cbx.Items.Clear()
         MonthP1_Cbx.Items.Clear()
+        MonthP2_Cbx.Items.Clear()
 
         If InitialSettings.FYSet = True Then
             ' Month names are read from indexes 1 to 12, not 0 to 11.
