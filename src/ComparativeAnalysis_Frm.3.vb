@@ -761,6 +761,8 @@ Partial Public Class ComparativeAnalysis_Frm
         Exit Sub
 ' If the database no longer answers, the form is disposed instead of showing a message.
 Err_Handler:
+        If (rs.State And ObjectStateEnum.adStateOpen) = ObjectStateEnum.adStateOpen Then rs.Close()
+        If (cnn.State And ObjectStateEnum.adStateOpen) = ObjectStateEnum.adStateOpen Then cnn.Close()
         GlobalSubs.DBCheckCommunicated()
 
         If GlobalSubs.DBConnected = False Then
