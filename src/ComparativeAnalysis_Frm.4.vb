@@ -100,6 +100,7 @@ Partial Public Class ComparativeAnalysis_Frm
 
     Public Sub Populate_AccSelection_TV()
         Dim SQLX, SQLY As String, H As Integer, I As Integer, L As Integer
+        Dim CN1 As New ADODB.Connection
 
         Try
             ' With no first fiscal year chosen the grid is left as it was.
@@ -112,7 +113,6 @@ Partial Public Class ComparativeAnalysis_Frm
             KeepOnlySelectedItemsCMItem.Enabled = False
 
             Dim CN As New ADODB.Connection
-            Dim CN1 As New ADODB.Connection
             Dim Reco As New ADODB.Recordset
             Dim Reco2 As New ADODB.Recordset
 
@@ -254,6 +254,8 @@ Partial Public Class ComparativeAnalysis_Frm
                 MsgBox("An error has occurred. Please try again later!", MsgBoxStyle.OkOnly, Me.Text)
             End If
             Exit Sub
+        Finally
+            If CN1.State <> ObjectStateEnum.adStateClosed Then CN1.Close()
         End Try
     End Sub
 
@@ -274,6 +276,7 @@ Partial Public Class ComparativeAnalysis_Frm
                 DG_Filter.Item(l, h).Value = DG_Details.Item(l, h).Value
             Next l
         Next h
+        CN.Close()
     End Sub
 
     Public Sub Expand()
@@ -325,7 +328,7 @@ Partial Public Class ComparativeAnalysis_Frm
                     DG_Details.Item(7, RC).Value = "Y"
                 End If
 
-                Reco.Close() : CN.Close()
+                Reco.Close() : CN.Close() : CN1.Close()
             Else
                 ' Walking from the bottom up keeps the indexes of rows not yet visited valid while
                 ' rows are removed.
@@ -435,6 +438,7 @@ Partial Public Class ComparativeAnalysis_Frm
             If DG_Report.Rows.Count > 1 Then
                 DG_Report.ContextMenuStrip = ContextMenuStrip1
                 If e.Button = System.Windows.Forms.MouseButtons.Right Then
+                    RemoveHandler ContextMenuStrip1.Click, AddressOf ContextMenuStrip1_Click
                     AddHandler ContextMenuStrip1.Click, AddressOf ContextMenuStrip1_Click
                 End If
             Else
