@@ -301,13 +301,14 @@ L0:
         Dim Str1 As String
         If Period_Rbn.Checked Then
             FY = FiscalYear_Cbx.Text
-            ' Combo index 0 is fiscal month 1, hence SelectedIndex + 1. Both ends take the
-            ' fiscal-year text as the calendar year.
-            FromDate = DateSerial(FY, CInt(InitialSettings.FYMthsNo(FromPeriod_Cbx.SelectedIndex + 1).ToString), 1)
-            ' The string + 1 is numeric addition. Day 0 of the next month is the last day of this
-            ' one. Example: month 2 gives DateSerial(FY, 3, 0), which is the last day of February;
-            ' month 12 gives DateSerial(FY, 13, 0), which rolls over to 31 December.
-            ToDate = DateSerial(FY, InitialSettings.FYMthsNo(ToPeriod_Cbx.SelectedIndex + 1).ToString + 1, 0)
+            ' Combo index 0 is fiscal month 1. Both ends count months on from fiscal month 1 in
+            ' the fiscal-year text's calendar year; DateSerial carries months past 12 into the
+            ' next year.
+            FromDate = DateSerial(FY, CInt(InitialSettings.FYMthsNo(1).ToString) + FromPeriod_Cbx.SelectedIndex, 1)
+            ' Day 0 of the next month is the last day of this one. Example: with fiscal month 1 in
+            ' April, To index 11 gives DateSerial(FY, 16, 0), which rolls over to 31 March of the
+            ' next year.
+            ToDate = DateSerial(FY, CInt(InitialSettings.FYMthsNo(1).ToString) + ToPeriod_Cbx.SelectedIndex + 1, 0)
         Else
             FromDate = FromDate_Dtp.Value
             ToDate = ToDate_Dtp.Value
@@ -435,6 +436,9 @@ L0:
         DG_Report.ClearSelection()
         Exit Sub
 L0:
+        If RS2.State = 1 Then RS2.Close()
+        If RS1.State = 1 Then RS1.Close()
+        If CN2.State = 1 Then CN2.Close()
         If CN1.State = 1 Then CN1.Close()
         DBCheckCommunicated()
         If Not DBConnected Then
@@ -824,6 +828,7 @@ L0:
 
                 DG_Report.ContextMenuStrip = ContextMenuStrip1
                 If e.Button = MouseButtons.Right Then
+                    RemoveHandler ContextMenuStrip1.Click, AddressOf ContextMenuStrip1_Click
                     AddHandler ContextMenuStrip1.Click, AddressOf ContextMenuStrip1_Click
                 End If
 
