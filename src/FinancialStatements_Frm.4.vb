@@ -137,9 +137,14 @@ Partial Public Class FinancialStatements_Frm
             Next i
             Conn1.Close()
         End If
+        If Conn2.State = ADODB.ObjectStateEnum.adStateOpen Then Conn2.Close()
         Exit Sub
 
 Err_:
+        If Not rs2 Is Nothing AndAlso rs2.State <> ADODB.ObjectStateEnum.adStateClosed Then rs2.Close()
+        If Not Rs Is Nothing AndAlso Rs.State <> ADODB.ObjectStateEnum.adStateClosed Then Rs.Close()
+        If Not Conn2 Is Nothing AndAlso Conn2.State <> ADODB.ObjectStateEnum.adStateClosed Then Conn2.Close()
+        If Not Conn1 Is Nothing AndAlso Conn1.State <> ADODB.ObjectStateEnum.adStateClosed Then Conn1.Close()
         DBCheckCommunicated()
         ' If the database can no longer be reached the form closes itself. Otherwise the user is
         ' only told to retry.
@@ -170,6 +175,7 @@ Err_:
                 DG_Filter.Item(j, i).Value = DG_Details.Item(j, i).Value
             Next
         Next
+        Conn1.Close()
     End Sub
     Public Sub Expand()
         On Error Resume Next
@@ -198,6 +204,7 @@ Err_:
         If DG_Details.Item(5, Selected_row).Value = "Group" And DG_Details.Item(7, Selected_row).Value = "" Then
             Conn1 = New ADODB.Connection
             Conn2 = New ADODB.Connection
+            On Error GoTo Err_
 
             ' Set connecting string for COA_Table
             Conn1.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & FolderPath & DBFileName & ";Jet OLEDB:Database Password=YOUR_DB_PASSWORD"
@@ -243,6 +250,8 @@ Err_:
             End If
             Rs.Close()
             Conn2.Close()
+            Conn1.Close()
+            On Error Resume Next
         Else
             ' This walks backwards so that RemoveAt does not shift rows not yet visited. The
             ' Parent prefix match also removes grandchildren. For example, collapsing "11" removes
@@ -267,6 +276,16 @@ Err_:
         DG_Report.CurrentCell = DG_Report.Rows(Selected_row).Cells(0)
         DG_Report.Rows(Selected_row).Selected = True
         DG_Report.FirstDisplayedScrollingRowIndex = Selected_row
+        Exit Sub
+
+Err_:
+        For j = r - 1 To Selected_row + 1 Step -1
+            DG_Details.Rows.RemoveAt(j)
+        Next j
+        If rs2.State <> ADODB.ObjectStateEnum.adStateClosed Then rs2.Close()
+        If Rs.State <> ADODB.ObjectStateEnum.adStateClosed Then Rs.Close()
+        If Conn2.State <> ADODB.ObjectStateEnum.adStateClosed Then Conn2.Close()
+        If Conn1.State <> ADODB.ObjectStateEnum.adStateClosed Then Conn1.Close()
     End Sub
 
     Private Sub Expand_Btm_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
@@ -382,6 +401,7 @@ Err_:
             If DG_Report.Rows.Count > 1 Then
                 DG_Report.ContextMenuStrip = ContextMenuStrip1
                 If e.Button = Windows.Forms.MouseButtons.Right Then
+                    RemoveHandler ContextMenuStrip1.Click, AddressOf ContextMenuStrip1_Click
                     AddHandler ContextMenuStrip1.Click, AddressOf ContextMenuStrip1_Click
                 End If
             Else
