@@ -77,9 +77,9 @@ Partial Public Class FinancialStatements_Frm
 
                 RS.MoveNext()
             Loop
-            RS.Close()
-            CN.Close()
         End If
+        RS.Close()
+        CN.Close()
 
     End Sub
 
