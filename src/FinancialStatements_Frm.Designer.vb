@@ -1020,7 +1020,7 @@ Partial Class FinancialStatements_Frm
         '
         Me.AccountsOnly_Mitem.BackColor = System.Drawing.Color.White
         Me.AccountsOnly_Mitem.Name = "AccountsOnly_Mitem"
-        Me.AccountsOnly_Mitem.ShortcutKeys = CType((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.K), System.Windows.Forms.Keys)
+        Me.AccountsOnly_Mitem.ShortcutKeys = CType(((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.Shift) Or System.Windows.Forms.Keys.K), System.Windows.Forms.Keys)
         Me.AccountsOnly_Mitem.Size = New System.Drawing.Size(370, 34)
         Me.AccountsOnly_Mitem.Text = "Accounts Only"
         '
