@@ -311,6 +311,8 @@ Public Class FinancialSummary_Frm
 ' other error shows a generic message, and the labels keep whatever was written before the
 ' failure.
 ErrorHandler:
+        If RstADOrecordset.State <> ADODB.ObjectStateEnum.adStateClosed Then RstADOrecordset.Close()
+        If cnAdoConnection.State <> ADODB.ObjectStateEnum.adStateClosed Then cnAdoConnection.Close()
         Call DBCheckCommunicated()
         If DBConnected = False Then
             MyBase.Dispose()
@@ -427,6 +429,10 @@ ErrorHandler:
         Exit Sub
 
 ErrorHandler:
+        If rstADOCheck.State <> ADODB.ObjectStateEnum.adStateClosed Then rstADOCheck.Close()
+        If RstADOrecordset.State <> ADODB.ObjectStateEnum.adStateClosed Then RstADOrecordset.Close()
+        If AdoConnection.State <> ADODB.ObjectStateEnum.adStateClosed Then AdoConnection.Close()
+        If cnAdoConnection.State <> ADODB.ObjectStateEnum.adStateClosed Then cnAdoConnection.Close()
         Call DBCheckCommunicated()
         If DBConnected = False Then
             MyBase.Dispose()
