@@ -49,8 +49,8 @@ Partial Public Class GE_Frm
         TransNo_Txt.BackColor = Color.WhiteSmoke
         TransDesc_Txt.BackColor = Color.White
 
-        ' Every branch resets both due dates to today and clears the check and invoice numbers.
-        ' Only which fields are left open differs by type, so stored values must be typed again.
+        ' Each branch resets the locked due dates to today and clears the locked check or invoice
+        ' numbers. Fields left open for the type keep their stored values.
         If TransactionType_Cbx.Text = "Depreciation" Then
             CheckNo_Txt.ReadOnly = True
             CheckNo_Txt.BackColor = Color.WhiteSmoke
@@ -94,10 +94,8 @@ Partial Public Class GE_Frm
             InvoiceDueDate_Dtp.Enabled = True
 
             PaymentDueDate_Dtp.Value = Today
-            InvoiceDueDate_Dtp.Value = Today
 
             CheckNo_Txt.Text = ""
-            InvoiceNo_Txt.Text = ""
 
         ElseIf TransactionType_Cbx.Text = "Prepaid Expenses" Then
             CheckNo_Txt.ReadOnly = False
@@ -109,10 +107,8 @@ Partial Public Class GE_Frm
             PaymentDueDate_Dtp.Enabled = True
             InvoiceDueDate_Dtp.Enabled = False
 
-            PaymentDueDate_Dtp.Value = Today
             InvoiceDueDate_Dtp.Value = Today
 
-            CheckNo_Txt.Text = ""
             InvoiceNo_Txt.Text = ""
 
         ElseIf TransactionType_Cbx.Text = "Expenses Payment" Then
@@ -125,10 +121,8 @@ Partial Public Class GE_Frm
             PaymentDueDate_Dtp.Enabled = True
             InvoiceDueDate_Dtp.Enabled = False
 
-            PaymentDueDate_Dtp.Value = Today
             InvoiceDueDate_Dtp.Value = Today
 
-            CheckNo_Txt.Text = ""
             InvoiceNo_Txt.Text = ""
 
         ElseIf TransactionType_Cbx.Text = "Payment to Vendor" Then
@@ -141,10 +135,8 @@ Partial Public Class GE_Frm
             PaymentDueDate_Dtp.Enabled = True
             InvoiceDueDate_Dtp.Enabled = False
 
-            PaymentDueDate_Dtp.Value = Today
             InvoiceDueDate_Dtp.Value = Today
 
-            CheckNo_Txt.Text = ""
             InvoiceNo_Txt.Text = ""
 
         ElseIf TransactionType_Cbx.Text = "Other Payments" Then
@@ -157,10 +149,8 @@ Partial Public Class GE_Frm
             PaymentDueDate_Dtp.Enabled = True
             InvoiceDueDate_Dtp.Enabled = False
 
-            PaymentDueDate_Dtp.Value = Today
             InvoiceDueDate_Dtp.Value = Today
 
-            CheckNo_Txt.Text = ""
             InvoiceNo_Txt.Text = ""
 
         Else
@@ -560,9 +550,13 @@ Partial Public Class GE_Frm
 200:
         End If
 
+        RS.Close()
+        CN.Close()
         Exit Sub
 
 Err_Handler:
+        If RS IsNot Nothing AndAlso RS.State <> MSADO.ObjectStateEnum.adStateClosed Then RS.Close()
+        If CN IsNot Nothing AndAlso CN.State <> MSADO.ObjectStateEnum.adStateClosed Then CN.Close()
         ' If the database cannot be reached the form is disposed; otherwise only a message is
         ' shown.
         DBCheckCommunicated()
