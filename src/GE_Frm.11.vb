@@ -1,6 +1,9 @@
 Partial Public Class GE_Frm
     Inherits System.Windows.Forms.Form
 
+    Private ReadOnly BoldLevelFont As New Font("Level0f", 8.25, FontStyle.Bold)
+    Private ReadOnly RegularLevelFont As New Font("Level0f", 8.25, FontStyle.Regular)
+
     Private Sub Validate_Btm_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Validate_Btm.Click
         ' Any error raised during validation is suppressed.
         On Error Resume Next
@@ -365,14 +368,14 @@ Err_Handler:
 
 
     Private Sub TransactionType_Cbx_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TransactionType_Cbx.GotFocus
-        Dim SelectedStyle As New Font("Level0f", 8.25, FontStyle.Bold)
+        Dim SelectedStyle As Font = BoldLevelFont
         TransactionType_Lbl.BackColor = Color.FromArgb(242, 180, 9)
         TransactionType_Lbl.Font = SelectedStyle
         TransactionType_Lbl.ForeColor = Color.White
     End Sub
 
     Private Sub TransactionType_Cbx_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TransactionType_Cbx.LostFocus
-        Dim DeSelectedStyle As New Font("Level0f", 8.25, FontStyle.Regular)
+        Dim DeSelectedStyle As Font = RegularLevelFont
         TransactionType_Lbl.BackColor = Color.Transparent
         TransactionType_Lbl.Font = DeSelectedStyle
         TransactionType_Lbl.ForeColor = Color.Black
@@ -380,8 +383,8 @@ Err_Handler:
 
     Private Sub Cr_Entry_CellBeginEdit(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellCancelEventArgs) Handles Cr_Entry.CellBeginEdit
         On Error Resume Next
-        Dim GridNonStyle As New Font("Level0f", 8.25, FontStyle.Regular)
-        Dim GridStyle As New Font("Level0f", 8.25, FontStyle.Bold)
+        Dim GridNonStyle As Font = RegularLevelFont
+        Dim GridStyle As Font = BoldLevelFont
         ' Save stays disabled once a credit cell is edited, and Validate becomes the next step.
         Save_Btm.Enabled = False
         Validate_Btm.Enabled = True
