@@ -168,6 +168,8 @@ Catch_Err:
         Else
             MsgBox(Err.Description)
         End If
+        Main_Frm.Updates_PB.Visible = False
+        Main_Frm.Status_Lbl.Text = "Ready"
         Exit Sub
     End Sub
 
