@@ -87,6 +87,8 @@ Partial Public Class GE_Frm
 ' The error message appears only when the database check reports a connection. Otherwise the error
 ' passes silently.
 Err_Renamed:
+        If Rs.State <> ADODB.ObjectStateEnum.adStateClosed Then Rs.Close()
+        If DBCon.State <> ADODB.ObjectStateEnum.adStateClosed Then DBCon.Close()
         DBCheckCommunicated()
         If DBConnected Then
             MsgBox("An error has occurred. Please try again later!", , Me.Text)
@@ -196,8 +198,11 @@ Err_Renamed:
         System.Diagnostics.Process.Start(URL & "/entries.html")
     End Sub
 
+    Private RestoringTransType As Boolean
+
     Private Sub TransactionType_Cbx_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TransactionType_Cbx.SelectedIndexChanged
         On Error Resume Next
+        If RestoringTransType Then Exit Sub
 
         If EditMode = True Then
             If Dr_Entry.RowCount > 1 Or Cr_Entry.RowCount > 1 Then
@@ -206,7 +211,9 @@ Err_Renamed:
                 If CurrentTransType <> TransactionType_Cbx.SelectedItem.ToString Then
                     If MsgBox("Changing the transaction type will clear all accounts entered already in the grids! Are you sure you want to proceed?" & vbCrLf & "Click yes to clear the grids and change the transaction type or click no/cancel to continue with the current entry.", MsgBoxStyle.YesNoCancel, Me.Text) <> MsgBoxResult.Yes Then
                         ' On refusal the previous type is put back and the grids keep their rows.
+                        RestoringTransType = True
                         TransactionType_Cbx.Text = CurrentTransType
+                        RestoringTransType = False
                         Exit Sub
                     End If
                     Dr_Entry.ClearSelection()
@@ -373,6 +380,7 @@ Err_Renamed:
             Total.ReadOnly = True
             AutoCalculateAmt.ReadOnly = True
             CrAccount_Lbl.Text = "Cash Account"
+            DrAccount_Lbl.Text = ""
             TransTypeInfo_Lbl.Text = ""
             If EditMode = True Then
                 CrAccount = "Cash" : DrAccount = ""
