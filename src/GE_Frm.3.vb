@@ -44,7 +44,7 @@ Partial Public Class GE_Frm
                 PopulateFiscalYear()
             End If
         Catch EX As Exception
-
+            Main_Frm.Status_Lbl.Text = "Error: " & EX.Message
         End Try
     End Sub
 End Class
