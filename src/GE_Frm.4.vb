@@ -337,7 +337,7 @@ Partial Public Class GE_Frm
             TransNo_Txt.Focus()
 
         Catch ex As Exception
-
+            MsgBox(ex.Message, MsgBoxStyle.Critical, Me.Text)
         End Try
     End Sub
 
@@ -349,8 +349,8 @@ Partial Public Class GE_Frm
     Private Sub Dr_Entry_CellBeginEdit1(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellCancelEventArgs) Handles Dr_Entry.CellBeginEdit
         On Error Resume Next
 
-        Dim RegFont As New Font("Level0f", 8.25, FontStyle.Regular)
-        Dim BoldFont As New Font("Level0f", 8.25, FontStyle.Bold)
+        Static RegFont As New Font("Level0f", 8.25, FontStyle.Regular)
+        Static BoldFont As New Font("Level0f", 8.25, FontStyle.Bold)
         Save_Btm.Enabled = False
         Validate_Btm.Enabled = True
 
