@@ -62,6 +62,8 @@ Partial Public Class GE_Frm
                                    vbNewLine & "Please select a date that falls under the same Fiscal Year", MsgBoxStyle.OkOnly, Me.Text)
                                 Console.Beep()
                                 TransDate_Dtp.Focus()
+                                rs.Close()
+                                Cn.Close()
                                 Exit Sub
                             End If
                             ' This leaves rs on the matched fiscal year record, which the code at
@@ -72,6 +74,8 @@ Partial Public Class GE_Frm
                     Else
                         MsgBox("No Transactions can be made to a locked Fiscal Year!" & vbNewLine & "Fiscal Year " & rs.Fields("FY").Value & " is locked.", MsgBoxStyle.OkOnly, Me.Text)
                         TransDate_Dtp.Focus()
+                        rs.Close()
+                        Cn.Close()
                         Exit Sub
 
                     End If
@@ -82,6 +86,8 @@ Partial Public Class GE_Frm
             ' range contains the date.
             MsgBox("Activation is required for any new fiscal year! After activating the fiscal year, you will be able to post entries to it.", MsgBoxStyle.OkOnly, Me.Text)
             TransDate_Dtp.Focus()
+            rs.Close()
+            Cn.Close()
             Exit Sub
 
         End If
@@ -260,6 +266,8 @@ Partial Public Class GE_Frm
 
 ' Any runtime error in the checks ends here with a generic message, and Save stays as it was.
 L1:     MsgBox("An error has occurred. Please try again later!", MsgBoxStyle.OkOnly, Me.Text)
+        If (rs.State And ObjectStateEnum.adStateOpen) <> 0 Then rs.Close()
+        If (Cn.State And ObjectStateEnum.adStateOpen) <> 0 Then Cn.Close()
         Exit Sub
 
     End Sub
