@@ -19,6 +19,10 @@ Partial Public Class GE_Frm
         rs.Open(cmd, , CursorTypeEnum.adOpenStatic, LockTypeEnum.adLockOptimistic)
     End Sub
 
+    Private Shared Sub CloseIfOpen(ByVal conn As Connection)
+        If conn IsNot Nothing AndAlso conn.State <> ObjectStateEnum.adStateClosed Then conn.Close()
+    End Sub
+
     ''' <summary>
     ''' Loads the header, the GE details and the GL lines of one transaction into the form,
     ''' read-only. Each table is read on its own connection, which is opened and closed here.
@@ -80,8 +84,12 @@ Partial Public Class GE_Frm
             geConn.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & GlobalSubs.FolderPath & GlobalSubs.DBFileName & ";Jet OLEDB:Database Password=YOUR_DB_PASSWORD"
             geConn.Open()
             OpenRecordset(geRs, geSql, geConn, TransID)
-            ' Each GE field is written only when it is not null. A null field leaves the control
-            ' showing whatever it held before.
+            ' Each GE field is written only when it is not null. The invoice, check and due-date
+            ' controls are reset first; a null type leaves the type box showing what it held.
+            InvoiceNo_Txt.Text = ""
+            InvoiceDueDate_Dtp.Value = Today
+            CheckNo_Txt.Text = ""
+            PaymentDueDate_Dtp.Value = Today
             If geRs.RecordCount > 0 Then
                 If Not IsDBNull(geRs.Fields("Trans_Type").Value) Then
                     TransactionType_Cbx.Text = CStr(geRs.Fields("Trans_Type").Value)
@@ -188,6 +196,9 @@ Partial Public Class GE_Frm
 ' If the database can no longer be reached, the form is disposed. Any other failure shows a
 ' generic message and leaves the form partly filled.
 ErrorHandler:
+        CloseIfOpen(transConn)
+        CloseIfOpen(geConn)
+        CloseIfOpen(glConn)
         GlobalSubs.DBCheckCommunicated()
         If Not GlobalSubs.DBConnected Then
             MyBase.Dispose()
@@ -261,6 +272,8 @@ ErrorHandler:
         glConn.Close()
         Exit Sub
 ErrorHandler:
+        CloseIfOpen(coaConn)
+        CloseIfOpen(glConn)
         GlobalSubs.DBCheckCommunicated()
         If Not GlobalSubs.DBConnected Then
             MyBase.Dispose()
