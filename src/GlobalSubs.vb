@@ -176,9 +176,9 @@ Public Class GlobalSubs
         If rs.RecordCount > 0 Then
             rs.MoveFirst()
             For i = 0 To rs.RecordCount - 1
-                ' Both bounds are strict comparisons. When no fiscal year row matches, the
+                ' Both bounds are inclusive. When no fiscal year row matches, the
                 ' function returns the Boolean default, False.
-                If Convert.ToDateTime(Trans_Date) > rs.Fields("FirstDayinFY").Value And Convert.ToDateTime(Trans_Date) < rs.Fields("LastDayinFY").Value Then
+                If Convert.ToDateTime(Trans_Date) >= rs.Fields("FirstDayinFY").Value And Convert.ToDateTime(Trans_Date) <= rs.Fields("LastDayinFY").Value Then
                     If rs.Fields("Status").Value <> "Locked" Then
                         FYLocked = False
                         Exit For
@@ -274,6 +274,9 @@ Public Class GlobalSubs
         CalculateBalance(FiscalYear, Acc_ID)
         Exit Sub
 L0:
+        If APP2.State = ConnectionState.Open Then
+            APP2.Close()
+        End If
         If APP.State = ConnectionState.Open Then
             APP.RollbackTrans()
             APP.Close()
