@@ -724,6 +724,13 @@ errHandler:
         CalculateBalance(FiscalYear, Acc_ID)
         Exit Sub
 errHandler:
+        Dim AdjustError As Exception = Err.GetException()
+        If rs1.State = 1 Then
+            rs1.Close()
+        End If
+        If cn1.State = 1 Then
+            cn1.Close()
+        End If
         If cn2.State = 1 Then
             cn2.RollbackTrans()
             cn2.Close()
@@ -732,6 +739,7 @@ errHandler:
             cn3.RollbackTrans()
             cn3.Close()
         End If
+        Throw AdjustError
     End Sub
     Public Shared Sub LoopThruTables()
         On Error Resume Next
