@@ -184,7 +184,7 @@ Partial Public Class InvoicingCollection_Frm
         If Type_Cbx.Text = "Receipts" Then
             ' Receipts link through columns 1 and 7. The other report types use columns 1 and 6,
             ' so this test differs by type.
-            If e.ColumnIndex = 1 Or e.ColumnIndex = 7 Then
+            If (e.ColumnIndex = 1 Or e.ColumnIndex = 7) And e.RowIndex >= 0 Then
                 If DG_Report.Item(e.ColumnIndex, e.RowIndex).Value <> "" Then
                     ' The AppStarting cursor is not restored by JumpToDoc. The next CellMouseMove
                     ' sets it back to Hand or Default.
@@ -231,6 +231,7 @@ Partial Public Class InvoicingCollection_Frm
                                 SO_Frm.Show()
                                 SO_Frm.Activate()
                             End If
+                            DBConnection.Close()
                             Exit Sub
                         Else
                             ' Convert.ToString makes a null cell an empty string, so the query
@@ -261,6 +262,7 @@ Partial Public Class InvoicingCollection_Frm
                                 SI_Frm.Show()
                                 SI_Frm.Activate()
                             End If
+                            DBConnection.Close()
                             Exit Sub
                         Else
                             SQL = "select * from SI where SI.Trans_ID='" & Replace(Convert.ToString(DG_Report.Item(6, DG_Report.CurrentRow.Index).Value), "'", "''") & "'"
@@ -286,6 +288,7 @@ Partial Public Class InvoicingCollection_Frm
                                 SI_Frm.Show()
                                 SI_Frm.Activate()
                             End If
+                            DBConnection.Close()
                             Exit Sub
                         Else
                             ' Invoices link column 1 to the SI record itself.
@@ -310,6 +313,7 @@ Partial Public Class InvoicingCollection_Frm
                                 RC_Frm.Show()
                                 RC_Frm.Activate()
                             End If
+                            DBConnection.Close()
                             Exit Sub
                         Else
                             ' Invoices link column 6 to the receipt RC record.
@@ -336,6 +340,7 @@ Partial Public Class InvoicingCollection_Frm
                                 RC_Frm.Show()
                                 RC_Frm.Activate()
                             End If
+                            DBConnection.Close()
                             Exit Sub
                         Else
                             SQL = "select * from RC where RC.Trans_ID='" & Replace(Convert.ToString(DG_Report.Item(1, DG_Report.CurrentRow.Index).Value), "'", "''") & "'"
@@ -359,6 +364,7 @@ Partial Public Class InvoicingCollection_Frm
                                 SI_Frm.Show()
                                 SI_Frm.Activate()
                             End If
+                            DBConnection.Close()
                             Exit Sub
                         Else
                             ' Receipts link column 7 to the sales invoice SI record.
@@ -455,8 +461,8 @@ Err_Renamed:
     End Sub
     Private Sub DG_Report_CellMouseUp(sender As Object, e As DataGridViewCellMouseEventArgs) Handles DG_Report.CellMouseUp
         On Error Resume Next
-        ' This test uses columns 1 and 6 whatever the report type is, like CellMouseDown.
-        If (e.ColumnIndex = 1 Or e.ColumnIndex = 6) And e.RowIndex >= 0 Then
+        ' This test uses the link columns of the current report type, like CellMouseMove.
+        If (e.ColumnIndex = 1 Or (e.ColumnIndex = 6 And Type_Cbx.Text <> "Receipts") Or (e.ColumnIndex = 7 And Type_Cbx.Text = "Receipts")) And e.RowIndex >= 0 Then
             If DG_Report.Item(e.ColumnIndex, e.RowIndex).Value <> "" Then
                 DG_Report.Cursor = Cursors.AppStarting
             End If
