@@ -254,7 +254,7 @@ Partial Public Class JE_Frm
     ''' ProfitAccID is left out.
     ''' </summary>
     Public Sub PopulateAccounts()
-        On Error Resume Next
+        On Error GoTo PopulateAccounts_Err
         Dim Cn As Connection
 
         Dim Rs As Recordset
@@ -296,6 +296,11 @@ Partial Public Class JE_Frm
             .Close()
         End With
         Cn.Close()
+        Exit Sub
+PopulateAccounts_Err:
+        If Rs IsNot Nothing AndAlso Rs.State <> ObjectStateEnum.adStateClosed Then Rs.Close()
+        If Cn IsNot Nothing AndAlso Cn.State <> ObjectStateEnum.adStateClosed Then Cn.Close()
+        MsgBox("The account list could not be loaded: " & Err.Description, MsgBoxStyle.Exclamation, Me.Text)
     End Sub
 
     ''' <summary>
