@@ -97,7 +97,9 @@ Partial Public Class JE_Frm
                     RS.Open(strSQL, Conn, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockOptimistic) ' open recordset in edit mode
                     ' An unknown account is shown in red and its value is removed, so unmatched
                     ' names never stay in the row.
-                    If RS.RecordCount = 0 Then
+                    If RS.State <> ADODB.ObjectStateEnum.adStateOpen Then
+                        ' The lookup did not run, so the row is left as it was.
+                    ElseIf RS.RecordCount = 0 Then
                         DG_Entry(e.ColumnIndex, e.RowIndex).Style.ForeColor = Color.Red
                         DG_Entry(e.ColumnIndex, e.RowIndex).Value = Nothing
                     Else
@@ -307,7 +309,7 @@ Partial Public Class JE_Frm
 
             Else
                 If e.KeyChar = "0" Then
-                    If TransNo_Txt.Text.StartsWith("0") Then
+                    If DG_Entry.EditingControl.Text = "0" Then
                         e.Handled = True
                     End If
                 Else
@@ -330,7 +332,7 @@ Partial Public Class JE_Frm
                 End If
             Else
                 If e.KeyChar = "0" Then
-                    If TransNo_Txt.Text.StartsWith("0") Then
+                    If DG_Entry.EditingControl.Text = "0" Then
                         e.Handled = True
                     End If
                 Else
