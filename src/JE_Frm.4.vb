@@ -336,6 +336,8 @@ Err_Error:
                                        MsgBoxStyle.OkOnly, Me.Text)
                                 Console.Beep()
                                 TransDate_Dtp.Focus()
+                                JErst.Close()
+                                ContAcc.Close()
                                 Exit Sub
                             End If
 
@@ -345,6 +347,8 @@ Err_Error:
                     Else
                         MsgBox("No Transactions can be made to a locked Fiscal Year! Fiscal Year " & JErst.Fields("FY").Value & " is locked." & ControlChars.CrLf & "To unlock a fiscal year go to control/tools/fiscal years ", MsgBoxStyle.OkOnly, Me.Text)
                         TransDate_Dtp.Focus()
+                        JErst.Close()
+                        ContAcc.Close()
                         Exit Sub
                     End If
                 End If
@@ -355,6 +359,8 @@ Err_Error:
             If G = JErst.RecordCount Then
                 MsgBox("Activation is required for any new fiscal year! After activating the fiscal year, you will be able to post entries to it.", MsgBoxStyle.OkOnly, Me.Text)
                 TransDate_Dtp.Focus()
+                JErst.Close()
+                ContAcc.Close()
                 Exit Sub
             End If
         End If
@@ -388,9 +394,9 @@ Err_Error:
         If TotalDr <> TotalCr Or TotalDr = 0 Or TotalCr = 0 Then
             MsgBox("Total Debit amounts has to be equal total credit amounts. Please check all lines and try again!", MsgBoxStyle.OkOnly, Me.Text)
         End If
-        ' Validation stops here only when TotalAmounts is nonzero. The message above does not
-        ' return by itself.
-        If TotalAmounts <> 0 Then
+        ' Validation stops here when TotalAmounts is nonzero or the entry has no value. The
+        ' message above does not return by itself.
+        If TotalAmounts <> 0 Or TotalDr = 0 Or TotalCr = 0 Then
             NewInfo = "Total Debits have to be equal total Credits. Please check the amounts entered!"
             Main_Frm.Status_Lbl.Text = NewInfo
             Console.Beep()
@@ -463,6 +469,8 @@ Err_Error:
             InfoAll = Main_Frm.Status_Lbl.Text
             Exit Sub
 VErr:
+        If JErst.State = ObjectStateEnum.adStateOpen Then JErst.Close()
+        If ContAcc.State = ObjectStateEnum.adStateOpen Then ContAcc.Close()
         MsgBox("An error has occurred. Please try again later!", MsgBoxStyle.OkOnly, Me.Text)
     End Sub
 
