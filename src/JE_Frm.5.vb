@@ -7,9 +7,9 @@ Partial Public Class JE_Frm
     Private Sub PLugDiff_Btm_Click(sender As Object, e As EventArgs) Handles PLugDiff_Btm.Click
         'Calculate the total diff
         On Error Resume Next
-        ' Zeroing the amount here keeps the old value of the cell being edited out of the totals,
+        ' Zeroing the amount here keeps the old amount of the current row out of the totals,
         ' so the plug amount replaces that value instead of being added to it.
-        If DG_Entry.CurrentCell.ColumnIndex = 3 Then DG_Entry.CurrentCell.Value = 0 'Temp fix for not being able to type in a value in the credit/amount cell
+        DG_Entry.Item(3, DG_Entry.CurrentCell.RowIndex).Value = 0 'Temp fix for not being able to type in a value in the credit/amount cell
         Calculate()
         ' TotalAmounts is debits minus credits. Zero means the entry already balances and the row
         ' is left alone.
@@ -220,6 +220,10 @@ Partial Public Class JE_Frm
 ErrorHandler:
         ' Any failure above lands here. A lost database connection closes the form, and any other
         ' error only shows a message.
+        If NewRecordset1.State = ObjectStateEnum.adStateOpen Then NewRecordset1.Close()
+        If NewRecordset2.State = ObjectStateEnum.adStateOpen Then NewRecordset2.Close()
+        If NewConnection1.State = ObjectStateEnum.adStateOpen Then NewConnection1.Close()
+        If NewConnection2.State = ObjectStateEnum.adStateOpen Then NewConnection2.Close()
         DBCheckCommunicated()
         If DBConnected = False Then
             ' The form is disposed, so nothing after this may touch its controls.
