@@ -91,9 +91,13 @@ Partial Public Class JE_Frm
 200:
         End If
 
+        rsNavigation.Close()
+        cnNavigation.Close()
         Exit Sub
 
 ErrorHandler:
+        If rsNavigation.State = ADODB.ObjectStateEnum.adStateOpen Then rsNavigation.Close()
+        If cnNavigation.State = ADODB.ObjectStateEnum.adStateOpen Then cnNavigation.Close()
         'Checks whether the DB connection is intact
         DBCheckCommunicated()
         ' A lost database connection closes the form. Any other error shows only a message.
