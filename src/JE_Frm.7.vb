@@ -19,6 +19,7 @@ Partial Public Class JE_Frm
         Dim path As String
         Dim temp As Integer
         Dim row As Integer
+        Dim uploadBook As Excel.Workbook = Nothing
 
         With OpenFileDialog1
             .Title = "Locate the upload file"
@@ -46,11 +47,13 @@ Partial Public Class JE_Frm
             ExcelApplication = New Excel.ApplicationClass
             ExcelWorkbook = ExcelApplication.Workbooks.Add(path)
         End If
+        uploadBook = ExcelWorkbook
 
         ' Cell B1 of the first sheet must read "Account ID", or the grid is left as it was.
         If ExcelWorkbook.Worksheets(1).cells(1, 2).value <> "Account ID" Then
             MsgBox("Invalid upload file format!" & vbNewLine & vbNewLine & _
            "Please click on the U.File button to open the upload file that should be used to upload the entry details!", MsgBoxStyle.Critical, Me.Text)
+            CloseUploadBook(uploadBook)
             Exit Sub
         End If
 
@@ -69,6 +72,7 @@ Partial Public Class JE_Frm
 
 10:     If temp = 1 Or temp = 2 Then
             MsgBox("Please use the Entry Upload file and populate it with the account IDs and amounts needed for this entry!", MsgBoxStyle.Critical, Me.Text)
+            CloseUploadBook(uploadBook)
             Exit Sub
         End If
 
@@ -128,6 +132,7 @@ Partial Public Class JE_Frm
         Save_Btm.Enabled = False
         Me.DG_Entry.CurrentCell.Selected = False
         Me.DG_Entry.ClearSelection()
+        CloseUploadBook(uploadBook)
 
         Exit Sub
 
@@ -137,6 +142,12 @@ Err:    If Err.Number = 0 Then
             MsgBox(Err.Description)
 
         End If
+        CloseUploadBook(uploadBook)
+    End Sub
+
+    Private Sub CloseUploadBook(ByVal book As Excel.Workbook)
+        On Error Resume Next
+        If book IsNot Nothing Then book.Close(False)
     End Sub
 
     Private Sub DG_Entry_CellContentClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DG_Entry.CellContentClick
@@ -207,6 +218,8 @@ Err:    If Err.Number = 0 Then
 Err:    DBCheckCommunicated()
         ' The message is shown only when DBConnected is still true after the check.
         If DBConnected Then MsgBox("An error has occurred. Please try again later!", MsgBoxStyle.OkOnly, Me.Text)
+        If dbRsA.State <> ADODB.ObjectStateEnum.adStateClosed Then dbRsA.Close()
+        If dbConA.State <> ADODB.ObjectStateEnum.adStateClosed Then dbConA.Close()
 
     End Sub
 
