@@ -28,9 +28,9 @@ Partial Public Class MainC_Frm
             ' 39-pixel toolstrip, this gives Width 1019 and Height 768-24-39-25 = 680.
             Width = Main_Frm.Width - 5
             Height = Main_Frm.Height - Main_Frm.MenuStrip.Height - Main_Frm.Main_Tsp.Height - 25
-            ' The toolstrip height is subtracted here, so with the numbers above Top = 24-39+10 =
-            ' -5.
-            Top = Main_Frm.MenuStrip.Height - Main_Frm.Main_Tsp.Height + 10
+            ' The toolstrip height is subtracted here and the result is kept at 0 or more, so with
+            ' the numbers above Top = Max(0, 24-39+10) = 0.
+            Top = Math.Max(0, Main_Frm.MenuStrip.Height - Main_Frm.Main_Tsp.Height + 10)
             Left = 0
 
             Main_Pnl.Width = Me.Width
