@@ -4,7 +4,7 @@ Partial Class MainC_Frm
     ''' <summary>
     ''' Empties every transaction table and keeps the setup data. Each Delete commits as it runs,
     ''' and there is no On Error here. A failing statement therefore raises to the caller, the
-    ''' tables after it keep their rows and the connection stays open.
+    ''' tables after it keep their rows and the connection is closed.
     ''' </summary>
     Private Sub Button1_Click(sender As System.Object, e As System.EventArgs)
         'Delete Balances Table
@@ -18,6 +18,7 @@ Partial Class MainC_Frm
         CN.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & FolderPath & DBFileName & ";" & _
                               "Jet OLEDB:Database Password=<DB_PASSWORD>"
         CN.Open()
+        Try
 
         CMD.ActiveConnection = CN
         CMD.CommandText = "Delete * from Balances"
@@ -53,7 +54,9 @@ Partial Class MainC_Frm
         CMD.CommandText = "Delete * from GE"
         CMD.Execute()
 
-        CN.Close()
+        Finally
+            CN.Close()
+        End Try
 
     End Sub
 
