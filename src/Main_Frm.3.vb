@@ -16,6 +16,7 @@ Partial Public Class Main_Frm
         If Process.GetProcessesByName(Process.GetCurrentProcess.ProcessName).Length > 1 Then
             MessageBox.Show("Another Instance of ELLEVIO is already running!", "ELLEVIO", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Application.Exit()
+            Exit Sub
         End If
         CopySysFiles()
         DBCheck()
@@ -50,9 +51,16 @@ Partial Public Class Main_Frm
                     Directory.CreateDirectory(FolderPath)
                 End If
                 ' The bundled database is copied only when none exists, so an existing database is
-                ' never overwritten.
+                ' never overwritten. A failed copy is reported and leaves the connection-string
+                ' file empty, so the start goes on without a database and the next start copies
+                ' again.
                 If My.Computer.FileSystem.FileExists(FolderPath & DBFileName) = False Then
+                    Err.Clear()
                     My.Computer.FileSystem.CopyFile(PFFolderPath & DBFileName, FolderPath & DBFileName)
+                    If Err.Number <> 0 Then
+                        MessageBox.Show(Err.Description, "ELLEVIO", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                        SubFolderPath = ""
+                    End If
                 End If
                 sw.WriteLine(SubFolderPath)
                 sw.Close()
@@ -138,6 +146,8 @@ Partial Public Class Main_Frm
             ' The server text is used as is, with VersionTypeID added. ProductVersion must contain
             ' the whole combined string, or the program sends the user to download and exits.
             Dim Current_Version As String = Read_Restart_Stream_Reader.ReadToEnd & VersionTypeID
+            Read_Restart_Stream_Reader.Close()
+            Read_Restart_Web_Response.Close()
             Dim Client_Version As String = Application.ProductVersion
             If Current_Version = "" Then Exit Sub
             If Client_Version.Contains(Current_Version) = False And DBConnected = True Then
