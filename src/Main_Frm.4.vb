@@ -141,7 +141,8 @@ Partial Public Class Main_Frm
     End Sub
 
     Private Sub Search_Txt_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Search_Txt.KeyDown
-        On Error Resume Next
+        On Error GoTo SearchFailed
+        Dim CNN01 As New ADODB.Connection, RS01 As New ADODB.Recordset
         ' The connection check runs on every key press in the search box, before the Enter or F2
         ' test.
         Call DBCheckCommunicated()
@@ -150,7 +151,6 @@ Partial Public Class Main_Frm
         ' Only Enter or F2 starts a search. The label text picks the table, and an empty box goes
         ' straight to the full list.
         If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.F2 Then
-            Dim CNN01 As New ADODB.Connection, RS01 As New ADODB.Recordset
             Dim Str01 As String
             If SearchType_Lbl.Text = "Account" Then
                 AccountList_Frm.FromForm = ""
@@ -320,19 +320,25 @@ Partial Public Class Main_Frm
                             CM_Frm.FiscalYear_Cbx.Text = RS01("Fiscal_Year").Value
                             CM_Frm.FindEntry()
                         End If
-                        RS01.Close()
-                        CNN01.Close()
                     Else
                         SearchTxt = Search_Txt.Text
                         DocList_Frm.ShowDialog()
                     End If
+                    RS01.Close()
+                    CNN01.Close()
                 Else
                     DocList_Frm.ShowDialog()
                 End If
             End If
-            ' The box is cleared after every Enter or F2, whatever the search found.
+            ' The box is cleared after every Enter or F2 without a database error, whatever the
+            ' search found.
             Search_Txt.Text = ""
         End If
+        Exit Sub
+SearchFailed:
+        If RS01 IsNot Nothing AndAlso RS01.State <> ADODB.ObjectStateEnum.adStateClosed Then RS01.Close()
+        If CNN01 IsNot Nothing AndAlso CNN01.State <> ADODB.ObjectStateEnum.adStateClosed Then CNN01.Close()
+        MsgBox(Err.Description, MsgBoxStyle.OkOnly, Me.Text)
 
 
     End Sub
