@@ -381,7 +381,7 @@ Partial Public Class Main_Frm
                 AddHandler op_Btm.Click, AddressOf clickeventhandler
 
                 ' The active child is marked with a blue background and bold font.
-                If ActiveMdiChild.Name Is f.name Then
+                If ActiveMdiChild Is f Then
 
                     op_Btm.BackColor = Color.LightSkyBlue
                     op_Btm.Font = CuF
