@@ -87,6 +87,7 @@ Partial Public Class Main_Frm
 
         ' The search stops here when the database is not connected, and the box keeps its text.
         If DBConnected = False Then Exit Sub
+        Err.Clear()
 
         Dim g_conn As New ADODB.Connection
         Dim g_rs As New ADODB.Recordset
@@ -105,6 +106,12 @@ Partial Public Class Main_Frm
                 g_conn.Open()
 
                 g_rs.Open(g_SQL, g_conn, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
+
+                If Err.Number <> 0 Then
+                    MsgBox(Err.Description)
+                    g_conn.Close()
+                    Exit Sub
+                End If
 
                 ' Only an exact single match opens the statement directly. Zero or several matches
                 ' go to the pick list with the text passed in SearchTxt.
@@ -138,6 +145,12 @@ Partial Public Class Main_Frm
 
                 g_rs.Open(g_SQL, g_conn, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
 
+                If Err.Number <> 0 Then
+                    MsgBox(Err.Description)
+                    g_conn.Close()
+                    Exit Sub
+                End If
+
                 If g_rs.RecordCount = 1 Then
                     CustStatement_Frm.MdiParent = Me
                     CustStatement_Frm.Show()
@@ -168,6 +181,12 @@ Partial Public Class Main_Frm
                 g_conn.Open()
 
                 g_rs.Open(g_SQL, g_conn, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
+
+                If Err.Number <> 0 Then
+                    MsgBox(Err.Description)
+                    g_conn.Close()
+                    Exit Sub
+                End If
 
                 If g_rs.RecordCount = 1 Then
                     SO_Frm.MdiParent = Me
@@ -203,6 +222,12 @@ Partial Public Class Main_Frm
 
                 g_rs.Open(g_SQL, g_conn, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
 
+                If Err.Number <> 0 Then
+                    MsgBox(Err.Description)
+                    g_conn.Close()
+                    Exit Sub
+                End If
+
                 If g_rs.RecordCount = 1 Then
 
                     SI_Frm.MdiParent = Me
@@ -233,6 +258,11 @@ Partial Public Class Main_Frm
                 g_conn.Open()
 
                 g_rs.Open(g_SQL, g_conn, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
+                If Err.Number <> 0 Then
+                    MsgBox(Err.Description)
+                    g_conn.Close()
+                    Exit Sub
+                End If
                 ' Unlike the other searches, any count above zero is accepted, and only the first
                 ' row's Type, number and fiscal year are used.
                 If g_rs.RecordCount > 0 Then
@@ -294,20 +324,20 @@ Partial Public Class Main_Frm
                         CM_Frm.FiscalYear_Cbx.Text = g_rs!Fiscal_Year.Value
                         CM_Frm.FindEntry()
                     End If
-                    g_rs.Close()
-                    g_conn.Close()
                 Else
                     ' With no match, the text is handed to the document list through SearchTxt.
                     SearchTxt = Search_Txt.Text
                     DocList_Frm.ShowDialog()
                 End If
+                g_rs.Close()
+                g_conn.Close()
 
             Else
                 DocList_Frm.ShowDialog()
             End If
         End If
-        ' The box is cleared after every path that gets past the connection check, whether or not
-        ' a record was found.
+        ' The box is cleared after every path that gets past the connection check without a
+        ' database error, whether or not a record was found.
         Search_Txt.Text = ""
     End Sub
 
