@@ -170,6 +170,8 @@ Public Class PageSetup_Frm
         ' A single item marks a list that has not been filled yet. A printer with only one size
         ' rebuilds the list on every drop-down.
         If PaperSize_Cbx.Items.Count = 1 Then
+            Dim Current As System.Drawing.Printing.PaperSize = Paper_Size
+            Dim Sel As Integer = 0
             PaperSize_Cbx.Items.Clear()
             Paper_Size = Nothing
             PaperSize_Cbx.DisplayMember = "PaperName"
@@ -177,10 +179,24 @@ Public Class PageSetup_Frm
                 Paper_Size = PrintDoc.PrinterSettings.PaperSizes(I)
                 PaperSize_Cbx.Items.Add(Paper_Size)
             Next
-            ' After a rebuild the first printer size is selected, not the size that was shown
-            ' before. Its SelectedIndexChanged sets Paper_Size.
+            Paper_Size = Current
+            If Current IsNot Nothing Then
+                Sel = -1
+                For I = 0 To PaperSize_Cbx.Items.Count - 1
+                    If CType(PaperSize_Cbx.Items(I), System.Drawing.Printing.PaperSize).PaperName = Current.PaperName Then
+                        Sel = I
+                        Exit For
+                    End If
+                Next
+                If Sel = -1 Then
+                    PaperSize_Cbx.Items.Insert(0, Current)
+                    Sel = 0
+                End If
+            End If
+            ' After a rebuild the size that was shown before is selected again. Its
+            ' SelectedIndexChanged sets Paper_Size.
             If PaperSize_Cbx.Items.Count > 0 Then
-                PaperSize_Cbx.SelectedIndex = 0
+                PaperSize_Cbx.SelectedIndex = Sel
             End If
         End If
     End Sub
