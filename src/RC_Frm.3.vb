@@ -201,6 +201,12 @@ Partial Public Class RC_Frm
         TransNo_Txt.SelectAll()
         Exit Sub
 Lbl_Err:
+        CloseIfOpen(rs2)
+        CloseIfOpen(rs1)
+        CloseIfOpen(rs)
+        CloseIfOpen(Conn2)
+        CloseIfOpen(Conn1)
+        CloseIfOpen(Conn)
         ' If the database is unreachable the form is closed. Any other failure only shows a
         ' message.
         DBCheckCommunicated()
@@ -211,6 +217,18 @@ Lbl_Err:
             MsgBox("An error has occurred. Please try again later!", vbOKOnly, Me.Text)
             Exit Sub
         End If
+    End Sub
+    Private Sub CloseIfOpen(rs As ADODB.Recordset)
+        Try
+            If rs IsNot Nothing AndAlso rs.State <> ADODB.ObjectStateEnum.adStateClosed Then rs.Close()
+        Catch
+        End Try
+    End Sub
+    Private Sub CloseIfOpen(Conn As ADODB.Connection)
+        Try
+            If Conn IsNot Nothing AndAlso Conn.State <> ADODB.ObjectStateEnum.adStateClosed Then Conn.Close()
+        Catch
+        End Try
     End Sub
     ''' <summary>
     ''' Opens rs with every value bound as a Unicode text parameter in the given order. A Nothing
@@ -257,12 +275,12 @@ Lbl_Err:
     ''' nothing applied yet. The full receipt amount starts out as unapplied.
     ''' </summary>
     Private Sub Customer_Cbx_SelectedIndexChanged(sender As Object, e As EventArgs) Handles Customer_Cbx.SelectedIndexChanged
+        Dim Conn, Conn1 As New ADODB.Connection
+        Dim rs, rs1 As New ADODB.Recordset
         Try
             If EditMode Then
                 Save_Btm.Enabled = False
                 Validate_Btm.Enabled = True
-                Dim Conn, Conn1 As New ADODB.Connection
-                Dim rs, rs1 As New ADODB.Recordset
                 Dim SQL As String
                 Dim CTR As Integer
                 If Customer_Cbx.Text <> "" Then
@@ -351,6 +369,8 @@ Lbl_Err:
         Catch ex As Exception
             MsgBox("An error has occurred. Please try again later!", vbOKOnly, Me.Text)
             ' Any failure while loading invoices closes the form.
+            CloseIfOpen(rs)
+            CloseIfOpen(Conn)
             Me.Dispose()
             GC.Collect()
         End Try
