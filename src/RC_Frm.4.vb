@@ -68,7 +68,7 @@ Partial Public Class RC_Frm
         ' The two total rows are skipped. The code acts on CurrentRow, not e.RowIndex, so it
         ' relies on the double-click having made that row current. Checking copies the column 6
         ' amount into column 7, and unchecking sets it to 0.
-        If Not e.RowIndex = DG_Entry.RowCount - 1 And Not e.RowIndex = DG_Entry.RowCount - 2 Then
+        If e.RowIndex >= 0 And Not e.RowIndex = DG_Entry.RowCount - 1 And Not e.RowIndex = DG_Entry.RowCount - 2 Then
             If DG_Entry.CurrentRow.Cells(0).Value = True Then
                 DG_Entry.CurrentRow.Cells(0).Value = False
                 DG_Entry.CurrentRow.Cells(7).Value = 0
@@ -124,7 +124,7 @@ Partial Public Class RC_Frm
                             DG_Entry.CurrentRow.Cells(7).Value = (TransAmount - (Validation - DG_Entry.CurrentRow.Cells(7).Value))
                             DG_Entry.CurrentRow.Cells(0).Value = True
                             DG_Entry.CommitEdit(DataGridViewDataErrorContexts.Commit)
-                        ElseIf DG_Entry.CurrentRow.Cells(6).Value < (TransAmount - Validation) - DG_Entry.CurrentRow.Cells(7).Value Then
+                        ElseIf DG_Entry.CurrentRow.Cells(6).Value <= TransAmount - (Validation - DG_Entry.CurrentRow.Cells(7).Value) Then
                             AppliedAmount = (Validation - DG_Entry.CurrentRow.Cells(7).Value) + DG_Entry.CurrentRow.Cells(6).Value
                             UnappliedAmount = TransAmount - AppliedAmount
                             DG_Entry.CurrentRow.Cells(7).Value = DG_Entry.CurrentRow.Cells(6).Value
@@ -316,9 +316,9 @@ Addrow:
         Dim N As Integer
         ' Sorting moves the total rows in among the invoices. The loop walks backwards so that
         ' removing a row does not shift rows still to be checked. Only rows whose column 1 reads
-        ' "Total" or "Total Unapplied" are removed.
+        ' "Total", "Total Applied" or "Total Unapplied" are removed.
         For N = DG_Entry.RowCount - 1 To 0 Step -1
-            If DG_Entry.Item(1, N).Value = "Total" Or DG_Entry.Item(1, N).Value = "Total Unapplied" Then
+            If DG_Entry.Item(1, N).Value = "Total" Or DG_Entry.Item(1, N).Value = "Total Applied" Or DG_Entry.Item(1, N).Value = "Total Unapplied" Then
                 DG_Entry.Rows.Remove(DG_Entry.Rows(N))
             End If
         Next
