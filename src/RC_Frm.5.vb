@@ -384,6 +384,8 @@ Partial Public Class RC_Frm
                                     MsgBox("Transaction date cannot be changed to a date in a fiscal year other than the original Fiscal Year of that entry!" + vbCrLf + vbCrLf + "Please select a date that falls under the same Fiscal Year", vbOKOnly, Me.Text)
                                     System.Console.Beep()
                                     TransDate_Dtp.Focus()
+                                    rs.Close()
+                                    db.Close()
                                     Exit Sub
                                 End If
                             End If
@@ -393,6 +395,8 @@ Partial Public Class RC_Frm
                         Else
                             MsgBox("The selected date falls in a closed Fscal Year. No Entries can be made to a closed Fiscal Year!" + vbCrLf + "Please select another date in an open Fiscal year", vbOKOnly, Me.Text)
                             TransDate_Dtp.Focus()
+                            rs.Close()
+                            db.Close()
                             Exit Sub
                         End If
                     End If
@@ -401,6 +405,14 @@ Partial Public Class RC_Frm
                 ' Reached only when no fiscal year row contains the date.
                 MsgBox("Please select a valid date that falls in an open Fiscal Year!", vbOKOnly, Me.Text)
                 TransDate_Dtp.Focus()
+                rs.Close()
+                db.Close()
+                Exit Sub
+            Else
+                MsgBox("Please select a valid date that falls in an open Fiscal Year!", vbOKOnly, Me.Text)
+                TransDate_Dtp.Focus()
+                rs.Close()
+                db.Close()
                 Exit Sub
             End If
 100:        FiscalYear = rs.Fields("FY").Value
@@ -476,6 +488,8 @@ Partial Public Class RC_Frm
         End With
         Exit Sub
 errHandler:
+        If rs.State <> ObjectStateEnum.adStateClosed Then rs.Close()
+        If db.State <> ObjectStateEnum.adStateClosed Then db.Close()
         MsgBox("An error has occurred. Please try again later!", MsgBoxStyle.OkOnly, Me.Text)
 
 
