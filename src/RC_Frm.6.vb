@@ -179,7 +179,7 @@ Partial Public Class RC_Frm
                 End If
                 rst.Close()
                 ExtraAmount = 0
-                LineIndex = LineIndex + (LineIndex + 1)
+                LineIndex = LineIndex + 1
             Next
         End If
 
@@ -197,9 +197,8 @@ Partial Public Class RC_Frm
         FromGLtoBalances(FiscalYear, TransID)
 
         TransNo_Txt.Text = TransNo
-        ' The combo shows the calendar year of the transaction date, not the FiscalYear value used
-        ' to build TransID.
-        FiscalYear_Cbx.Text = Year(TransDate_Dtp.Value)
+        ' The combo shows the FiscalYear value used to build TransID.
+        FiscalYear_Cbx.Text = FiscalYear
         TransID_Txt.Text = TransID
         SavedDone()
         MsgBox("Receipt saved successfully!", MsgBoxStyle.OkOnly, "Receipt")
