@@ -3,9 +3,13 @@ Partial Public Class RC_Frm
     Inherits System.Windows.Forms.Form
 
     Public Sub TransNavigation()
-        ' Any failure is skipped, so First, Last, Next and Previous keep whatever values they held
-        ' before the call.
+        ' Any failure is skipped, so First, Last, Next and Previous stay at the zero values set
+        ' at the start of the call.
         On Error Resume Next
+        FirstTrans = 0
+        LastTrans = 0
+        NextTrans = 0
+        PreviousTrans = 0
         Dim TransNavSQLStr As String
         Dim NavCnt As Integer
         Dim TransNavConn As New ADODB.Connection
@@ -31,6 +35,8 @@ Partial Public Class RC_Frm
                 ' The first pass finds the current number and takes the record after it as
                 ' NextTrans.
                 If TransNo_Txt.Text <> "" Then
+                    NextTrans = FirstTrans
+                    PreviousTrans = LastTrans
                     For NavCnt = 0 To .RecordCount - 1
                         If TransNavRst.Fields("Trans_No").Value = TransNo_Txt.Text Then
                             CurrTrans = .Fields("Trans_No").Value
@@ -89,12 +95,14 @@ Partial Public Class RC_Frm
             End If
 
         End With
+        TransNavRst.Close()
+        TransNavConn.Close()
     End Sub
     Private Sub TransLast_Btm_Click(sender As Object, e As EventArgs) Handles TransLast_Btm.Click
         On Error Resume Next
         TransNavigation()
-        ' A zero NextTrans is the only sign of no navigation data. If no records are found, values
-        ' from an earlier call are kept.
+        ' A zero NextTrans is the only sign of no navigation data. If no records are found, the
+        ' values stay at zero.
         If NextTrans <> 0 Then
             TransNo_Txt.Text = LastTrans
             TransNo = CInt(TransNo_Txt.Text)
@@ -175,6 +183,7 @@ Partial Public Class RC_Frm
                 End If
             End If
         Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation, Me.Text)
         End Try
     End Sub
 
@@ -415,6 +424,8 @@ Partial Public Class RC_Frm
             .ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & FolderPath & DBFileName & ";Jet OLEDB:Database Password=YOUR_DB_PASSWORD"
             .Open()
         End With
+        RCDetailsData.Close()
+        If RCData.State = ObjectStateEnum.adStateOpen Then RCData.Close()
         ' This clears the selection so no row shows as selected when editing starts.
         If DG_Entry.CurrentCell IsNot Nothing Then
             DG_Entry.ClearSelection()
