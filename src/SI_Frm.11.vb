@@ -6,11 +6,13 @@ Partial Public Class SI_Frm
 
     Private Sub ExportToPdf_Btm_Click(sender As Object, e As EventArgs) Handles ExportToPdf_Btm.Click
         Dim j As Integer
-        ' Any runtime error below jumps to EH, which shows only a generic message.
+        ' Any runtime error below jumps to EH, which shows a generic message, closes the workbook
+        ' opened here and ends an Excel started here.
         On Error GoTo EH
 
         Dim i As Integer
         Dim StartTime As Date = Date.Now
+        Dim WorkbookOpened As Boolean = False
         Dim NewFileName As String = GlobalSubs.LocalFolderPath & "\Sales Invoice Template.xls"
 
         ' The PDF is named from TransID_Txt, so every export of one transaction targets the same
@@ -37,6 +39,7 @@ Partial Public Class SI_Frm
                 ExcelApplication = New Excel.Application
                 ExcelWorkbook = ExcelApplication.Workbooks.Open(NewFileName, , False)
             End If
+            WorkbookOpened = True
 
             '******************************START WRITING INVOICE WORKSHEET TEMPLATE*********************************
             ExcelWorkbook.Worksheets(1).cells(3, 1).value = InitialSettings.CompanyName
@@ -136,6 +139,9 @@ Partial Public Class SI_Frm
                     ExcelWorkbook.Worksheets(1).cells(46, 1).value = InitialSettings.CompanyStreet & ", " & InitialSettings.CompanyCity & ", " & InitialSettings.CompanyZipCode & ", Tel:" & InitialSettings.CompanyPhoneNo & ", Email:" & InitialSettings.CompanyEmail
                 End If
             End If
+        Else
+            MsgBox("The invoice template file could not be found: " & NewFileName, MsgBoxStyle.OkOnly, Me.Text)
+            Exit Sub
         End If
 
         If Not ExcelWorkbook Is Nothing Then
@@ -167,5 +173,14 @@ Partial Public Class SI_Frm
         Exit Sub
 EH:
         MsgBox("An error has occurred. Please try again later!", MsgBoxStyle.OkOnly, Me.Text)
+        On Error GoTo -1
+        On Error Resume Next
+        If WorkbookOpened Then
+            ExcelWorkbook.Close(SaveChanges:=False)
+            ExcelWorkbook = Nothing
+        End If
+        If Not ExcelApplication Is Nothing Then
+            End_Excel_App(StartTime, Date.Now)
+        End If
     End Sub
 End Class
