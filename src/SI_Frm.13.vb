@@ -5,8 +5,9 @@ Partial Public Class SI_Frm
 
     Private Sub ExportToExcel_Btm_Click(sender As Object, e As EventArgs) Handles ExportToExcel_Btm.Click
         Dim i As Integer
-' Any failure in the export shows only a generic message. Excel and the workbook may already be
-' open by then.
+        Dim WorkbookOpened As Boolean = False
+' Any failure in the export shows a generic message. A failure while the sheet is filled also
+' closes the workbook unsaved and ends an Excel started by this click.
 On Error GoTo ErrorHandler
 
         Dim StartTime As DateTime = DateTime.Now
@@ -27,6 +28,7 @@ On Error GoTo ErrorHandler
                 ExcelApplication = New Excel.Application
                 ExcelWorkbook = ExcelApplication.Workbooks.Open(ExcelTemplatePath, ReadOnly:=False)
             End If
+            WorkbookOpened = True
 
             With ExcelWorkbook.Worksheets(1)
                 .cells(3, 1).value = InitialSettings.CompanyName
@@ -154,6 +156,7 @@ On Error GoTo ErrorHandler
                     End If
                 End If
             End With
+            WorkbookOpened = False
 
             ExcelApplication.Visible = True
             ' With UserControl set, Excel stays open for the user after this code drops its
@@ -175,6 +178,15 @@ On Error GoTo ErrorHandler
         Exit Sub
 
 ErrorHandler:
+        On Error GoTo -1
+        On Error Resume Next
+        If WorkbookOpened Then
+            ExcelWorkbook.Close(SaveChanges:=False)
+            ExcelWorkbook = Nothing
+            End_Excel_App(StartTime, DateTime.Now)
+            GC.Collect()
+            GC.WaitForPendingFinalizers()
+        End If
         MsgBox(("An error has occurred. Please try again later!"), MsgBoxStyle.OkOnly, Me.Text)
     End Sub
 End Class
