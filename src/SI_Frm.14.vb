@@ -7,7 +7,7 @@ Partial Public Class SI_Frm
 
     Public Sub PopulateServiceDesc()
         'Add Desc items from SI_details and SO_details
-        On Error Resume Next
+        On Error GoTo PopulateError
         Dim CN As New ADODB.Connection
         Dim rs As New ADODB.Recordset
         Dim ssql As String
@@ -46,13 +46,20 @@ Partial Public Class SI_Frm
         End If
         rs.Close()
         CN.Close()
+        Exit Sub
+
+PopulateError:
+        MsgBox("Could not load descriptions: " & Err.Description, MsgBoxStyle.OkOnly, Me.Text)
+        On Error Resume Next
+        If rs.State <> ObjectStateEnum.adStateClosed Then rs.Close()
+        If CN.State <> ObjectStateEnum.adStateClosed Then CN.Close()
 
     End Sub
 
     ' Add a newly typed description to the description list
     Private Sub DG_Entry_CellValidating(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellValidatingEventArgs) Handles DG_Entry.CellValidating
 
-        If e.ColumnIndex = Desc.DisplayIndex Then
+        If e.ColumnIndex = Desc.Index Then
             If Not Desc.Items.Contains(e.FormattedValue) Then
                 Desc.Items.Add(e.FormattedValue)
                 ' The cell value must match an item in the list, so it is set to the entry just
