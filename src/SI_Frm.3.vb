@@ -36,9 +36,9 @@ Partial Public Class SI_Frm
                     FiscalYear_Cbx.Text = FiscalYear
                 End If
             End If
-            ' "...Setup..." means no fiscal years were set up when the list was last filled, so
-            ' the list is filled again on the next activation.
-            If EditMode = False And FiscalYear_Cbx.Text = "...Setup..." Then
+            ' A "...Setup..." entry means no fiscal years were set up when the list was last
+            ' filled, so the list is filled again on the next activation.
+            If EditMode = False And FiscalYear_Cbx.Items.Contains("...Setup...") Then
                 PopulateFiscalYear()
             End If
         Catch ex As Exception
@@ -478,7 +478,7 @@ Partial Public Class SI_Frm
             Else
 
                 If e.KeyChar = "0" Then
-                    If TransNo_Txt.Text.StartsWith("0") Then
+                    If DG_Entry.EditingControl.Text.StartsWith("0") And Not DG_Entry.EditingControl.Text.Contains(".") Then
                         e.Handled = True
                     End If
 
@@ -493,9 +493,9 @@ Partial Public Class SI_Frm
     End Sub
     Public Sub Populate_Customers()
         ' Any failure is swallowed, which leaves the customer list empty or partly filled.
+        Dim cn, cnCOA As ADODB.Connection 'Declare the connection string
+        Dim rs, rsCOA As ADODB.Recordset 'Declare a RecordsetClass
         Try
-            Dim cn, cnCOA As ADODB.Connection 'Declare the connection string
-            Dim rs, rsCOA As ADODB.Recordset 'Declare a RecordsetClass
             Dim strsql As String 'Declare your sql statement 
             Dim RecType, TransType, strType As String
             Dim i, x As Integer
@@ -528,6 +528,9 @@ Partial Public Class SI_Frm
             cn.Close()
         Catch ex As Exception
 
+        Finally
+            If rs IsNot Nothing AndAlso rs.State <> ADODB.ObjectStateEnum.adStateClosed Then rs.Close()
+            If cn IsNot Nothing AndAlso cn.State <> ADODB.ObjectStateEnum.adStateClosed Then cn.Close()
         End Try
 
     End Sub
