@@ -53,12 +53,10 @@ Partial Public Class SI_Frm
                             Me.CustomerCity_Lbl.Text = (rsCustDetails.Fields("CustCity").Value)
                             Me.CustomerZipCode_Lbl.Text = (rsCustDetails.Fields("CustZipCode").Value)
                             Me.CustomerPhoneNo_Lbl.Text = (rsCustDetails.Fields("CustPhoneNo").Value)
-                            ' An ID already in the box is kept, so picking a different customer
-                            ' name does not replace it. CustomerID_Txt is cleared only on a failed
+                            ' The ID always follows the customer found, so picking a different
+                            ' customer name replaces it. CustomerID_Txt is cleared only on a failed
                             ' lookup or an error.
-                            If CustomerID_Txt.Text = "" Then
-                                CustomerID_Txt.Text = (rsCustDetails.Fields("Customer_ID").Value)
-                            End If
+                            CustomerID_Txt.Text = (rsCustDetails.Fields("Customer_ID").Value)
                         Else
                             CustomerName_Lbl.Text = ""
                             CustomerStreetNo_Lbl.Text = ""
@@ -71,31 +69,35 @@ Partial Public Class SI_Frm
                     End With
                 Else
                     ' No COA row matched the typed name, so the customer list opens as a dialog
-                    ' seeded with that text. The labels and CustomerID_Txt are blanked only after
-                    ' ShowDialog returns, so nothing set on them while the dialog was open
-                    ' survives this call.
-                    CustomerList_Frm.Search_Txt.Text = Customer_Cbx.Text
-                    CustomerList_Frm.FromForm = Me.Name
-                    CustomerList_Frm.ShowDialog()
+                    ' seeded with that text. The labels and CustomerID_Txt are blanked before
+                    ' ShowDialog opens, so whatever the dialog sets on them survives this call.
                     CustomerName_Lbl.Text = ""
                     CustomerStreetNo_Lbl.Text = ""
                     CustomerCity_Lbl.Text = ""
                     CustomerZipCode_Lbl.Text = ""
                     CustomerPhoneNo_Lbl.Text = ""
                     CustomerID_Txt.Text = ""
+                    CustomerList_Frm.Search_Txt.Text = Customer_Cbx.Text
+                    CustomerList_Frm.FromForm = Me.Name
+                    CustomerList_Frm.ShowDialog()
                 End If
                 .Close()
                 cnCOA.Close()
             End With
         Catch ex As Exception
-            ' Any failure lands here and blanks the whole customer block and the ID. This includes
-            ' a Null column in Customers_Details that cannot convert to String.
+            ' Any failure lands here, blanks the whole customer block and the ID, and shows the
+            ' error. This includes a Null column in Customers_Details that cannot convert to String.
             CustomerName_Lbl.Text = ""
             CustomerStreetNo_Lbl.Text = ""
             CustomerCity_Lbl.Text = ""
             CustomerZipCode_Lbl.Text = ""
             CustomerPhoneNo_Lbl.Text = ""
             CustomerID_Txt.Text = ""
+            If Not rsCustDetails Is Nothing AndAlso rsCustDetails.State = ObjectStateEnum.adStateOpen Then rsCustDetails.Close()
+            If Not cnCustDetails Is Nothing AndAlso cnCustDetails.State = ObjectStateEnum.adStateOpen Then cnCustDetails.Close()
+            If Not rsCOA Is Nothing AndAlso rsCOA.State = ObjectStateEnum.adStateOpen Then rsCOA.Close()
+            If Not cnCOA Is Nothing AndAlso cnCOA.State = ObjectStateEnum.adStateOpen Then cnCOA.Close()
+            MsgBox(ex.Message, MsgBoxStyle.OkOnly, Me.Text)
         End Try
     End Sub
 
