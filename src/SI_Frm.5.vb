@@ -96,7 +96,8 @@ Partial Public Class SI_Frm
             End If
 200:
         End If
-
+        RSTransNav.Close()
+        DBConnTransNav.Close()
 
     End Sub
     Private Sub Date_Dtp_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DueDate_Dtp.GotFocus, InvoiceDate_Dtp.GotFocus
@@ -136,8 +137,8 @@ Partial Public Class SI_Frm
         Lbl_Font = New Font("Level0f", 8.25, FontStyle.Bold)
 
         On Error Resume Next
-        Customer_Lbl.Font = Lbl_Font
-        Customer_Lbl.BackColor = Color.FromArgb(242, 180, 9)
+        TransDesc_Lbl.Font = Lbl_Font
+        TransDesc_Lbl.BackColor = Color.FromArgb(242, 180, 9)
     End Sub
 
     Private Sub TransDesc_Txt_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TransDesc_Txt.LostFocus
@@ -145,8 +146,8 @@ Partial Public Class SI_Frm
         Lbl_Font = New Font("Level0f", 8.25, FontStyle.Regular)
 
         On Error Resume Next
-        Customer_Lbl.Font = Lbl_Font
-        Customer_Lbl.BackColor = Color.Transparent
+        TransDesc_Lbl.Font = Lbl_Font
+        TransDesc_Lbl.BackColor = Color.Transparent
 
     End Sub
 
@@ -177,8 +178,10 @@ Partial Public Class SI_Frm
                     ' With the numbers above, an empty Dr row gets 60 - 100 = -40 and an empty Cr
                     ' row gets 100 - 60 = 40.
                     DG_Entry.Item(2, J).Value = TotFinal - TotCr
+                    Exit For
                 ElseIf DG_Entry.Item(0, J).Value = "Cr" And DG_Entry.Item(2, J).Value = 0 Then
                     DG_Entry.Item(2, J).Value = TotCr - TotFinal
+                    Exit For
                 End If
             Next
         End If
@@ -400,6 +403,10 @@ Partial Public Class SI_Frm
         Exit Sub
 
 Error_NoDBConnection:
+        If RSTrans IsNot Nothing AndAlso RSTrans.State = ADODB.ObjectStateEnum.adStateOpen Then RSTrans.Close()
+        If DBConnTrans IsNot Nothing AndAlso DBConnTrans.State = ADODB.ObjectStateEnum.adStateOpen Then DBConnTrans.Close()
+        If RSDetails IsNot Nothing AndAlso RSDetails.State = ADODB.ObjectStateEnum.adStateOpen Then RSDetails.Close()
+        If DBConnDetails IsNot Nothing AndAlso DBConnDetails.State = ADODB.ObjectStateEnum.adStateOpen Then DBConnDetails.Close()
         DBCheckCommunicated()
         ' If the database is unreachable, the form is disposed rather than left open with partial
         ' data.
