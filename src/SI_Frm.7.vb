@@ -71,6 +71,8 @@ Partial Public Class SI_Frm
                                 "Please select a date that falls under the same Fiscal Year", , Me.Text)
                                 Console.Beep()
                                 TransDate_Dtp.Focus()
+                                Recs.Close()
+                                Conn.Close()
                                 Exit Sub
                             End If
                         End If  'transid_txt<>"" Then
@@ -79,6 +81,8 @@ Partial Public Class SI_Frm
                         MsgBox("The selected date falls in a close Fscal Year. No Entries can be made to a close Fiscal Year!" + vbCrLf + "Please select " +
                         "another date in an open Fiscal year", , Me.Text)
                         TransDate_Dtp.Focus()
+                        Recs.Close()
+                        Conn.Close()
                         Exit Sub
                     End If   'status <> locked
                 Else    'in fy range
@@ -88,6 +92,8 @@ Partial Public Class SI_Frm
             ' Reached only when no fiscal year range holds the date.
             MsgBox("Please select a valid date that falls in an open Fiscal Year!", , Me.Text)
             TransDate_Dtp.Focus()
+            Recs.Close()
+            Conn.Close()
             Exit Sub
         End If
 
@@ -198,7 +204,7 @@ Partial Public Class SI_Frm
 
                 ' A bad Qty stops validation at the first such row counted from the bottom. Rows
                 ' below it already have their totals filled, and Save stays disabled.
-                If Not IsNumeric(DG_Entry(0, i).Value) Or IsDBNull(DG_Entry(0, i).Value) Then
+                If Not IsNumeric(DG_Entry(0, i).Value) Or IsDBNull(DG_Entry(0, i).Value) OrElse CDec(DG_Entry(0, i).Value) = 0 Then
 
                     MsgBox("Qty field cannot be blank or zero!", MsgBoxStyle.Critical, "Invoice")
                     NewInfo = "Entry couldn't be validated!"
@@ -211,7 +217,7 @@ Partial Public Class SI_Frm
 
                 Else
 
-                    DG_Entry(3, i).Value = DG_Entry(0, i).Value * DG_Entry(2, i).Value
+                    If IsNumeric(DG_Entry(2, i).Value) Then DG_Entry(3, i).Value = DG_Entry(0, i).Value * DG_Entry(2, i).Value
                     DG_Entry(0, i).Style.BackColor = Color.White
 
                 End If
