@@ -387,7 +387,7 @@ CreateTrans_Err:
             Tax_Txt.ReadOnly = False
         Else
             Tax_Txt.BackColor = Color.WhiteSmoke
-            Tax_Txt.ReadOnly = False
+            Tax_Txt.ReadOnly = True
         End If
         Job_Txt.ReadOnly = False
         Job_Txt.ReadOnly = False
