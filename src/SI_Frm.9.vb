@@ -40,6 +40,9 @@ Partial Public Class SI_Frm
 
             MsgBox("This Invoice cannot be edited because a receipt is already applied to it!" & vbCrLf & vbCrLf & "This invoice is linked to receipt " & rset.Fields("Trans_ID").Value & ". Please edit this receipt or delete it and try again!")
 
+            rset.Close()
+            cn.Close()
+
             CancelDone()
             FindEntry()
 
@@ -326,6 +329,9 @@ Err_:
             rset.MoveFirst()
 
             MsgBox("This Invoice cannot be deleted because a receipt is already applied to it!" & vbCrLf & vbCrLf & "This invoice is linked to receipt " & rset.Fields("Trans_ID").Value & ". Please edit this receipt or delete it and try again!")
+
+            rset.Close()
+            cn.Close()
 
             CancelDone()
             FindEntry()
