@@ -36,7 +36,7 @@ Partial Public Class SO_Frm
             End If
             ' The "...Setup..." placeholder means no fiscal years were loaded yet, so the list is
             ' retried when not editing.
-            If EditMode = False And FiscalYear_Cbx.Text = "...Setup..." Then PopulateFiscalYear()
+            If EditMode = False And FiscalYear_Cbx.Items.Contains("...Setup...") Then PopulateFiscalYear()
         Catch ex As Exception
         End Try
 
@@ -327,8 +327,8 @@ Partial Public Class SO_Frm
                 FiscalYear_Cbx.SelectedIndex = FYs.Count - 1
             End If
         Else
-            ' This placeholder text is what the Activated handler checks for before filling the
-            ' list again.
+            ' This placeholder entry is what the Activated handler checks for before filling the
+            ' list again. It is left unselected, so picking it starts the setup.
             FiscalYear_Cbx.Items.Add("...Setup...")
         End If
     End Sub
@@ -433,7 +433,7 @@ Partial Public Class SO_Frm
                 End If
             Else
                 If e.KeyChar = "0" Then
-                    If TransNo_Txt.Text.StartsWith("0") Then
+                    If DG_Entry.EditingControl.Text = "0" Then
                         e.Handled = True
                     End If
                 Else
@@ -455,7 +455,7 @@ Partial Public Class SO_Frm
             CustRS = New ADODB.Recordset
             ItemRS = New ADODB.Recordset
             ' The list is cleared first, so if loading fails the combo is left empty and the error
-            ' is swallowed.
+            ' is shown.
             Customer_Cbx.Items.Clear()
 
             ' Only chart-of-accounts rows tagged Customer with Type Account are listed.
@@ -476,6 +476,7 @@ Partial Public Class SO_Frm
             CustRS.Close()
             Cnl.Close()
         Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation, Me.Text)
         End Try
     End Sub
 End Class
