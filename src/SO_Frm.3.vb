@@ -7,12 +7,12 @@ Partial Public Class SO_Frm
     ''' On every path other than a matching Customers_Details row, all six fields end up blank.
     ''' </summary>
     Public Sub GetCustomersInfo()
+        Dim CoA As Connection = New Connection
+        Dim CD As Connection = New Connection
+        Dim CRS As Recordset = New Recordset
+        Dim CDRS As Recordset = New Recordset
         Try
 
-            Dim CoA As Connection = New Connection
-            Dim CD As Connection = New Connection
-            Dim CRS As Recordset = New Recordset
-            Dim CDRS As Recordset = New Recordset
 
 
             Dim SQL As String
@@ -97,6 +97,10 @@ Partial Public Class SO_Frm
             CustomerZipCode_Lbl.Text = ""
             CustomerPhoneNo_Lbl.Text = ""
             CustomerID_Txt.Text = ""
+            If (CDRS.State And ObjectStateEnum.adStateOpen) <> 0 Then CDRS.Close()
+            If (CD.State And ObjectStateEnum.adStateOpen) <> 0 Then CD.Close()
+            If (CRS.State And ObjectStateEnum.adStateOpen) <> 0 Then CRS.Close()
+            If (CoA.State And ObjectStateEnum.adStateOpen) <> 0 Then CoA.Close()
         End Try
     End Sub
     ''' <summary>
