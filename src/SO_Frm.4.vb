@@ -84,6 +84,8 @@ Partial Public Class SO_Frm
             End If
 200:
         End If
+        recSelect.Close()
+        conn.Close()
     End Sub
     Private Sub Date_Dtp_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles TransDate_Dtp.GotFocus, DueDate_Dtp.GotFocus, OrderDate_Dtp.GotFocus
         On Error Resume Next
@@ -329,6 +331,10 @@ Partial Public Class SO_Frm
         TransNo_Txt.SelectAll()
         Exit Sub
 1:
+        If rstR IsNot Nothing AndAlso (rstR.State And ObjectStateEnum.adStateOpen) <> 0 Then rstR.Close()
+        If rstD IsNot Nothing AndAlso (rstD.State And ObjectStateEnum.adStateOpen) <> 0 Then rstD.Close()
+        If conn1 IsNot Nothing AndAlso (conn1.State And ObjectStateEnum.adStateOpen) <> 0 Then conn1.Close()
+        If conn2 IsNot Nothing AndAlso (conn2.State And ObjectStateEnum.adStateOpen) <> 0 Then conn2.Close()
         ' If the database is no longer reachable, the form is disposed; otherwise only a general
         ' message is shown.
         DBCheckCommunicated()
