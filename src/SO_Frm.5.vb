@@ -28,7 +28,7 @@ Partial Public Class SO_Frm
 
     ''' <summary>
     ''' Digits pass, and so do minus, Backspace, Enter and Esc. A decimal point passes only while
-    ''' the text has none, and every other character is swallowed.
+    ''' the text outside the selection has none, and every other character is swallowed.
     ''' </summary>
     Private Sub Tax_Txt_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles Tax_Txt.KeyPress
         'On Error Resume Next
@@ -36,7 +36,7 @@ Partial Public Class SO_Frm
             If e.KeyChar = "-" Then
                 e.Handled = False
             ElseIf e.KeyChar = "." Then
-                If Tax_Txt.Text.Contains(".") Then
+                If Tax_Txt.Text.Remove(Tax_Txt.SelectionStart, Tax_Txt.SelectionLength).Contains(".") Then
                     e.Handled = True
                 Else
                     e.Handled = False
@@ -385,7 +385,7 @@ Partial Public Class SO_Frm
             ADOCon1.Close()
 
         Catch ex As Exception
-
+            MsgBox("The next order number could not be read." & vbNewLine & vbNewLine & ex.Message, MsgBoxStyle.Exclamation, Me.Text)
         End Try
     End Sub
     ''' <summary>
