@@ -72,6 +72,8 @@ Partial Public Class SO_Frm
                                        & "Please select a date that falls under the same Fiscal Year", MsgBoxStyle.OkOnly, Me.Text)
                                 System.Console.Beep()
                                 TransDate_Dtp.Focus()
+                                rs.Close()
+                                cn.Close()
                                 Exit Sub
                             End If
                         End If
@@ -80,6 +82,8 @@ Partial Public Class SO_Frm
                     Else
                         MsgBox("The selected date falls in a close Fscal Year. No Entries can be made to a close Fiscal Year!" & vbNewLine & "Please select another date in an open Fiscal year", MsgBoxStyle.OkOnly, Me.Text)
                         TransDate_Dtp.Focus()
+                        rs.Close()
+                        cn.Close()
                         Exit Sub
                     End If
                 End If
@@ -88,6 +92,8 @@ Partial Public Class SO_Frm
             ' Reached only when no fiscal year range contains the date.
             MsgBox("Please select a valid date that falls in an open Fiscal Year!", MsgBoxStyle.OkOnly, Me.Text)
             TransDate_Dtp.Focus()
+            rs.Close()
+            cn.Close()
             Exit Sub
         End If
 
@@ -148,7 +154,7 @@ Partial Public Class SO_Frm
 
         Dim RowIndex As Integer
         'Check if entry is not completely blank or other conditions else delete row
-        For RowIndex = DG_Entry.RowCount - 2 To 0 Step -1
+        For RowIndex = DG_Entry.RowCount - If(DG_Entry.NewRowIndex >= 0, 2, 1) To 0 Step -1
 
             NewQty = 0
             NewPrice = 0
@@ -191,7 +197,7 @@ Partial Public Class SO_Frm
 
                 Else
 
-                    DG_Entry.Item(3, RowIndex).Value = DG_Entry.Item(0, RowIndex).Value * DG_Entry.Item(2, RowIndex).Value
+                    If IsNumeric(DG_Entry.Item(2, RowIndex).Value) Then DG_Entry.Item(3, RowIndex).Value = DG_Entry.Item(0, RowIndex).Value * DG_Entry.Item(2, RowIndex).Value
                     DG_Entry.Item(0, RowIndex).Style.BackColor = Color.White
                     If Not IsNumeric(DG_Entry.Item(2, RowIndex).Value) Or IsDBNull(DG_Entry.Item(2, RowIndex).Value) Then
 
@@ -257,6 +263,8 @@ Partial Public Class SO_Frm
         Main_Frm.InfoTimer.Enabled = True
         Exit Sub
 L1:
+        If (rs.State And 1) = 1 Then rs.Close()
+        If (cn.State And 1) = 1 Then cn.Close()
         MsgBox("An error has occurred. Please try again later!", MsgBoxStyle.OkOnly, Me.Text)
     End Sub
 
@@ -300,7 +308,7 @@ L1:
         Main_Frm.New_Tsm.Enabled = False
 
         Validate_Btm.Enabled = True
-        Save_Btm.Enabled = True
+        Save_Btm.Enabled = False
         Cancel_Btm.Enabled = True
         Edit_Btm.Enabled = False
         Copy_Btm.Enabled = False
