@@ -32,7 +32,7 @@ Partial Public Class SO_Frm
 
                 ' Each check stops at the first incomplete row, selects the missing cell and opens
                 ' it for editing.
-                If Not IsDBNull(DG_Entry.Item(2, i).Value) And IsDBNull(DG_Entry.Item(0, i).Value) Then
+                If Not (IsDBNull(DG_Entry.Item(2, i).Value) Or IsNothing(DG_Entry.Item(2, i).Value)) And (IsDBNull(DG_Entry.Item(0, i).Value) Or IsNothing(DG_Entry.Item(0, i).Value)) Then
                     MsgBox("Please enter the Qty for all items in the grid!")
                     DG_Entry.Focus()
                     DG_Entry.Item(0, i).Selected = True
@@ -40,7 +40,7 @@ Partial Public Class SO_Frm
                     Exit Sub
                 End If
 
-                If Not IsDBNull(DG_Entry.Item(0, i).Value) And IsDBNull(DG_Entry.Item(2, i).Value) Then
+                If Not (IsDBNull(DG_Entry.Item(0, i).Value) Or IsNothing(DG_Entry.Item(0, i).Value)) And (IsDBNull(DG_Entry.Item(2, i).Value) Or IsNothing(DG_Entry.Item(2, i).Value)) Then
                     MsgBox("Please enter the Price for all items in the grid!")
                     DG_Entry.Focus()
                     DG_Entry.Item(2, i).Selected = True
@@ -48,7 +48,7 @@ Partial Public Class SO_Frm
                     Exit Sub
                 End If
 
-                If IsDBNull(DG_Entry.Item(2, i).Value) And IsDBNull(DG_Entry.Item(0, i).Value) Then
+                If (IsDBNull(DG_Entry.Item(2, i).Value) Or IsNothing(DG_Entry.Item(2, i).Value)) And (IsDBNull(DG_Entry.Item(0, i).Value) Or IsNothing(DG_Entry.Item(0, i).Value)) Then
                     MsgBox("Please enter the Qty and the Price for all items in the grid!")
                     DG_Entry.Focus()
                     DG_Entry.Item(0, i).Selected = True
@@ -164,8 +164,14 @@ Partial Public Class SO_Frm
         Next i
         rs.Close()
 
-        ' These screen updates run before CommitTrans. An error raised in them still rolls the
-        ' saved rows back.
+        ' State 1 is adStateOpen.
+        If cnn.State = 1 Then
+            cnn.CommitTrans()
+            cnn.Close()
+        End If
+
+        ' These screen updates run after CommitTrans, so they are shown only once the rows are
+        ' stored.
         SavedDone()
 
         TransNo_Txt.Text = TransNo
@@ -177,12 +183,6 @@ Partial Public Class SO_Frm
         Main_Frm.InfoTimer.Enabled = True
         InfoAll = Main_Frm.Status_Lbl.Text
 
-
-        ' State 1 is adStateOpen.
-        If cnn.State = 1 Then
-            cnn.CommitTrans()
-            cnn.Close()
-        End If
         Exit Sub
 
 FunctionError:
@@ -208,7 +208,7 @@ FunctionError:
     ''' </summary>
     Private Sub TransFront_Btm_GotFocus(sender As Object, e As EventArgs) Handles TransFirst_Btm.GotFocus, TransLast_Btm.GotFocus, TransNext_Btm.GotFocus, TransPrevious_Btm.GotFocus
         On Error Resume Next
-        Dim F As New Font("Level0f", 8.25!, FontStyle.Bold)
+        Static F As New Font("Level0f", 8.25!, FontStyle.Bold)
         TransNo_Lbl.BackColor = Color.FromArgb(242, 180, 9)
         TransNo_Lbl.Font = F
         TransNo_Lbl.ForeColor = Color.White
@@ -216,7 +216,7 @@ FunctionError:
 
     Private Sub TransBack_Btm_LostFocus(sender As Object, e As EventArgs) Handles TransFirst_Btm.LostFocus, TransLast_Btm.LostFocus, TransNext_Btm.LostFocus, TransPrevious_Btm.LostFocus
         On Error Resume Next
-        Dim F As New Font("Level0f", 8.25!, FontStyle.Regular)
+        Static F As New Font("Level0f", 8.25!, FontStyle.Regular)
         TransNo_Lbl.BackColor = Color.Transparent
         TransNo_Lbl.Font = F
         TransNo_Lbl.ForeColor = Color.Black
