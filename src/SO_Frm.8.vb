@@ -185,6 +185,8 @@ err_:
             MsgBox("This order cannot be deleted because it is already invoiced!" & vbNewLine & vbNewLine & _
                    "This order is linked to invoice " & rs.Fields("Trans_ID").Value & ". Please edit this invoice or delete " & _
                    "it and try again!")
+            rs.Close()
+            conn.Close()
             CancelDone()
             FindEntry()
             Exit Sub
