@@ -135,7 +135,7 @@ Partial Public Class SO_Frm
 
     Private Sub EmailFile_Btm_Click(ByVal sender As System.Object,
                                     ByVal e As System.EventArgs)
-        ' Because errors are skipped, the mail step still runs when opening or exporting fails.
+        ' Errors are skipped, but the mail is sent only when the PDF export succeeded.
         On Error Resume Next
         ExcelSubs.ExcelApplication = New  _
             Microsoft.Office.Interop.Excel.Application
@@ -147,7 +147,7 @@ Partial Public Class SO_Frm
         Dim fileName As String = filePath
         Dim fileFormat As Microsoft.Office.Interop.Excel.XlFixedFormatType
         Dim quality As Microsoft.Office.Interop.Excel.XlFixedFormatQuality
-        Dim includeDocProps, ignorePrintAreas, openAfterPublish As Boolean
+        Dim includeDocProps, ignorePrintAreas, openAfterPublish, exported As Boolean
 
 
         fileFormat = Microsoft.Office.Interop.Excel.XlFixedFormatType.xlTypePDF
@@ -167,10 +167,12 @@ Partial Public Class SO_Frm
 
         If Not (ExcelWorkbook Is Nothing) Then
 
+            Err.Clear()
             ' Save document into PDF Format
             ExcelSubs.ExcelWorkbook.ExportAsFixedFormat(fileFormat,
                     filePath, quality, includeDocProps, ignorePrintAreas,
                     FromPage, ToPage, openAfterPublish)
+            exported = (Err.Number = 0)
 
         End If
 
@@ -197,10 +199,15 @@ Partial Public Class SO_Frm
         SMTPClientSend.Credentials = New System.Net.NetworkCredential("SMTP_USER_NAME", "SMTP_PASSWORD")
 
         ' send message to the SMTP server, which will route it to the recipient
-        SMTPClientSend.Send(EmailToSend)
+        If exported And EmailToSend.Attachments.Count > 0 Then
+            SMTPClientSend.Send(EmailToSend)
+        Else
+            MsgBox("The order file could not be created, so the email was not sent.", MsgBoxStyle.OkOnly, Me.Text)
+        End If
 
         ' Dispose of email to release resources
         EmailToSend.Dispose()
+        SMTPClientSend.Dispose()
         ' Closing with False discards any changes made to the template while it was open.
         If Not ExcelWorkbook Is Nothing Then
             ' Cleanup
