@@ -491,7 +491,7 @@ Public Class SalesAnalysis_Frm
                 For l = 0 To RecordsetObject.RecordCount - 1
                     DG_Report.Rows.Add()
                     ' An empty group value is shown as "Unassigned".
-                    If RecordsetObject.Fields(0).Value = "" Then
+                    If IsDBNull(RecordsetObject.Fields(0).Value) OrElse RecordsetObject.Fields(0).Value = "" Then
                         DG_Report.Item(0, l).Value = "Unassigned"
                     Else
                         If ReportByCol = "CustomerAcc_ID" Then
@@ -526,10 +526,11 @@ Public Class SalesAnalysis_Frm
                             End If
                             FromDate2 = DateSerial(FiscalYr1, FYMthNameToMthNo.Item(DG_Report.Columns(n).HeaderText), 1)
                             ToDate2 = DateSerial(FiscalYr1, (FYMthNameToMthNo.Item(DG_Report.Columns(n).HeaderText) + 1), 0)
+                            ' A null group value (the Unassigned row) takes the rows whose column is null.
                             strReportSQL = "select  Sum(Subtotal) from SI where SI.Trans_Date Between " _
                                         & "#" & Format(FromDate2, "yyyy/MM/dd") & "# and #" & Format(ToDate2, "yyyy/MM/dd") & "#" _
                                         & " and instr(SI.SalesAcc_ID, '" & SalesAccDic(SalesAcc_Cbx.SelectedIndex) _
-                                        & "') = 1 and SI." & ReportByCol & " ='" & ReplaceApost(RecordsetObject.Fields(0).Value) & "'"
+                                        & "') = 1 and " & If(IsDBNull(RecordsetObject.Fields(0).Value), "SI." & ReportByCol & " Is Null", "SI." & ReportByCol & " ='" & ReplaceApost(RecordsetObject.Fields(0).Value) & "'")
                             RecordsetObject2.Open(strReportSQL, ConnectionObject2, CursorType:=adodb.CursorTypeEnum.adOpenStatic,
                                                 LockType:=adodb.LockTypeEnum.adLockOptimistic)
                             If RecordsetObject2.RecordCount > 0 Then
@@ -563,6 +564,7 @@ Public Class SalesAnalysis_Frm
 100:
             RecordsetObject.Close()
             ConnectionObject.Close()
+            ConnectionObject2.Close()
             ' Only the grouped branch adds a Total row, so TotalRowIndex is set only here. In
             ' Account mode it keeps whatever value an earlier run left.
             If DG_Report.RowCount > 0 And DG_Report.Columns.Count > 1 Then
@@ -618,9 +620,15 @@ Public Class SalesAnalysis_Frm
 
         Exit Sub
 L0:
-        ' State 1 is adStateOpen. Only ConnectionObject is closed here.
+        ' State 1 is adStateOpen. Both connections and the second recordset are closed here.
         If ConnectionObject.State = 1 Then
             ConnectionObject.Close()
+        End If
+        If RecordsetObject2.State = 1 Then
+            RecordsetObject2.Close()
+        End If
+        If ConnectionObject2.State = 1 Then
+            ConnectionObject2.Close()
         End If
         Call DBCheckCommunicated()
         ' When DBCheckCommunicated leaves DBConnected False, the form disposes itself instead of
@@ -1417,9 +1425,10 @@ FiscalYear_Cbx.SelectedIndexChanged
                 End If
             Next
         Next
+        Col = 0
         For c = 0 To DG_Report.Columns.Count - 1
-            Col = c + 1
             If DG_Report.Columns(c).Visible = True Then
+                Col = Col + 1
                 wks.Columns(Col).AutoFit()
             End If
         Next
@@ -1469,6 +1478,7 @@ L0:
             If DG_Report.Rows.Count > 1 Then
                 DG_Report.ContextMenuStrip = ContextMenuStrip1
                 If e.Button = MouseButtons.Right Then
+                    RemoveHandler ContextMenuStrip1.Click, AddressOf Me.ContextMenuStrip1_Click
                     AddHandler ContextMenuStrip1.Click, AddressOf Me.ContextMenuStrip1_Click
                 End If
 
