@@ -177,6 +177,28 @@ Public Class ReportScreenTests
     End Sub
 
     <Fact>
+    Public Sub SalesAnalysisByJobShowsInvoicesWithoutAJobAsUnassigned()
+        Program.Start()
+        Data.OpenCalendarYear()
+        Invoice(NewAccount("1010001", "Customer"), New Date(Y, 4, 10), 300, 0)
+        Dim count = Ui.Messages.Count
+        Dim r = Ui.Run(Function()
+                           Program.Main.SalesAnalysis_Btm.PerformClick()
+                           Dim f = MyProject.Forms.SalesAnalysis_Frm
+                           f.ToPeriod_Cbx.Text = InitialSettings.FYMthsName(12)
+                           f.ReportBy_Cbx.Text = "Job"
+                           Dim found = Row(f.DG_Report, "Unassigned")
+                           f.Close()
+                           Return found
+                       End Function)
+        ' The row of the invoices without a job has their April sales, and its months add up to its total.
+        Assert.Empty(Ui.Messages.Skip(count))
+        Dim cells = r.Skip(1).Take(13).Select(Function(v) CDec(v)).ToArray()
+        Assert.True(cells(3) >= 300D)
+        Assert.Equal(cells(12), cells.Take(12).Sum())
+    End Sub
+
+    <Fact>
     Public Sub CustomerActivitySummaryCountsInvoicesAndReceipts()
         Program.Start()
         Data.OpenCalendarYear()
