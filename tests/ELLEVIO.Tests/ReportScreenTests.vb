@@ -218,6 +218,35 @@ Public Class ReportScreenTests
                      {r(0), CStr(CDec(r(2))), CStr(r(3)), CStr(CDec(r(5))), CStr(r(6)), CStr(CDate(r(7))), CStr(CDec(r(8))), CStr(CDec(r(9))), CStr(CDate(r(10))), CStr(CDec(r(11)))})
     End Sub
 
+    <Fact>
+    Public Sub CustomerActivitySummaryOfAnAprilYearRunsIntoTheNextCalendarYear()
+        Program.Start()
+        Dim r As Object() = Nothing
+        Program.OnNewDatabase(Sub()
+                                  ' A fiscal year from April to March, as the fiscal-year settings save it.
+                                  Dim names = {"Jan", "Feb", "Mar", "Apr", "May", "Jun", "Jul", "Aug", "Sep", "Oct", "Nov", "Dec"}
+                                  For i = 1 To 12
+                                      Data.Execute("update TimePeriod set MthNo = ?, Mth = ? where [Index] = ?", CStr((i + 2) Mod 12 + 1), names((i + 2) Mod 12), CStr(i))
+                                  Next
+                                  Data.Execute("insert into FiscalYears (FY, Status, FirstDayinFY, LastDayinFY, OB_CF, OB_Refresh) values (?, 'Open', ?, ?, 'N', 'N')", FY, Y & "-04-01 00:00:00", (Y + 1) & "-03-31 00:00:00")
+                                  Data.Execute("update InitialSettings set FYSet = 1, OBMth = 'Apr', OBYear = ?, OBFirstDay = ?", FY, Y & "-04-01 00:00:00")
+                                  Ui.Run(Sub() InitialSettings.GetInitialSettings())
+                                  Dim cust = NewAccount("1010001", "Customer")
+                                  Invoice(cust, New Date(Y, 5, 1), 100, 0)
+                                  Invoice(cust, New Date(Y + 1, 2, 1), 200, 0)
+                                  r = Ui.Run(Function()
+                                                 Program.Main.CustActivitySum_Btm.PerformClick()
+                                                 Dim f = MyProject.Forms.CustActivitySummary_Frm
+                                                 f.Customer_Cbx.Text = GlobalSubs.GetAccount(cust)
+                                                 Dim cells = f.DG_Report.Rows(0).Cells.Cast(Of DataGridViewCell).Select(Function(c) c.Value).ToArray()
+                                                 f.Close()
+                                                 Return cells
+                                             End Function)
+                              End Sub)
+        ' April to March takes both invoices, the last one in February of the next calendar year.
+        Assert.Equal({"330", "2", CStr(New Date(Y + 1, 2, 1))}, {CStr(CDec(r(5))), CStr(r(6)), CStr(CDate(r(7)))})
+    End Sub
+
     ''' <summary>Assets, equity, sales, expenses and net profit at the year's last month, as the
     ''' financial summary and its balance-sheet panel show them.</summary>
     Private Shared Function Summary() As Decimal()
