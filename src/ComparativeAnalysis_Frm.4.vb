@@ -101,6 +101,7 @@ Partial Public Class ComparativeAnalysis_Frm
     Public Sub Populate_AccSelection_TV()
         Dim SQLX, SQLY As String, H As Integer, I As Integer, L As Integer
         Dim CN1 As New ADODB.Connection
+        Dim CN As New ADODB.Connection
 
         Try
             ' With no first fiscal year chosen the grid is left as it was.
@@ -112,7 +113,6 @@ Partial Public Class ComparativeAnalysis_Frm
             KeepOnlySelectedItemsToolStripMenuItem.Enabled = False
             KeepOnlySelectedItemsCMItem.Enabled = False
 
-            Dim CN As New ADODB.Connection
             Dim Reco As New ADODB.Recordset
             Dim Reco2 As New ADODB.Recordset
 
@@ -256,6 +256,7 @@ Partial Public Class ComparativeAnalysis_Frm
             Exit Sub
         Finally
             If CN1.State <> ObjectStateEnum.adStateClosed Then CN1.Close()
+            If CN.State <> ObjectStateEnum.adStateClosed Then CN.Close()
         End Try
     End Sub
 
