@@ -294,6 +294,9 @@ Partial Public Class ComparativeAnalysis_Frm
             ' Column 7 holds "Y" for a group whose children are loaded and "" for a collapsed
             ' group; its value chooses between expanding and collapsing.
             If DG_Details.Item(5, RC).Value = "Group" And DG_Details.Item(7, RC).Value = "" Then
+                ' A failing query takes back the children inserted so far and leaves the group
+                ' collapsed.
+                On Error GoTo Err_
                 CN.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & GlobalSubs.FolderPath & GlobalSubs.DBFileName & ";Jet OLEDB:Database Password=<DB_PASSWORD>" : CN.Open()
                 CN1.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & GlobalSubs.FolderPath & GlobalSubs.DBFileName & ";Jet OLEDB:Database Password=<DB_PASSWORD>" : CN1.Open()
 
@@ -330,6 +333,7 @@ Partial Public Class ComparativeAnalysis_Frm
                 End If
 
                 Reco.Close() : CN.Close() : CN1.Close()
+                On Error Resume Next
             Else
                 ' Walking from the bottom up keeps the indexes of rows not yet visited valid while
                 ' rows are removed.
@@ -351,7 +355,16 @@ Partial Public Class ComparativeAnalysis_Frm
             DG_Report.Rows(RC).Selected = True
             DG_Report.FirstDisplayedScrollingRowIndex = RC
         End If
+        Exit Sub
 
+Err_:
+        For I = J - 1 To RC + 1 Step -1
+            DG_Details.Rows.RemoveAt(I)
+        Next I
+        If Reco2.State <> ObjectStateEnum.adStateClosed Then Reco2.Close()
+        If Reco.State <> ObjectStateEnum.adStateClosed Then Reco.Close()
+        If CN1.State <> ObjectStateEnum.adStateClosed Then CN1.Close()
+        If CN.State <> ObjectStateEnum.adStateClosed Then CN.Close()
     End Sub
 
     Private Sub Expand_Btm_Click(sender As System.Object, e As System.EventArgs)
