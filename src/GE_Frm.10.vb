@@ -273,7 +273,7 @@ Partial Public Class GE_Frm
 
     Private Sub TransNo_Txt_GotFocus(sender As Object, e As EventArgs) Handles TransNo_Txt.GotFocus
         ' On Error Resume Next
-        Dim HLabelFont As New Font("Level0f", 8.25, FontStyle.Bold)
+        Dim HLabelFont As Font = BoldLevelFont
         TransNo_Lbl.Font = HLabelFont
 
         TransNo_Lbl.BackColor = Color.FromArgb(242, 180, 9)
@@ -323,7 +323,7 @@ Partial Public Class GE_Frm
     End Sub
     Private Sub TransNo_Txt_LostFocus(sender As Object, e As EventArgs) Handles TransNo_Txt.LostFocus
         ' On Error Resume Next
-        Dim HLabelFont As New Font("Level0f", 8.25, FontStyle.Regular)
+        Dim HLabelFont As Font = RegularLevelFont
         TransNo_Lbl.Font = HLabelFont
 
         TransNo_Lbl.BackColor = Color.Transparent
@@ -574,14 +574,14 @@ Err_Handler:
 #Region "Fiscal Year"
 
     Private Sub FiscalYear_Cbx_GotFocus(sender As Object, e As EventArgs) Handles FiscalYear_Cbx.GotFocus
-        Dim HLabelFont As New Font("Level0f", 8.25, FontStyle.Bold)
+        Dim HLabelFont As Font = BoldLevelFont
         FiscalYear_Lbl.Font = HLabelFont
 
         FiscalYear_Lbl.BackColor = Color.FromArgb(242, 180, 9)
         FiscalYear_Lbl.ForeColor = Color.White
     End Sub
     Private Sub FiscalYear_Cbx_LostFocus(sender As Object, e As EventArgs) Handles FiscalYear_Cbx.LostFocus
-        Dim HLabelFont As New Font("Level0f", 8.25, FontStyle.Regular)
+        Dim HLabelFont As Font = RegularLevelFont
         FiscalYear_Lbl.Font = HLabelFont
 
         FiscalYear_Lbl.BackColor = Color.Transparent
