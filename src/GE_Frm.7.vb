@@ -359,7 +359,7 @@ DBError:
             Save_Btm.Enabled = False
         End If
 
-        Dim fntDT As New Font("Level0f", 8.25, FontStyle.Bold)
+        Dim fntDT As Font = BoldLevelFont
         ' All three pickers highlight TransDate_Lbl, but only TransDate_Dtp's LostFocus clears it.
         TransDate_Lbl.BackColor = Color.FromArgb(242, 180, 9)     'Yellow
         TransDate_Lbl.ForeColor = Color.White
@@ -372,7 +372,7 @@ DBError:
 
     Private Sub DateTimePicker1_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles TransDate_Dtp.LostFocus
         On Error Resume Next
-        Dim fntDT As New Font("Level0f", 8.25, FontStyle.Regular)
+        Dim fntDT As Font = RegularLevelFont
         TransDate_Lbl.BackColor = Color.Transparent
         TransDate_Lbl.ForeColor = Color.Black
         TransDate_Lbl.Font = fntDT
@@ -380,7 +380,7 @@ DBError:
 
     Private Sub TransDesc_Txt_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles TransDesc_Txt.GotFocus
         On Error Resume Next
-        Dim fntDT As New Font("Level0f", 8.25, FontStyle.Bold)
+        Dim fntDT As Font = BoldLevelFont
         ' Grid selections are cleared so no cell stays highlighted while the description is being
         ' edited.
         Dr_Entry.ClearSelection()
@@ -398,7 +398,7 @@ DBError:
 
     Private Sub TransDesc_Txt_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles TransDesc_Txt.LostFocus
         On Error Resume Next
-        Dim fntDT As New Font("Level0f", 8.25, FontStyle.Regular)
+        Dim fntDT As Font = RegularLevelFont
         TransDesc_Lbl.Font = fntDT
         TransDesc_Lbl.BackColor = Color.Transparent
         TransDesc_Lbl.ForeColor = Color.Black
