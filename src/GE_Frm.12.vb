@@ -25,7 +25,7 @@ Partial Public Class GE_Frm
                 Desc2.HeaderCell.Style.ForeColor = Color.White
             End If
 
-            Dim HeadFont As New Font("Level0f", 8.25, FontStyle.Regular)
+            Dim HeadFont As Font = RegularLevelFont
             Account2.HeaderCell.Style.Font = HeadFont
             AccID2.HeaderCell.Style.Font = HeadFont
             DrCr2.HeaderCell.Style.Font = HeadFont
