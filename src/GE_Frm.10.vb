@@ -111,7 +111,7 @@ Partial Public Class GE_Frm
 
             InvoiceNo_Txt.Text = ""
 
-        ElseIf TransactionType_Cbx.Text = "Expenses Payment" Then
+        ElseIf TransactionType_Cbx.Text = "Expenses Payment" Or TransactionType_Cbx.Text = "Expenses Paid by Shareholders" Then
             CheckNo_Txt.ReadOnly = False
             CheckNo_Txt.BackColor = Color.White
 
