@@ -307,6 +307,41 @@ Public Class EntryFormTests
         Assert.Equal({0D, 0D}, {Balance(exp(1)), Balance(cash(1))})
     End Sub
 
+    <Fact>
+    Public Sub GuidedEntryEditedKeepsItsCheckNumber()
+        Dim exp = NewAccount("601", "Expense", "Expense"), cash = NewAccount("102", "Asset", "Cash")
+        Dim id = SaveGuided(exp(0), cash(0))
+        Data.Execute("update GE set Check_No = '1234' where Trans_ID = ?", id)
+        Ui.Run(Sub()
+                   Dim ge = MyProject.Forms.GE_Frm
+                   PressEnter(ge.TransNo_Txt)
+                   Press(ge.Edit_Btm)
+                   Press(ge.Validate_Btm)
+                   Press(ge.Save_Btm)
+               End Sub)
+        Assert.Equal("1234", Data.Value("select Check_No from GE where Trans_ID = ?", id))
+    End Sub
+
+    ''' <summary>Answering no to the question on changing the type puts the type back and leaves the
+    ''' check number typed.</summary>
+    <Fact>
+    Public Sub GuidedEntryTypeChangeRefusedKeepsItsCheckNumber()
+        Dim exp = NewAccount("601", "Expense", "Expense")
+        Dim count = Ui.Messages.Count
+        Dim shown = Ui.Run(Function()
+                               Dim ge = OpenNew(Of GE_Frm)(Function(h) h.Entries_Btm, Function(h) h.Button4)
+                               ge.TransactionType_Cbx.SelectedItem = "Expenses Payment"
+                               ge.CheckNo_Txt.Text = "1234"
+                               PickAccount(ge.Dr_Entry, 0, ge.SelectDrAcc_Btm, exp(0))
+                               ge.TransactionType_Cbx.SelectedItem = "Prepaid Expenses"
+                               Dim s = {ge.TransactionType_Cbx.Text, ge.CheckNo_Txt.Text}
+                               Press(ge.Cancel_Btm, DialogResult.Yes)
+                               Return s
+                           End Function)
+        Assert.Contains("Changing the transaction type", String.Join("|", Ui.Messages.Skip(count)))
+        Assert.Equal({"Expenses Payment", "1234"}, shown)
+    End Sub
+
     ''' <summary>A sales order at 10% tax to a new customer: 2 × 50 and 1 × 30; saved, its Trans_ID.</summary>
     Friend Shared Function SaveOrder(ByVal customer As String) As String
         SetTaxRate("10")
