@@ -129,7 +129,9 @@ Partial Public Class JE_Frm
                     Conn.Open()
 
                     RS.Open(strSQL, Conn, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockOptimistic) ' open recordset in edit mode
-                    If RS.RecordCount = 0 Then
+                    If RS.State <> ADODB.ObjectStateEnum.adStateOpen Then
+                        ' The lookup did not run, so the row is left as it was.
+                    ElseIf RS.RecordCount = 0 Then
                         DG_Entry(e.ColumnIndex, e.RowIndex).Style.ForeColor = Color.Red
                         DG_Entry(e.ColumnIndex, e.RowIndex).Value = Nothing
                     Else
