@@ -164,6 +164,37 @@ Public Class EntryFormTests
         Ui.Run(Sub() Press(MyProject.Forms.JE_Frm.Cancel_Btm, DialogResult.Yes))
     End Sub
 
+    <Fact>
+    Public Sub JournalEntryOfNoValueIsRefused()
+        Dim exp = NewAccount("601", "Expense", "Expense"), cash = NewAccount("102", "Asset", "Cash")
+        Dim id = SaveJournal(exp(0), cash(0), "0")
+        Assert.Equal("", id)
+        Assert.Null(Data.Value("select Trans_ID from Transactions where Trans_Desc = ?", "Journal 0"))
+        Ui.Run(Sub() Press(MyProject.Forms.JE_Frm.Cancel_Btm, DialogResult.Yes))
+    End Sub
+
+    ''' <summary>Plug with the account cell of a row current: the row's own amount is replaced, so
+    ''' the entry balances.</summary>
+    <Fact>
+    Public Sub PlugFromTheAccountCellBalancesTheEntry()
+        Dim exp = NewAccount("601", "Expense", "Expense"), cash = NewAccount("102", "Asset", "Cash")
+        Dim plugged = Ui.Run(Function()
+                                 Dim je = OpenNew(Of JE_Frm)(Function(h) h.Entries_Btm, Function(h) h.Button3)
+                                 PickAccount(je.DG_Entry, 0, je.SelectAcc_Btm, exp(0))
+                                 TypeCell(je.DG_Entry, 2, 0, "Dr")
+                                 TypeCell(je.DG_Entry, 3, 0, "100")
+                                 PickAccount(je.DG_Entry, 1, je.SelectAcc_Btm, cash(0))
+                                 TypeCell(je.DG_Entry, 2, 1, "Cr")
+                                 TypeCell(je.DG_Entry, 3, 1, "60")
+                                 je.DG_Entry.CurrentCell = je.DG_Entry(0, 1)
+                                 Press(je.PLugDiff_Btm)
+                                 Dim amount = CDec(je.DG_Entry(3, 1).Value)
+                                 Press(je.Cancel_Btm, DialogResult.Yes)
+                                 Return amount
+                             End Function)
+        Assert.Equal(100D, plugged)
+    End Sub
+
     ''' <summary>Runs work on a new copy of the shipped database, named in the connection-string file
     ''' as the program reads it (starting an entry reads the file again).</summary>
     Private Shared Sub OnNewDatabase(ByVal work As Action)
