@@ -15,7 +15,7 @@ On Error GoTo ErrorHandler
         ' The file is named after TransID_Txt, not the invoice number.
         Dim ExcelOutputPath As String = Settings.SIFolder & "\Invoice - " & TransID_Txt.Text & ".xls"
 
-        ' When the template file is missing, the click does nothing and shows no message.
+        ' When the template file is missing, the click only says so.
         If My.Computer.FileSystem.FileExists(ExcelTemplatePath) Then
 
             'Start a new workbook in Excel.
@@ -173,6 +173,8 @@ On Error GoTo ErrorHandler
             ' Collecting here lets the COM wrappers from the finished Excel calls be released.
             GC.Collect()
             GC.WaitForPendingFinalizers()
+        Else
+            MsgBox("The invoice template file could not be found: " & ExcelTemplatePath, MsgBoxStyle.OkOnly, Me.Text)
         End If
 
         Exit Sub
