@@ -73,6 +73,51 @@ Public Class EntryTests
     End Sub
 
     <Fact>
+    Public Sub SalesInvoiceCustomerChangedStoresTheNewCustomersID()
+        Prepare(10D)
+        Dim first = EntryFormTests.NewCustomer(), second = EntryFormTests.NewCustomer()
+        Dim id = Ui.Run(Function()
+                            MyProject.Forms.MainC_Frm.Sales_Btm.PerformClick()
+                            MyProject.Forms.MainC_Frm.SalesInvoice_Btm.PerformClick()
+                            Dim si = MyProject.Forms.SI_Frm
+                            si.New_Btm.PerformClick()
+                            Pick(si.Customer_Cbx, first(0))
+                            Pick(si.Customer_Cbx, second(0))
+                            TypeCell(si.DG_Entry, 0, 0, "2")
+                            TypeCell(si.DG_Entry, 2, 0, "50")
+                            TypeCell(si.DG_Entry, 1, 0, "Widget")
+                            si.Validate_Btm.PerformClick()
+                            si.Save_Btm.PerformClick()
+                            Return si.TransID_Txt.Text
+                        End Function)
+        Assert.Equal("C" & second(1), CStr(Data.Value("select Customer_ID from SI where Trans_ID = ?", id)))
+    End Sub
+
+    <Fact>
+    Public Sub SalesInvoiceLineOfZeroQtyIsNotValidated()
+        Prepare(10D)
+        Dim customer = EntryFormTests.NewCustomer()(0)
+        Dim count = Ui.Messages.Count
+        Dim saveable = Ui.Run(Function()
+                                  MyProject.Forms.MainC_Frm.Sales_Btm.PerformClick()
+                                  MyProject.Forms.MainC_Frm.SalesInvoice_Btm.PerformClick()
+                                  Dim si = MyProject.Forms.SI_Frm
+                                  si.New_Btm.PerformClick()
+                                  Pick(si.Customer_Cbx, customer)
+                                  TypeCell(si.DG_Entry, 0, 0, "2")
+                                  TypeCell(si.DG_Entry, 2, 0, "50")
+                                  TypeCell(si.DG_Entry, 1, 0, "Widget")
+                                  TypeCell(si.DG_Entry, 0, 1, "0")
+                                  TypeCell(si.DG_Entry, 2, 1, "5")
+                                  TypeCell(si.DG_Entry, 1, 1, "Gadget")
+                                  si.Validate_Btm.PerformClick()
+                                  Return si.Save_Btm.Enabled
+                              End Function)
+        Assert.False(saveable)
+        Assert.Contains(Ui.Messages.Skip(count), Function(m) m.Contains("Qty field cannot be blank or zero!"))
+    End Sub
+
+    <Fact>
     Public Sub ReceiptIsAppliedToTheInvoice()
         Prepare(10D)
         Dim cust = EntryFormTests.NewCustomer(), customer = cust(0), acc = cust(1)
