@@ -500,6 +500,25 @@ Public Class EntryFormTests
     End Sub
 
     <Fact>
+    Public Sub SalesOrderCopiedIsSaveableOnlyOnceItsLastLinePasses()
+        Dim cust = NewCustomer()
+        SaveOrder(cust(0))
+        Dim count = Ui.Messages.Count
+        Dim saveable = Ui.Run(Function()
+                                  Dim so = MyProject.Forms.SO_Frm
+                                  Press(so.Copy_Btm)
+                                  Dim s = {so.Save_Btm.Enabled, False}
+                                  TypeCell(so.DG_Entry, 0, 1, "")
+                                  Press(so.Validate_Btm)
+                                  s(1) = so.Save_Btm.Enabled
+                                  Press(so.Cancel_Btm, DialogResult.Yes)
+                                  Return s
+                              End Function)
+        Assert.Equal({False, False}, saveable)
+        Assert.Contains("Qty field cannot be blank or zero!", String.Join("|", Ui.Messages.Skip(count)))
+    End Sub
+
+    <Fact>
     Public Sub CreditCardStatementMappedToExpensesIsPosted()
         Dim shop = NewAccount("601", "Expense", "Expense"), fuel = NewAccount("601", "Expense", "Expense"), card = NewAccount("201", "Liability", "")
         Dim payees = {"Shop " & shop(1), "Fuel " & fuel(1)}
