@@ -7,10 +7,11 @@ Partial Public Class CM_Frm
 
         Dim iRowIndex As Integer
 
-        ' Any failure jumps to a generic message. The workbook and Excel instance opened so far
-        ' stay as they are.
+        ' Any failure jumps to a generic message. A failure before Excel is shown closes the
+        ' workbook without saving and ends the Excel instance started here.
         On Error GoTo ErrHandler
         Dim DefaultTime As DateTime = DateTime.Now
+        Dim WorkbookOpened As Boolean = False
         Dim TemplateFile As String = (String.Concat(GlobalSubs.LocalFolderPath, "\Credit Memo Template.xls"))
         Dim NewFile As String = (String.Concat(Settings.SIFolder, "\Credit Memo - ", Me.TransID_Txt.Text, ".xls"))
 
@@ -27,6 +28,7 @@ Partial Public Class CM_Frm
                 ExcelApplication = New Excel.Application
                 ExcelWorkbook = ExcelApplication.Workbooks.Open(TemplateFile, , True)
             End If
+            WorkbookOpened = True
 
             ExcelWorkbook.Worksheets(1).cells(3, 1).value = InitialSettings.CompanyName
             ExcelWorkbook.Worksheets(1).cells(4, 1).value = CompanyStreet_Lbl.Text
@@ -109,6 +111,7 @@ Partial Public Class CM_Frm
                 End If
             End If
 
+            WorkbookOpened = False
             ExcelApplication.Visible = True
             ' UserControl keeps Excel open for the user after this method's references are
             ' released.
@@ -128,6 +131,13 @@ Partial Public Class CM_Frm
         Exit Sub
 
 ErrHandler:
+        On Error GoTo -1
+        On Error Resume Next
+        If WorkbookOpened Then
+            ExcelWorkbook.Close(SaveChanges:=False)
+            ExcelWorkbook = Nothing
+            Call End_Excel_App(DefaultTime, DateTime.Now)
+        End If
         MsgBox("An error has occurred. Please try again later!", MsgBoxStyle.OkOnly, Me.Text)
 
     End Sub
