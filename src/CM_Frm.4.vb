@@ -253,7 +253,7 @@ ErrHandler:
     Private Sub TransNo_Txt_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TransNo_Txt.GotFocus
         On Error Resume Next
         Dim NewFont As Font
-        NewFont = New Font("Level0f", 8.25!, FontStyle.Bold)
+        NewFont = BoldLevel0fFont
         TransNo_Lbl.BackColor = Color.FromArgb(242, 180, 9)
         TransNo_Lbl.Font = NewFont
         TransNo_Lbl.ForeColor = Color.White

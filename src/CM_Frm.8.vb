@@ -2,6 +2,7 @@ Partial Public Class CM_Frm
     Inherits System.Windows.Forms.Form
 
     Private ReadOnly RegularLevel0fFont As New Font("Level0f", 8.25, FontStyle.Regular)
+    Private ReadOnly BoldLevel0fFont As New Font("Level0f", 8.25, FontStyle.Bold)
 
     Private Sub Edit_Btm_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Edit_Btm.Click
         On Error Resume Next
