@@ -187,6 +187,64 @@ Public Class EntryTests
         Assert.Equal(-40.5D, CDec(Data.Value("select Period12 from Balances where Acc_ID = ?", acc)))
     End Sub
 
+    <Fact>
+    Public Sub CreditMemoWithoutItsMemoRowShowsNoFieldsOfThePreviousMemo()
+        Prepare(8D)
+        Dim customer = EntryFormTests.NewCustomer()(0)
+        Dim id = Ui.Run(Function()
+                            MyProject.Forms.MainC_Frm.Entries_Btm.PerformClick()
+                            MyProject.Forms.MainC_Frm.CreditMemo_Btm2.PerformClick()
+                            Dim cm = MyProject.Forms.CM_Frm
+                            cm.New_Btm.PerformClick()
+                            Pick(cm.Customer_Cbx, customer)
+                            cm.Job_Txt.Text = "Job 7"
+                            TypeCell(cm.DG_Entry, 0, 0, "3")
+                            TypeCell(cm.DG_Entry, 2, 0, "12.5")
+                            TypeCell(cm.DG_Entry, 1, 0, "Returned widget")
+                            cm.Validate_Btm.PerformClick()
+                            cm.Save_Btm.PerformClick()
+                            Return cm.TransID_Txt.Text
+                        End Function)
+        Dim number = CInt(Data.Value("select Trans_No from Transactions where Trans_ID = ?", id)) + 1
+        Dim header = id.Substring(0, id.LastIndexOf("-"c) + 1) & number
+        Data.Execute("insert into Transactions (Trans_ID, Trans_No, Fiscal_Year, Type, Date_Created, Trans_Date, Amount, Trans_Desc) select ?, ?, Fiscal_Year, Type, Date_Created, Trans_Date, 0, 'Header only' from Transactions where Trans_ID = ?", header, number, id)
+        Dim shown As String
+        Try
+            shown = Ui.Run(Function()
+                               Dim cm = MyProject.Forms.CM_Frm
+                               cm.TransNext_Btm.PerformClick()
+                               Return String.Join("|", cm.TransID_Txt.Text, cm.Customer_Cbx.Text, cm.CustomerName_Lbl.Text, cm.Job_Txt.Text, cm.Total_Lbl.Text)
+                           End Function)
+        Finally
+            Data.Execute("delete from Transactions where Trans_ID = ?", header)
+        End Try
+        Assert.Equal(String.Join("|", header, "", "", "", FormatCurrency(0)), shown)
+    End Sub
+
+    <Fact>
+    Public Sub CreditMemoPriceThatIsNoNumberIsReplacedByZeroOnValidate()
+        Prepare(8D)
+        Dim customer = EntryFormTests.NewCustomer()(0)
+        Dim count = Ui.Messages.Count
+        Ui.Answer = DialogResult.Yes
+        Dim shown = Ui.Run(Function()
+                               MyProject.Forms.MainC_Frm.Entries_Btm.PerformClick()
+                               MyProject.Forms.MainC_Frm.CreditMemo_Btm2.PerformClick()
+                               Dim cm = MyProject.Forms.CM_Frm
+                               cm.New_Btm.PerformClick()
+                               Pick(cm.Customer_Cbx, customer)
+                               TypeCell(cm.DG_Entry, 0, 0, "3")
+                               TypeCell(cm.DG_Entry, 2, 0, "n/a")
+                               TypeCell(cm.DG_Entry, 1, 0, "Returned widget")
+                               cm.Validate_Btm.PerformClick()
+                               Dim s = String.Join("|", cm.DG_Entry(2, 0).Value, cm.DG_Entry(3, 0).Value, cm.Save_Btm.Enabled)
+                               cm.Cancel_Btm.PerformClick()
+                               Return s
+                           End Function)
+        Assert.Equal("0|0|True", shown)
+        Assert.DoesNotContain(Ui.Messages.Skip(count), Function(m) m.Contains("An error has occurred"))
+    End Sub
+
     ''' <summary>The invoicing and collection report opened from the home screen, after work on it.</summary>
     Private Shared Function OnInvoicingCollection(Of T)(ByVal work As Func(Of InvoicingCollection_Frm, T)) As T
         Return Ui.Run(Function()
