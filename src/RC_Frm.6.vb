@@ -311,7 +311,7 @@ Err_Hand:
             End If
             rst.Close()
             ExtraAmount = 0
-            LineIndex = LineIndex + (LineIndex + 1)
+            LineIndex = LineIndex + 1
         Next
 
         GetDeletedGL(FiscalYear, TransID)
