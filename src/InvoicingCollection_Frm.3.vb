@@ -193,7 +193,7 @@ Partial Public Class InvoicingCollection_Frm
                 End If
             End If
         Else
-            If e.ColumnIndex = 1 Or e.ColumnIndex = 6 Then
+            If (e.ColumnIndex = 1 Or e.ColumnIndex = 6) And e.RowIndex >= 0 Then
                 If DG_Report.Item(e.ColumnIndex, e.RowIndex).Value <> "" Then
                     DG_Report.Cursor = Cursors.AppStarting
                     JumpToDoc()
@@ -408,14 +408,14 @@ Err_Renamed:
         If Type_Cbx.Text = "Receipts" Then
             ' Same column rules as CellClick. A double-click calls JumpToDoc again after the click
             ' has already called it.
-            If e.ColumnIndex = 1 Or e.ColumnIndex = 7 Then
+            If (e.ColumnIndex = 1 Or e.ColumnIndex = 7) And e.RowIndex >= 0 Then
                 If DG_Report.Item(e.ColumnIndex, e.RowIndex).Value <> "" Then
                     DG_Report.Cursor = Cursors.AppStarting
                     JumpToDoc()
                 End If
             End If
         Else
-            If e.ColumnIndex = 1 Or e.ColumnIndex = 6 Then
+            If (e.ColumnIndex = 1 Or e.ColumnIndex = 6) And e.RowIndex >= 0 Then
                 If DG_Report.Item(e.ColumnIndex, e.RowIndex).Value <> "" Then
                     DG_Report.Cursor = Cursors.AppStarting
                     JumpToDoc()
