@@ -144,6 +144,62 @@ Public Class EntryTests
         Assert.Equal(70D, CDec(Data.Value("select Period12 from Balances where Acc_ID = ?", acc)))
     End Sub
 
+    ''' <summary>New receipt of Amount for the customer, its invoices listed in the grid, left for the test to apply.</summary>
+    Private Shared Function NewReceipt(ByVal customer As String, ByVal amount As String) As RC_Frm
+        MyProject.Forms.MainC_Frm.Sales_Btm.PerformClick()
+        MyProject.Forms.MainC_Frm.Receipt_Btm.PerformClick()
+        Dim rc = MyProject.Forms.RC_Frm
+        rc.New_Btm.PerformClick()
+        rc.Amount_Txt.Text = amount
+        Pick(rc.CashAcc_Cbx, "Cash on Hand")
+        rc.ReceiptType_Cbx.SelectedIndex = 0
+        Pick(rc.Customer_Cbx, customer)
+        Return rc
+    End Function
+
+    <Fact>
+    Public Sub ReceiptAmountTypedOverTheReceiptGetsTheInvoiceBalanceThatFits()
+        Prepare(0D)
+        Dim cust = EntryFormTests.NewCustomer(), customer = cust(0), acc = cust(1)
+        For Each inv In {"A|30|1", "B|50|0"}
+            Dim f = inv.Split("|"c), day = Today.AddDays(-CInt(f(2))).ToString("yyyy-MM-dd 00:00:00")
+            Data.Execute("insert into SI (Trans_ID, SI_No, Fiscal_Year, Trans_Date, SI_Date, Due_Date, CustomerAcc_ID, Status, Total, AmtPaid) values (?, ?, ?, ?, ?, ?, ?, 'Open', ?, 0)", acc & "-" & f(0), f(0), CStr(Today.Year), day, day, day, acc, f(1))
+        Next
+        Dim receipt = Ui.Run(Function()
+                                 Dim rc = NewReceipt(customer, "100")
+                                 TypeCell(rc.DG_Entry, 7, 0, "30")
+                                 ' 80 is more than invoice B's 50, and 50 still fits in the 70 left.
+                                 TypeCell(rc.DG_Entry, 7, 1, "80")
+                                 rc.Validate_Btm.PerformClick()
+                                 rc.Save_Btm.PerformClick()
+                                 Return rc.TransID_Txt.Text
+                             End Function)
+        Assert.Equal(50D, CDec(Data.Value("select AmtReceived from RC_Details where Trans_ID = ? and Inv_Trans_ID = ?", receipt, acc & "-B")))
+        Assert.Equal("Paid", Data.Value("select Status from SI where Trans_ID = ?", acc & "-B"))
+    End Sub
+
+    <Fact>
+    Public Sub ReceiptOverManyInvoicesIsSavedInLineOrderAndDeleted()
+        Prepare(0D)
+        Dim cust = EntryFormTests.NewCustomer(), customer = cust(0), acc = cust(1)
+        Dim day = Today.ToString("yyyy-MM-dd 00:00:00")
+        For i = 1 To 32
+            Data.Execute("insert into SI (Trans_ID, SI_No, Fiscal_Year, Trans_Date, SI_Date, Due_Date, CustomerAcc_ID, Status, Total, AmtPaid) values (?, ?, ?, ?, ?, ?, ?, 'Open', 10, 0)", acc & "-" & i, CStr(i), CStr(Today.Year), day, day, day, acc)
+        Next
+        Dim receipt = Ui.Run(Function()
+                                 Dim rc = NewReceipt(customer, "320")
+                                 rc.AutoApply_Btm.PerformClick()
+                                 rc.Validate_Btm.PerformClick()
+                                 rc.Save_Btm.PerformClick()
+                                 Return rc.TransID_Txt.Text
+                             End Function)
+        Assert.Equal(Enumerable.Range(0, 32).ToArray(), Data.Rows("select Line_Index from RC_Details where Trans_ID = ? order by Line_Index", receipt).Select(Function(r) CInt(r("Line_Index"))).ToArray())
+        Ui.Answer = DialogResult.Yes
+        Ui.Run(Sub() MyProject.Forms.RC_Frm.Delete_Btm.PerformClick())
+        Assert.Null(Data.Value("select Trans_ID from RC where Trans_ID = ?", receipt))
+        Assert.Equal(0, CInt(Data.Value("select count(*) as n from SI where CustomerAcc_ID = ? and Status <> 'Open'", acc)))
+    End Sub
+
     <Fact>
     Public Sub NewReceiptStartsEmptyInTheCurrentYear()
         Prepare(0D)
