@@ -201,6 +201,27 @@ Public Class EntryTests
     End Sub
 
     <Fact>
+    Public Sub ReceiptOnTheFirstDayOfALockedYearCannotBeEdited()
+        Prepare(0D)
+        Dim cust = EntryFormTests.NewCustomer(), customer = cust(0)
+        Dim editing As String
+        Try
+            editing = Ui.Run(Function()
+                                 Dim rc = NewReceipt(customer, "40")
+                                 rc.TransDate_Dtp.Value = New Date(Today.Year, 1, 1)
+                                 rc.Validate_Btm.PerformClick()
+                                 rc.Save_Btm.PerformClick()
+                                 Data.Execute("update FiscalYears set Status = 'Locked' where FY = ?", CStr(Today.Year))
+                                 rc.Edit_Btm.PerformClick()
+                                 Return (rc.TransID_Txt.Text <> "") & "|" & rc.EditMode
+                             End Function)
+        Finally
+            Data.Execute("update FiscalYears set Status = 'Open' where FY = ?", CStr(Today.Year))
+        End Try
+        Assert.Equal("True|False", editing)
+    End Sub
+
+    <Fact>
     Public Sub NewReceiptStartsEmptyInTheCurrentYear()
         Prepare(0D)
         Dim shown = Ui.Run(Function()
