@@ -1343,7 +1343,7 @@ Hell:
 
     Private Sub DG_Report_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles DG_Report.CellDoubleClick
         On Error Resume Next
-        If e.ColumnIndex = 1 Then
+        If e.ColumnIndex = 1 And e.RowIndex >= 0 Then
             ' Empty cells hold Nothing, which VB compares equal to an empty string, so they are
             ' skipped too.
             If DG_Report.Item(e.ColumnIndex, e.RowIndex).Value <> "" Then
