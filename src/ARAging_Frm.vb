@@ -1516,6 +1516,7 @@ ErrHandler:
             If DG_Report.Rows.Count > 1 Then
                 DG_Report.ContextMenuStrip = ContextMenuStrip1
                 If e.Button = MouseButtons.Right Then
+                    RemoveHandler ContextMenuStrip1.Click, AddressOf ContextMenuStrip1_Click
                     AddHandler ContextMenuStrip1.Click, AddressOf ContextMenuStrip1_Click
                 Else
                 End If
