@@ -1139,6 +1139,7 @@ Hell:
             If DG_Report.Rows.Count > 1 Then
                 DG_Report.ContextMenuStrip = ContextMenuStrip1
                 If e.Button = MouseButtons.Right Then
+                    RemoveHandler ContextMenuStrip1.Click, AddressOf Me.ContextMenuStrip1_Click
                     AddHandler ContextMenuStrip1.Click, AddressOf Me.ContextMenuStrip1_Click
                 End If
             Else
