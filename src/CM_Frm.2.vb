@@ -39,9 +39,9 @@ Partial Public Class CM_Frm
                     FiscalYear_Cbx.Text = FiscalYear
                 End If
             End If
-            ' "...Setup..." in the box means no fiscal year is loaded yet. It is filled only
-            ' outside edit mode, so an entry being edited keeps its year.
-            If Not EditMode And FiscalYear_Cbx.Text = "...Setup..." Then PopulateFiscalYear()
+            ' A "...Setup..." entry in the list means no fiscal year is loaded yet. It is filled
+            ' only outside edit mode, so an entry being edited keeps its year.
+            If Not EditMode And FiscalYear_Cbx.Items.Contains("...Setup...") Then PopulateFiscalYear()
         Catch ex As Exception
 
         End Try
