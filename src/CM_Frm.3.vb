@@ -297,12 +297,16 @@ Partial Public Class CM_Frm
     ''' Works out FirstTrans, LastTrans, CurrTrans, NextTrans and PreviousTrans for the current
     ''' fiscal year and transaction type, in Trans_No order. With Trans_No 3, 5, 8 and "5" typed,
     ''' the result is Curr 5, Next 8, Previous 3. With "8" it is Next 8 and Previous 5, and with "3"
-    ''' it is Previous 3, so navigation stops at both ends. If nothing matches, the Curr, Next and
-    ''' Previous values keep whatever they held before. If the query returns no rows, none of the
-    ''' five values change.
+    ''' it is Previous 3, so navigation stops at both ends. If nothing matches, Next is the first
+    ''' number, Previous the last, and Curr keeps whatever it held before. If the query returns no
+    ''' rows, First, Last, Next and Previous stay at the zero set at the start.
     ''' </summary>
     Public Sub TransNavigation()
         On Error Resume Next
+        FirstTrans = 0
+        LastTrans = 0
+        NextTrans = 0
+        PreviousTrans = 0
         Dim CN, CN1 As New Connection
         Dim SQL As String
         Dim T, T1 As New Recordset
@@ -325,6 +329,8 @@ Partial Public Class CM_Frm
             T.MoveFirst()
             FirstTrans = T.Fields("Trans_No").Value
             If TransNo_Txt.Text <> "" Then
+                NextTrans = FirstTrans
+                PreviousTrans = LastTrans
                 Dim I As Integer
                 I = 0
                 ' This first pass sets CurrTrans and NextTrans. When the match is the last record,
@@ -440,14 +446,16 @@ Partial Public Class CM_Frm
             End If
         Next
         Dim J As Integer
-        ' Only rows whose amount is 0 are filled. Every such row on one side gets the whole
-        ' difference, so two zero rows on the same side both receive it.
+        ' Only the first row whose amount is 0 is filled, with the whole difference; later zero
+        ' rows are left as they are.
         If DrTotal <> 0 Then
             For J = 0 To DG_Entry.RowCount - 1
                 If DG_Entry.Item(0, J).Value = "Dr" And DG_Entry.Item(2, J).Value = 0 Then
                     DG_Entry.Item(2, J).Value = DrVatT - CrVatT
+                    Exit For
                 ElseIf DG_Entry.Item(0, J).Value = "Cr" And DG_Entry.Item(2, J).Value = 0 Then
                     DG_Entry.Item(2, J).Value = CrVatT - DrVatT
+                    Exit For
                 End If
             Next
         End If
