@@ -15,7 +15,7 @@ Partial Public Class CM_Frm
         Dim TemplateFile As String = (String.Concat(GlobalSubs.LocalFolderPath, "\Credit Memo Template.xls"))
         Dim NewFile As String = (String.Concat(Settings.SIFolder, "\Credit Memo - ", Me.TransID_Txt.Text, ".xls"))
 
-        ' If the template is missing, nothing is written and no message is shown.
+        ' If the template is missing, nothing is written and a message says so.
         If My.Computer.FileSystem.FileExists(TemplateFile) = True Then
             CheckExcelProccess()
             ' A running Excel process is reused through the existing ExcelApplication. Otherwise a
@@ -126,6 +126,8 @@ Partial Public Class CM_Frm
 
             GC.Collect()
             GC.WaitForPendingFinalizers()
+        Else
+            MsgBox("The credit memo template file could not be found: " & TemplateFile, MsgBoxStyle.OkOnly, Me.Text)
         End If
 
         Exit Sub
