@@ -119,6 +119,9 @@ Partial Public Class CM_Frm
                     ExcelWorkbook.Worksheets(1).cells(46, 1).value = InitialSettings.CompanyStreet & ", " & InitialSettings.CompanyCity & ", " & InitialSettings.CompanyZipCode & ", Tel:" & InitialSettings.CompanyPhoneNo & ", Email:" & InitialSettings.CompanyEmail
                 End If
             End If
+        Else
+            MsgBox("The credit memo template file could not be found: " & template_file_name, vbOKOnly, Me.Text)
+            Exit Sub
         End If
 
         If Not ExcelWorkbook Is Nothing Then
