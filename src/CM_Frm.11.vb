@@ -257,7 +257,7 @@ Partial Public Class CM_Frm
                 CustomerCity_Lbl.Text = RS.Fields("CustCity").Value
                 CustomerZipCode_Lbl.Text = RS.Fields("CustZipCode").Value
                 CustomerPhoneNo_Lbl.Text = RS.Fields("CustPhoneNo").Value
-                If CustomerID_Txt.Text = "" Then CustomerID_Txt.Text = RS.Fields("Customer_ID").Value
+                CustomerID_Txt.Text = RS.Fields("Customer_ID").Value
                 RS.Close()
                 CN.Close()
                 Exit Sub
@@ -265,15 +265,22 @@ Partial Public Class CM_Frm
             RS.Close()
             CN.Close()
             If GetAcc_ID(Customer_Cbx.Text) = "" Then
+                ' The block is blanked before the list opens, so a customer chosen there stays.
+                CustomerName_Lbl.Text = ""
+                CustomerStreetNo_Lbl.Text = ""
+                CustomerCity_Lbl.Text = ""
+                CustomerZipCode_Lbl.Text = ""
+                CustomerPhoneNo_Lbl.Text = ""
+                CustomerID_Txt.Text = ""
                 CustomerList_Frm.Search_Txt.Text = Customer_Cbx.Text
                 CustomerList_Frm.FromForm = Me.Name
                 CustomerList_Frm.ShowDialog()
-                CustomerID_Txt.Text = ""
+                Exit Sub
             End If
         Catch ex As Exception
-            CustomerID_Txt.Text = ""
         End Try
-        ' No details row, an unknown customer or a failure leaves the block blank.
+        ' No details row or a failure leaves the block and the ID blank.
+        CustomerID_Txt.Text = ""
         CustomerName_Lbl.Text = ""
         CustomerStreetNo_Lbl.Text = ""
         CustomerCity_Lbl.Text = ""
