@@ -322,6 +322,27 @@ Public Class EntryTests
         Assert.DoesNotContain(Ui.Messages.Skip(count), Function(m) m.Contains("An error has occurred"))
     End Sub
 
+    <Fact>
+    Public Sub CreditMemoCustomerChangedStoresTheNewCustomersID()
+        Prepare(8D)
+        Dim first = EntryFormTests.NewCustomer(), second = EntryFormTests.NewCustomer()
+        Dim id = Ui.Run(Function()
+                            MyProject.Forms.MainC_Frm.Entries_Btm.PerformClick()
+                            MyProject.Forms.MainC_Frm.CreditMemo_Btm2.PerformClick()
+                            Dim cm = MyProject.Forms.CM_Frm
+                            cm.New_Btm.PerformClick()
+                            Pick(cm.Customer_Cbx, first(0))
+                            Pick(cm.Customer_Cbx, second(0))
+                            TypeCell(cm.DG_Entry, 0, 0, "3")
+                            TypeCell(cm.DG_Entry, 2, 0, "12.5")
+                            TypeCell(cm.DG_Entry, 1, 0, "Returned widget")
+                            cm.Validate_Btm.PerformClick()
+                            cm.Save_Btm.PerformClick()
+                            Return cm.TransID_Txt.Text
+                        End Function)
+        Assert.Equal("C" & second(1), CStr(Data.Value("select Customer_ID from CM where Trans_ID = ?", id)))
+    End Sub
+
     ''' <summary>The invoicing and collection report opened from the home screen, after work on it.</summary>
     Private Shared Function OnInvoicingCollection(Of T)(ByVal work As Func(Of InvoicingCollection_Frm, T)) As T
         Return Ui.Run(Function()
