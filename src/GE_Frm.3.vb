@@ -38,9 +38,9 @@ Partial Public Class GE_Frm
                     FiscalYear_Cbx.Text = FiscalYear
                 End If
             End If
-            ' A new entry whose box still shows the "...Setup..." text gets its year list filled.
+            ' A new entry whose list still holds the "...Setup..." entry gets its year list filled.
             ' An entry in edit mode never takes this path.
-            If EditMode = False And FiscalYear_Cbx.Text = "...Setup..." Then
+            If EditMode = False And FiscalYear_Cbx.Items.Contains("...Setup...") Then
                 PopulateFiscalYear()
             End If
         Catch EX As Exception
