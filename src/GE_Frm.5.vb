@@ -106,7 +106,9 @@ Partial Public Class GE_Frm
                     ObjRs.Open(CreateCommand(ObjCon, StrSQL, CStr(Dr_Entry(e.ColumnIndex, e.RowIndex).Value)), Type.Missing, CursorTypeEnum.adOpenStatic, LockTypeEnum.adLockOptimistic)
                     ' An unknown name is shown red and cleared. A match copies its Acc_Id into
                     ' column 1 and marks the row "Dr".
-                    If ObjRs.RecordCount = 0 Then
+                    If ObjRs.State <> ObjectStateEnum.adStateOpen Then
+                        ' The lookup did not run, so the row is left as it was.
+                    ElseIf ObjRs.RecordCount = 0 Then
                         Dr_Entry(e.ColumnIndex, e.RowIndex).Style.ForeColor = Color.Red
                         Dr_Entry(e.ColumnIndex, e.RowIndex).Value = Nothing
                     Else
@@ -131,7 +133,9 @@ Partial Public Class GE_Frm
                     ObjRs.Open(CreateCommand(ObjCon, StrSQL, CStr(Dr_Entry(e.ColumnIndex, e.RowIndex).Value)), Type.Missing, CursorTypeEnum.adOpenStatic, LockTypeEnum.adLockOptimistic)
                     ' An unknown ID is cleared without the red marking used for names. A match
                     ' fills the account name in column 0.
-                    If ObjRs.RecordCount = 0 Then
+                    If ObjRs.State <> ObjectStateEnum.adStateOpen Then
+                        ' The lookup did not run, so the row is left as it was.
+                    ElseIf ObjRs.RecordCount = 0 Then
                         Dr_Entry(e.ColumnIndex, e.RowIndex).Value = Nothing
                     Else
                         Dr_Entry(e.ColumnIndex, e.RowIndex).Style.ForeColor = Color.Black
@@ -330,9 +334,8 @@ Partial Public Class GE_Frm
                 End If
             Else
                 If CStr(e.KeyChar) = "0" Then
-                    ' A "0" key is refused whenever TransNo_Txt starts with "0"; the text of the
-                    ' cell being edited is not examined here.
-                    If TransNo_Txt.Text.StartsWith("0") Then
+                    ' A "0" key is refused only when the cell being edited holds just "0".
+                    If Dr_Entry.EditingControl.Text = "0" Then
                         e.Handled = True
                     End If
                 Else
@@ -351,7 +354,7 @@ Partial Public Class GE_Frm
                 End If
             Else
                 If CStr(e.KeyChar) = "0" Then
-                    If TransNo_Txt.Text.StartsWith("0") Then
+                    If Dr_Entry.EditingControl.Text = "0" Then
                         e.Handled = True
                     End If
                 Else
@@ -384,7 +387,7 @@ Partial Public Class GE_Frm
                 End If
             Else
                 If CStr(e.KeyChar) = "0" Then
-                    If TransNo_Txt.Text.StartsWith("0") Then
+                    If Cr_Entry.EditingControl.Text = "0" Then
                         e.Handled = True
                     End If
                 Else
@@ -403,7 +406,7 @@ Partial Public Class GE_Frm
                 End If
             Else
                 If CStr(e.KeyChar) = "0" Then
-                    If TransNo_Txt.Text.StartsWith("0") Then
+                    If Cr_Entry.EditingControl.Text = "0" Then
                         e.Handled = True
                     End If
                 Else
