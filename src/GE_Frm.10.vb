@@ -432,6 +432,10 @@ Partial Public Class GE_Frm
     Sub TransNavigation()
         'By this routine you can scroll through all transaction in database
         On Error GoTo Err_Handler
+        FirstTrans = 0
+        LastTrans = 0
+        NextTrans = 0
+        PreviousTrans = 0
 
         Dim CN As MSADO.Connection
         CN = New MSADO.Connection
@@ -460,14 +464,16 @@ Partial Public Class GE_Frm
         ' used.
         RS.Open(Cmd, , MSADO.CursorTypeEnum.adOpenStatic, MSADO.LockTypeEnum.adLockOptimistic)
 
-        ' With no matching rows, none of First, Last, Next, Previous or CurrTrans is assigned
-        ' here.
+        ' With no matching rows, First, Last, Next and Previous stay at the zero values set at the
+        ' start, and CurrTrans is not assigned here.
         If RS.RecordCount > 0 Then
             RS.MoveLast()
             LastTrans = RS.Fields("Trans_No").Value
             RS.MoveFirst()
             FirstTrans = RS.Fields("Trans_No").Value
             If TransNo_Txt.Text <> "" Then
+                NextTrans = FirstTrans
+                PreviousTrans = LastTrans
 
                 ' The first pass sets NextTrans to the row after the match. On the last row it
                 ' stays on LastTrans. With Trans_No 3, 7, 9: text "7" gives Next 9, and text "9"
@@ -519,8 +525,8 @@ Partial Public Class GE_Frm
 
                 For i As Integer = 0 To RS.RecordCount - 1
 
-                    ' If the typed number is not in the set, neither pass changes CurrTrans,
-                    ' NextTrans or PreviousTrans.
+                    ' If the typed number is not in the set, neither pass changes CurrTrans, and
+                    ' Next and Previous stay on the first and the last transaction.
                     If RS.Fields("Trans_No").Value = TransNo_Txt.Text Then
                         CurrTrans = RS.Fields("Trans_No").Value
 
