@@ -63,7 +63,9 @@ Partial Public Class GE_Frm
                                             & GlobalSubs.FolderPath & GlobalSubs.DBFileName & ";Jet OLEDB:Database Password=DB_PASSWORD_PLACEHOLDER"
                     conn.Open()
                     rs.Open(str, conn, 3, 3)
-                    If rs.RecordCount = 0 Then
+                    If rs.State <> ADODB.ObjectStateEnum.adStateOpen Then
+                        ' The lookup did not run, so the row is left as it was.
+                    ElseIf rs.RecordCount = 0 Then
                         Cr_Entry.Item(e.ColumnIndex, e.RowIndex).Style.ForeColor = Color.Red
                         Cr_Entry.Item(e.ColumnIndex, e.RowIndex).Value = Nothing
                     Else
@@ -86,7 +88,9 @@ Partial Public Class GE_Frm
                                             & GlobalSubs.FolderPath & GlobalSubs.DBFileName & ";Jet OLEDB:Database Password=DB_PASSWORD_PLACEHOLDER"
                     conn.Open()
                     rs.Open(str, conn, 3, 3)
-                    If rs.RecordCount = 0 Then
+                    If rs.State <> ADODB.ObjectStateEnum.adStateOpen Then
+                        ' The lookup did not run, so the row is left as it was.
+                    ElseIf rs.RecordCount = 0 Then
                         Cr_Entry.Item(e.ColumnIndex, e.RowIndex).Style.ForeColor = Color.Red
                         Settings.SearchTxt = Cr_Entry.Item(e.ColumnIndex, e.RowIndex).Value
                     Else
