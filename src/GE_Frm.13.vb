@@ -5,6 +5,7 @@ Partial Public Class GE_Frm
         On Error GoTo Catch_Err
 
         Dim PathStr As String, LRow As Integer
+        Dim UploadBook As Microsoft.Office.Interop.Excel.Workbook = Nothing
 
         If InitialSettings.Validated = False Then Exit Sub
 
@@ -31,9 +32,11 @@ Partial Public Class GE_Frm
             ExcelApplication = New Microsoft.Office.Interop.Excel.ApplicationClass
             ExcelWorkbook = ExcelApplication.Workbooks.Add(PathStr)
         End If
+        UploadBook = ExcelWorkbook
 
         If ExcelWorkbook.Worksheets(1).cells(1, 2).value <> "Account ID" Then
             MsgBox("Invalid upload file format!" & vbNewLine & vbNewLine & "Please click on the U.File button to open the upload file that should be used to upload the entry details!", MsgBoxStyle.Critical, Me.Text)
+            CloseUploadBook(UploadBook)
             Exit Sub
         End If
 
@@ -57,6 +60,7 @@ Partial Public Class GE_Frm
         ' can fill only one side of the entry.
         If LRow = 1 Or LRow = 2 Then
             MsgBox("Please use the Entry Upload file and populate it with the account IDs and amounts needed for this entry!", MsgBoxStyle.Critical, Me.Text)
+            CloseUploadBook(UploadBook)
             Exit Sub
         End If
 
@@ -160,6 +164,7 @@ Partial Public Class GE_Frm
         Dr_Entry.ClearSelection()
         Cr_Entry.CurrentCell.Selected = False
         Cr_Entry.ClearSelection()
+        CloseUploadBook(UploadBook)
         Exit Sub
 
 Catch_Err:
@@ -170,7 +175,13 @@ Catch_Err:
         End If
         Main_Frm.Updates_PB.Visible = False
         Main_Frm.Status_Lbl.Text = "Ready"
+        CloseUploadBook(UploadBook)
         Exit Sub
+    End Sub
+
+    Private Sub CloseUploadBook(ByVal Book As Microsoft.Office.Interop.Excel.Workbook)
+        On Error Resume Next
+        If Book IsNot Nothing Then Book.Close(False)
     End Sub
 
     Private Sub Cr_Entry_CellContentClick(sender As Object, e As System.Windows.Forms.DataGridViewCellEventArgs) Handles Cr_Entry.CellContentClick
