@@ -137,6 +137,7 @@ Public Class CreditCard_Frm
         Dim UploadFilePath As String
         Dim RowNum As Integer
         Dim rowcount As Integer
+        Dim UploadBook As Excel.Workbook = Nothing
 
         ' Uploading is available only when Multi_User is set.
         If Multi_User = False Then
@@ -169,6 +170,7 @@ Public Class CreditCard_Frm
             ExcelApplication = New Excel.Application
             ExcelWorkbook = ExcelApplication.Workbooks.Add(UploadFilePath)
         End If
+        UploadBook = ExcelWorkbook
 
         DG_Entry.Rows.Clear()
 
@@ -194,6 +196,7 @@ Public Class CreditCard_Frm
         ' data. Both cases are reported as the wrong upload file.
         If rowcount = 1 Or rowcount = 2 Then
             MsgBox("Please click on the U.File button to open the upload file that should be used to upload the credit card statement or upload the credit card statement if it's in the same format!", MsgBoxStyle.Critical, Me.Text)
+            CloseUploadBook(UploadBook)
             Exit Sub
         End If
 
@@ -268,6 +271,7 @@ Public Class CreditCard_Frm
         PopulateAccGrid()
         Main_Frm.Status_Lbl.Text = "Ready"
         Save_Btm.Enabled = True
+        CloseUploadBook(UploadBook)
 
         Exit Sub
 ErrHandler:
@@ -276,6 +280,12 @@ ErrHandler:
         Else
             MsgBox(Err.Description)
         End If
+        CloseUploadBook(UploadBook)
+    End Sub
+
+    Private Sub CloseUploadBook(ByVal Book As Excel.Workbook)
+        On Error Resume Next
+        If Book IsNot Nothing Then Book.Close(False)
     End Sub
     Sub PopulateAccGrid()
         On Error Resume Next
