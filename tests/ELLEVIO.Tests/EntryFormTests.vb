@@ -373,6 +373,23 @@ Public Class EntryFormTests
         Assert.Equal({"Expenses Payment", "1234"}, shown)
     End Sub
 
+    ''' <summary>Previous from a number that is not among the entries goes to the last entry, not to
+    ''' the one an earlier navigation found.</summary>
+    <Fact>
+    Public Sub GuidedEntryPreviousFromAnUnknownNumberGoesToTheLastEntry()
+        Dim exp = NewAccount("601", "Expense", "Expense"), cash = NewAccount("102", "Asset", "Cash")
+        SaveGuided(exp(0), cash(0))
+        Dim last = SaveGuided(exp(0), cash(0))
+        Dim shown = Ui.Run(Function()
+                               Dim ge = MyProject.Forms.GE_Frm
+                               Press(ge.TransPrevious_Btm)
+                               ge.TransNo_Txt.Text = CStr(CInt(last.Split("-"c)(2)) + 1000)
+                               Press(ge.TransPrevious_Btm)
+                               Return ge.TransID_Txt.Text
+                           End Function)
+        Assert.Equal(last, shown)
+    End Sub
+
     ''' <summary>A sales order at 10% tax to a new customer: 2 × 50 and 1 × 30; saved, its Trans_ID.</summary>
     Friend Shared Function SaveOrder(ByVal customer As String) As String
         SetTaxRate("10")
