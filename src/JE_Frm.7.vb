@@ -142,6 +142,8 @@ Err:    If Err.Number = 0 Then
             MsgBox(Err.Description)
 
         End If
+        Main_Frm.Updates_PB.Visible = False
+        Main_Frm.Status_Lbl.Text = "Ready"
         CloseUploadBook(uploadBook)
     End Sub
 
