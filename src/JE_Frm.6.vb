@@ -3,6 +3,10 @@ Partial Public Class JE_Frm
 
     Public Sub TransNavigation()
         On Error GoTo ErrorHandler
+        FirstTrans = 0
+        LastTrans = 0
+        NextTrans = 0
+        PreviousTrans = 0
         Dim cnNavigation As New ADODB.Connection
         Dim cnTrans As New ADODB.Connection
         Dim rsNavigation As New ADODB.Recordset
@@ -23,8 +27,8 @@ Partial Public Class JE_Frm
         ' allowed.
         rsNavigation.Open(strSQL, cnNavigation, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockOptimistic)
 
-        ' If the register is empty, the first, last, next, previous and current numbers keep their
-        ' earlier values.
+        ' If the register is empty, the first, last, next and previous numbers stay at the zero
+        ' values set at the start, and the current number keeps its earlier value.
         If rsNavigation.RecordCount > 0 Then
             rsNavigation.MoveLast()
             LastTrans = rsNavigation.Fields("Trans_No").Value
@@ -32,9 +36,11 @@ Partial Public Class JE_Frm
             FirstTrans = rsNavigation.Fields("Trans_No").Value
 
             If Me.TransNo_Txt.Text <> "" Then
+                NextTrans = FirstTrans
+                PreviousTrans = LastTrans
                 For i = 0 To rsNavigation.RecordCount - 1
-                    ' The match is against the text in TransNo_Txt, so nothing is set unless the
-                    ' box holds a number in the register.
+                    ' The match is against the text in TransNo_Txt, so unless the box holds a
+                    ' number in the register, Next and Previous stay on the first and last records.
                     If rsNavigation.Fields("Trans_No").Value = Me.TransNo_Txt.Text Then
                         CurrTrans = rsNavigation.Fields("Trans_No").Value
                         If i < rsNavigation.RecordCount - 1 Then
