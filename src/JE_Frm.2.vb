@@ -36,9 +36,9 @@ Partial Public Class JE_Frm
                 End If
 
             End If
-            ' "...Setup..." in the box means the years were never loaded, so they are loaded
-            ' again, but only outside edit mode.
-            If EditMode = False And FiscalYear_Cbx.Text = "...Setup..." Then
+            ' A "...Setup..." entry in the list means the years were never loaded, so they are
+            ' loaded again, but only outside edit mode.
+            If EditMode = False And FiscalYear_Cbx.Items.Contains("...Setup...") Then
                 Call PopulateFiscalYear()
             End If
 
