@@ -39,9 +39,9 @@ Partial Public Class RC_Frm
                     FiscalYear_Cbx.Text = FiscalYear
                 End If
             End If
-            ' "...Setup..." marks a year list that has not been filled yet; it is filled only
-            ' outside edit mode so an entry being edited keeps its year.
-            If EditMode = False And FiscalYear_Cbx.Text = "...Setup..." Then
+            ' A "...Setup..." entry marks a year list that has not been filled yet; it is filled
+            ' only outside edit mode so an entry being edited keeps its year.
+            If EditMode = False And FiscalYear_Cbx.Items.Contains("...Setup...") Then
                 PopulateFiscalYear()
             End If
 
