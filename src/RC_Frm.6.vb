@@ -441,7 +441,7 @@ Err_Hand:
     ''' </summary>
     Private Sub TransFront_Btm_GotFocus(sender As Object, e As System.EventArgs) Handles TransFirst_Btm.GotFocus, TransPrevious_Btm.GotFocus, TransNext_Btm.GotFocus, TransLast_Btm.GotFocus
         On Error Resume Next
-        Dim Font As New System.Drawing.Font("Level0f", 8.25, FontStyle.Bold)
+        Static Font As New System.Drawing.Font("Level0f", 8.25, FontStyle.Bold)
         TransNo_Lbl.BackColor = Color.FromArgb(242, 180, 9)
         TransNo_Lbl.Font = Font
         TransNo_Lbl.ForeColor = Color.White
@@ -452,7 +452,7 @@ Err_Hand:
     ''' </summary>
     Private Sub TransBack_Btm_LostFocus(sender As Object, e As System.EventArgs) Handles TransFirst_Btm.LostFocus, TransPrevious_Btm.LostFocus, TransNext_Btm.LostFocus, TransLast_Btm.LostFocus
         On Error Resume Next
-        Dim Font As New System.Drawing.Font("Level0f", 8.25, FontStyle.Regular)
+        Static Font As New System.Drawing.Font("Level0f", 8.25, FontStyle.Regular)
         TransNo_Lbl.BackColor = Color.Transparent
         TransNo_Lbl.Font = Font
         TransNo_Lbl.ForeColor = Color.Black
