@@ -36,8 +36,8 @@ Partial Public Class SI_Frm
             If e.KeyChar = "-" Then
                 e.Handled = False
             ElseIf e.KeyChar = "." Then
-                ' The check covers the whole current text, selected part included.
-                If Tax_Txt.Text.Contains(".") = True Then
+                ' A dot in the selection does not count, as typing replaces the selection.
+                If Tax_Txt.Text.Contains(".") = True AndAlso Not Tax_Txt.SelectedText.Contains(".") Then
                     e.Handled = True
                 Else
                     e.Handled = False
@@ -54,10 +54,10 @@ Partial Public Class SI_Frm
                 End If
             End If
         Else
-            ' Once the text starts with 0, no further 0 is accepted anywhere in it. For example,
-            ' with 0.5 shown, typing 0 is discarded.
+            ' A 0 is discarded only when the resulting text would start with 00. For example,
+            ' with 0.5 shown, typing 0 after the dot gives 0.05 and is accepted.
             If e.KeyChar = "0" Then
-                If Tax_Txt.Text.StartsWith("0") Then
+                If Tax_Txt.Text.Remove(Tax_Txt.SelectionStart, Tax_Txt.SelectionLength).Insert(Tax_Txt.SelectionStart, "0").StartsWith("00") Then
                     e.Handled = True
                 End If
             Else
