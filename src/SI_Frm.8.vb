@@ -221,14 +221,14 @@ CreateTrans_Err:
     ''' </summary>
     Private Sub TransFront_Btm_GotFocus(sender As Object, e As EventArgs) Handles TransFirst_Btm.GotFocus, TransPrevious_Btm.GotFocus, TransNext_Btm.GotFocus, TransLast_Btm.GotFocus
         On Error Resume Next
-        Dim newFont As New Font("Level0f", 8.25, FontStyle.Bold)
+        Static newFont As New Font("Level0f", 8.25, FontStyle.Bold)
         TransNo_Lbl.BackColor = Color.FromArgb(CType(CType(242, Byte), Integer), CType(CType(180, Byte), Integer), CType(CType(9, Byte), Integer))
         TransNo_Lbl.Font = newFont
         TransNo_Lbl.ForeColor = Color.White
     End Sub
     Private Sub TransBack_Btm_LostFocus(sender As Object, e As EventArgs) Handles TransFirst_Btm.LostFocus, TransPrevious_Btm.LostFocus, TransNext_Btm.LostFocus, TransLast_Btm.LostFocus
         On Error Resume Next
-        Dim newFont As New Font("Level0f", 8.25, FontStyle.Regular)
+        Static newFont As New Font("Level0f", 8.25, FontStyle.Regular)
         TransNo_Lbl.BackColor = Color.Transparent
         TransNo_Lbl.Font = newFont
         TransNo_Lbl.ForeColor = Color.Black
