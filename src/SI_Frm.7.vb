@@ -296,6 +296,8 @@ Partial Public Class SI_Frm
 Error_Handler:
 
         MsgBox("An error has occurred. Please try again later!", , Me.Text)
+        If (Recs.State And ObjectStateEnum.adStateOpen) <> 0 Then Recs.Close()
+        If (Conn.State And ObjectStateEnum.adStateOpen) <> 0 Then Conn.Close()
         Exit Sub
 
     End Sub
