@@ -5,8 +5,12 @@ Partial Public Class SI_Frm
 
     Public Sub TransNavigation()
         ' Any failed call is skipped and execution continues. A failed open or read leaves the
-        ' navigation values as they were before this call.
+        ' navigation values at the zero set at the start of this call.
         On Error Resume Next
+        FirstTrans = 0
+        LastTrans = 0
+        NextTrans = 0
+        PreviousTrans = 0
         Dim DBConnTransNav As New ADODB.Connection
         Dim DBConnInfoTransNav As New ADODB.Connection
         Dim RSTransNav As New ADODB.Recordset
@@ -24,7 +28,7 @@ Partial Public Class SI_Frm
         CmdTransNav.Parameters.Append(CmdTransNav.CreateParameter("Type", ADODB.DataTypeEnum.adVarWChar, ADODB.ParameterDirectionEnum.adParamInput, 255, TransType))
         RSTransNav.Open(CmdTransNav, , ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockOptimistic)
         ' The static cursor reports a real RecordCount, which the index loops below depend on.
-        ' With no rows for this year and type, none of the navigation values are touched.
+        ' With no rows for this year and type, all the navigation values stay at zero.
         If RSTransNav.RecordCount > 0 Then
             RSTransNav.MoveLast()
             ' The query sorts by Trans_No, so the last record holds the highest number and the
@@ -35,6 +39,8 @@ Partial Public Class SI_Frm
             ' With an empty number box, navigation starts at the first transaction. Previous wraps
             ' round to the last one, and Next stays on the first.
             If TransNo_Txt.Text <> "" Then
+                NextTrans = FirstTrans
+                PreviousTrans = LastTrans
 
                 Dim Row As Integer
                 ' First pass: find the row matching the typed number and take the record after it
@@ -345,6 +351,25 @@ Partial Public Class SI_Frm
                 TaxOverride_Chx.Checked = False
             End If
 
+        Else
+            Customer_Cbx.Text = ""
+            CustomerName_Lbl.Text = ""
+            CustomerStreetNo_Lbl.Text = ""
+            CustomerCity_Lbl.Text = ""
+            CustomerZipCode_Lbl.Text = ""
+            CustomerPhoneNo_Lbl.Text = ""
+            SalesAcc_Cbx.Text = ""
+            SalesOrder_Txt.Text = ""
+            InvoiceNo_Txt.Text = ""
+            CustomerID_Txt.Text = ""
+            Job_Txt.Text = ""
+            Salesperson_Txt.Text = ""
+            PaymentTerms_Txt.Text = ""
+            Status_Lbl.Text = ""
+            InvSubtotal = 0
+            InvTotal = 0
+            InvTax = 0
+            TaxOverride_Chx.Checked = False
         End If
 
         RSTrans.Close()
