@@ -49,9 +49,9 @@ Partial Public Class SO_Frm
                 e.Handled = True
             End If
         Else
-            ' A 0 is refused whenever the current text starts with 0, wherever the caret is.
+            ' A 0 is refused when the resulting text would start with 00.
             If e.KeyChar = "0" Then
-                If Tax_Txt.Text.StartsWith("0") = True Then
+                If Tax_Txt.Text.Remove(Tax_Txt.SelectionStart, Tax_Txt.SelectionLength).Insert(Tax_Txt.SelectionStart, "0").StartsWith("00") = True Then
                     e.Handled = True
                 End If
             Else
