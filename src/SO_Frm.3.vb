@@ -4,7 +4,8 @@ Partial Public Class SO_Frm
 
     ''' <summary>
     ''' Fills the customer address labels and CustomerID_Txt from the account named in Customer_Cbx.
-    ''' On every path other than a matching Customers_Details row, all six fields end up blank.
+    ''' On every path other than a matching Customers_Details row or a customer chosen in the
+    ''' customer list, all six fields end up blank.
     ''' </summary>
     Public Sub GetCustomersInfo()
         Dim CoA As Connection = New Connection
@@ -71,19 +72,17 @@ Partial Public Class SO_Frm
 
 
             Else
-                ' With no matching account, the customer list opens with the typed text as its
-                ' search. ShowDialog blocks until that list closes, and only then are the fields
-                ' below blanked.
-                CustomerList_Frm.Search_Txt.Text = Customer_Cbx.Text
-                CustomerList_Frm.FromForm = Me.Name
-                CustomerList_Frm.ShowDialog()
-
+                ' With no matching account, the fields below are blanked and the customer list
+                ' opens with the typed text as its search, so the customer chosen there stays.
                 CustomerName_Lbl.Text = ""
                 CustomerStreetNo_Lbl.Text = ""
                 CustomerCity_Lbl.Text = ""
                 CustomerZipCode_Lbl.Text = ""
                 CustomerPhoneNo_Lbl.Text = ""
                 CustomerID_Txt.Text = ""
+                CustomerList_Frm.Search_Txt.Text = Customer_Cbx.Text
+                CustomerList_Frm.FromForm = Me.Name
+                CustomerList_Frm.ShowDialog()
             End If
 
             CRS.Close()
