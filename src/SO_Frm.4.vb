@@ -5,6 +5,10 @@ Partial Public Class SO_Frm
 
     Public Sub TransNavigation()
         On Error Resume Next
+        FirstTrans = 0
+        LastTrans = 0
+        NextTrans = 0
+        PreviousTrans = 0
         Dim recSO As New ADODB.Recordset
         Dim recSelect As New ADODB.Recordset
         Dim conn As New ADODB.Connection
@@ -29,6 +33,8 @@ Partial Public Class SO_Frm
             FirstTrans = recSelect("Trans_No").Value
 
             If TransNo_Txt.Text <> "" Then
+                NextTrans = FirstTrans
+                PreviousTrans = LastTrans
                 For i = 0 To recSelect.RecordCount - 1
                     If recSelect("Trans_No").Value = TransNo_Txt.Text Then
                         CurrTrans = recSelect("Trans_No").Value
@@ -147,12 +153,14 @@ Partial Public Class SO_Frm
         If Bal <> 0 Then
             For i = 0 To DG_Entry.RowCount - 1
                 If DG_Entry.Item(0, i).Value = "Dr" And DG_Entry.Item(2, i).Value = 0 Then
-                    ' Every zero-amount row receives the whole difference, so the balance goes
-                    ' into empty rows rather than being spread. Example: Dr 100, Cr 60 and one
+                    ' The first zero-amount row receives the whole difference, so the balance goes
+                    ' into one empty row rather than being spread. Example: Dr 100, Cr 60 and one
                     ' empty Cr row gives that row 40; with an empty Dr row instead, it gets -40.
                     DG_Entry.Item(2, i).Value = TotalCr - TotalDr
+                    Exit For
                 ElseIf DG_Entry.Item(0, i).Value = "Cr" And DG_Entry.Item(2, i).Value = 0 Then
                     DG_Entry.Item(2, i).Value = TotalDr - TotalCr
+                    Exit For
                 End If
             Next
         End If
@@ -250,7 +258,7 @@ Partial Public Class SO_Frm
         rstR.Close()
         conn1.Close()
         ' Order fields overwrite the date, ID and description just read from Transactions; if
-        ' there is no SO row, those header values remain.
+        ' there is no SO row, those header values remain and the order fields are cleared.
         strSelect = "select * from SO where SO.Trans_ID ='" & Replace(TransID, "'", "''") & "'"
         conn1.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;" & "Data Source=" & FolderPath & DBFileName & ";" & "Jet OLEDB:Database Password=<DB_PASSWORD>"
         conn1.Open()
@@ -281,6 +289,24 @@ Partial Public Class SO_Frm
             ' of 200 at TaxRate 7.5 expects 15, so a stored 16 ticks the box. The expected tax is
             ' rounded to cents, as Calculations rounds it.
             If InvTax <> Math.Round(InvSubtotal * (InitialSettings.TaxRate / 100), 2) Then TaxOverride_Chx.Checked = True Else TaxOverride_Chx.Checked = False
+        Else
+            Customer_Cbx.Text = ""
+            CustomerName_Lbl.Text = ""
+            CustomerStreetNo_Lbl.Text = ""
+            CustomerCity_Lbl.Text = ""
+            CustomerZipCode_Lbl.Text = ""
+            CustomerPhoneNo_Lbl.Text = ""
+            SalesAcc_Cbx.Text = ""
+            OrderNo_Txt.Text = ""
+            CustomerID_Txt.Text = ""
+            Job_Txt.Text = ""
+            Salesperson_Txt.Text = ""
+            PaymentTerms_Txt.Text = ""
+            Status_Lbl.Text = ""
+            InvSubtotal = 0
+            InvTotal = 0
+            InvTax = 0
+            TaxOverride_Chx.Checked = False
         End If
         rstR.Close()
         conn1.Close()
