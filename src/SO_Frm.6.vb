@@ -183,9 +183,9 @@ Partial Public Class SO_Frm
             Else
 
 
-                ' A non-numeric Qty stops validation at this row, and the remaining rows are left
-                ' unchecked.
-                If Not IsNumeric(DG_Entry.Item(0, RowIndex).Value) Or IsDBNull(DG_Entry.Item(0, RowIndex).Value) Then
+                ' A non-numeric or zero Qty stops validation at this row, and the remaining rows are
+                ' left unchecked.
+                If Not IsNumeric(DG_Entry.Item(0, RowIndex).Value) Or IsDBNull(DG_Entry.Item(0, RowIndex).Value) OrElse CDec(DG_Entry.Item(0, RowIndex).Value) = 0 Then
 
                     MsgBox("Qty field cannot be blank or zero!", MsgBoxStyle.Critical, "Sales Order")
                     NewInfo = "Entry couldn't be validated!"
