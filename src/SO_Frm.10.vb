@@ -8,15 +8,16 @@ Partial Public Class SO_Frm
 
     Private Sub ExportToExcel_Btm_Click(sender As System.Object, e As System.EventArgs) Handles ExportToExcel_Btm.Click
         Dim i As Integer
-        ' Any failure jumps to the generic message, and Excel and the workbook are left open as
-        ' they are.
+        ' Any failure jumps to the generic message. A failure before Excel is shown closes the
+        ' workbook without saving and ends the Excel instance started here.
         On Error GoTo EndSub
         Dim dtpData As Date = Date.Now
+        Dim WorkbookOpened As Boolean = False
 
         Dim TemplatePath As String = LocalFolderPath & "\Sales Order Template.xls"
         Dim SaveFilePath As String = SOFolder & "\Order - " & TransID_Txt.Text & ".xls"
 
-        ' If the template is missing, nothing happens and the user sees no message.
+        ' If the template is missing, the click only says so.
         If My.Computer.FileSystem.FileExists(TemplatePath) Then
 
             CheckExcelProccess()
@@ -29,6 +30,7 @@ Partial Public Class SO_Frm
                 ExcelApplication = New Excel.ApplicationClass
                 ExcelWorkbook = ExcelApplication.Workbooks.Open(TemplatePath, Type.Missing, True)
             End If
+            WorkbookOpened = True
 
             ExcelWorkbook.Worksheets(1).cells(3, 1).value = InitialSettings.CompanyName
             ExcelWorkbook.Worksheets(1).cells(4, 1).value = CompanyStreet_Lbl.Text
@@ -111,6 +113,7 @@ Partial Public Class SO_Frm
                 End If
             End If
 
+            WorkbookOpened = False
             ExcelApplication.Visible = True
             ' With UserControl set, Excel stays open for the user after this code lets go of it.
             ExcelApplication.UserControl = True
@@ -123,10 +126,19 @@ Partial Public Class SO_Frm
             ' Forces the interop wrappers to be collected so the Excel objects are released.
             GC.Collect()
             GC.WaitForPendingFinalizers()
+        Else
+            MsgBox("The sales order template file could not be found: " & TemplatePath, MsgBoxStyle.OkOnly, Me.Text)
         End If
 
         Exit Sub
 EndSub:
+        On Error GoTo -1
+        On Error Resume Next
+        If WorkbookOpened Then
+            ExcelWorkbook.Close(SaveChanges:=False)
+            ExcelWorkbook = Nothing
+            End_Excel_App(dtpData, Date.Now)
+        End If
         MsgBox("An error has occurred. Please try again later!", MsgBoxStyle.OkOnly, Me.Text)
     End Sub
 
