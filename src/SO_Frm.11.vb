@@ -8,11 +8,12 @@ Partial Public Class SO_Frm
     ''' then closes the workbook and ends Excel. The template file itself is never saved.
     ''' </summary>
     Private Sub ExportToPdf_Btm_Click(sender As Object, e As EventArgs) Handles ExportToPdf_Btm.Click
-        ' Any error jumps straight to Err_, which skips the export and the closing of the workbook
-        ' and Excel below.
+        ' Any error jumps straight to Err_, which shows a generic message, closes the workbook
+        ' opened here and ends Excel.
         On Error GoTo Err_
         Dim x As Integer
         Dim st As DateTime = DateTime.Now
+        Dim WorkbookOpened As Boolean = False
         Dim filename = GlobalSubs.LocalFolderPath & "\Sales Order Template.xls"
         Dim filename2 As String
         filename2 = Settings.SOFolder & "\Order - " & Me.TransID_Txt.Text & ".pdf"
@@ -27,8 +28,7 @@ Partial Public Class SO_Frm
         Dim toPage As Object = System.Type.Missing
         Dim tt As DateTime
 
-        ' When the template is missing, nothing is filled. The export below still runs if
-        ' ExcelSubs already holds a workbook.
+        ' When the template is missing, the click only says so.
         If My.Computer.FileSystem.FileExists(filename) Then
             ExcelSubs.CheckExcelProccess()
             ' Reuses the running Excel instance while its process is alive, and starts a new one
@@ -39,6 +39,7 @@ Partial Public Class SO_Frm
                 ExcelSubs.ExcelApplication = New Excel.Application
                 ExcelSubs.ExcelWorkbook = ExcelSubs.ExcelApplication.Workbooks.Open(filename, , False)
             End If
+            WorkbookOpened = True
 
             ExcelSubs.ExcelWorkbook.Worksheets(1).Cells(3, 1).value = InitialSettings.CompanyName
             ExcelSubs.ExcelWorkbook.Worksheets(1).Cells(4, 1).value = Me.CompanyStreet_Lbl.Text
@@ -121,6 +122,9 @@ Partial Public Class SO_Frm
                     ExcelSubs.ExcelWorkbook.Worksheets(1).Cells(46, 1).value = InitialSettings.CompanyStreet & ", " & InitialSettings.CompanyCity & ", " & InitialSettings.CompanyZipCode & ", Tel:" & InitialSettings.CompanyPhoneNo & ", Email:" & InitialSettings.CompanyEmail
                 End If
             End If
+        Else
+            MsgBox("The sales order template file could not be found: " & filename, MsgBoxStyle.OkOnly, Me.Text)
+            Exit Sub
         End If
 
         If Not ExcelSubs.ExcelWorkbook Is Nothing Then
@@ -149,6 +153,15 @@ Partial Public Class SO_Frm
         Exit Sub
 
 Err_:
+        On Error GoTo -1
+        On Error Resume Next
+        If WorkbookOpened Then
+            ExcelSubs.ExcelWorkbook.Close(SaveChanges:=False)
+            ExcelSubs.ExcelWorkbook = Nothing
+        End If
+        If Not ExcelSubs.ExcelApplication Is Nothing Then
+            End_Excel_App(st, DateTime.Now)
+        End If
         MsgBox("An error has occurred. Please try again later!", , Me.Text)
     End Sub
 End Class
