@@ -11,7 +11,7 @@ Partial Public Class SO_Frm
     End Sub
 
     Private Sub DG_Entry_CellValidating(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellValidatingEventArgs) Handles DG_Entry.CellValidating
-        If e.ColumnIndex = Desc.DisplayIndex Then
+        If e.ColumnIndex = Desc.Index Then
             ' The combo cell accepts only values already in Items, so a typed description is added
             ' to the list first and then kept in the cell.
             If (Not Desc.Items.Contains(e.FormattedValue)) Then
@@ -30,9 +30,9 @@ Partial Public Class SO_Frm
     End Sub
 
     Public Sub PopulateServiceDesc()
-        ' Any failure here, such as the database not opening, skips ahead and can leave the list
+        ' Any failure here, such as the database not opening, is reported and can leave the list
         ' empty or partial.
-        On Error Resume Next
+        On Error GoTo PopulateError
         Dim connectDB11 As New ADODB.Connection
         Dim rs11 As New ADODB.Recordset
         Dim sql As String
@@ -70,6 +70,13 @@ Partial Public Class SO_Frm
         End If
         rs11.Close()
         connectDB11.Close()
+        Exit Sub
+
+PopulateError:
+        MsgBox("Could not load descriptions: " & Err.Description, MsgBoxStyle.OkOnly, Me.Text)
+        On Error Resume Next
+        If rs11.State <> ObjectStateEnum.adStateClosed Then rs11.Close()
+        If connectDB11.State <> ObjectStateEnum.adStateClosed Then connectDB11.Close()
     End Sub
 
 
