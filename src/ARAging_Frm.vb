@@ -1019,13 +1019,12 @@ ErrHandler:
 
     ''' <summary>
     ''' Writes only visible columns. Headers go to row 1, and grid row j goes to sheet row j + 2.
-    ''' Despite its name, WRow counts sheet columns here.
     ''' </summary>
     Private Sub ExportToExcel_Btm_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ExportToExcel_Btm.Click
         On Error GoTo ErrHandler
 
         Dim WSheet As Excel.Worksheet
-        Dim WRow As Integer
+        Dim SheetCol As Integer
         Dim WCol As Integer
         Dim i As Integer
         Dim j As Integer
@@ -1039,28 +1038,28 @@ ErrHandler:
 
         For i = 0 To DG_Report.Columns.Count - 1
             If DG_Report.Columns.Item(WCol).Visible = True Then
-                WRow = WRow + 1
-                WSheet.Cells(1, WRow).Value = DG_Report.Columns.Item(WCol).HeaderText
-                WSheet.Cells(1, WRow).font.bold = True
+                SheetCol = SheetCol + 1
+                WSheet.Cells(1, SheetCol).Value = DG_Report.Columns.Item(WCol).HeaderText
+                WSheet.Cells(1, SheetCol).font.bold = True
             End If
             WCol = WCol + 1
         Next
 
         WSheet.Rows(2).select()
 
-        WRow = 0
+        SheetCol = 0
         For j = 0 To DG_Report.Rows.Count - 1
             WCol = 0
-            WRow = 0
+            SheetCol = 0
             For i = 0 To DG_Report.Columns.Count - 1
                 If DG_Report.Columns.Item(WCol).Visible = True Then
-                    WRow = WRow + 1
+                    SheetCol = SheetCol + 1
                     If DG_Report.Item(WCol, j).Value Is Nothing Then
-                        WSheet.Cells(j + 2, WRow).value = ""
+                        WSheet.Cells(j + 2, SheetCol).value = ""
                     Else
                         ' FormattedValue is used so that the sheet shows amounts exactly as the
                         ' grid displays them, formatted with CurrFormat.
-                        WSheet.Cells(j + 2, WRow).value = DG_Report.Item(WCol, j).FormattedValue.ToString()
+                        WSheet.Cells(j + 2, SheetCol).value = DG_Report.Item(WCol, j).FormattedValue.ToString()
                     End If
 
                 End If
