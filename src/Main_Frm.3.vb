@@ -427,7 +427,7 @@ Partial Public Class Main_Frm
 
         Tip_Index += 1
     End Sub
-    Private Sub HoMain_FrmBtm_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub HomeBtm_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         On Error Resume Next
         MainC_Frm.Focus()
     End Sub

@@ -136,7 +136,7 @@ Partial Public Class Main_Frm
 
     End Sub
 
-    Private Sub HoMain_FrmBtm_Click_2(sender As Object, e As EventArgs) Handles Home_Btm.Click
+    Private Sub HomeBtm_Click_2(sender As Object, e As EventArgs) Handles Home_Btm.Click
         On Error Resume Next
 
         MainC_Frm.Activate()
@@ -261,7 +261,7 @@ Partial Public Class Main_Frm
 
     End Sub
 
-    Private Sub HoMain_FrmTsm_Click(sender As Object, e As EventArgs) Handles Home_Tsm.Click
+    Private Sub HomeTsm_Click(sender As Object, e As EventArgs) Handles Home_Tsm.Click
 
         On Error Resume Next
         Home_Btm.PerformClick()
