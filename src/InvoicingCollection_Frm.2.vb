@@ -16,7 +16,7 @@ Partial Public Class InvoicingCollection_Frm
         Dim Conn3 As New ADODB.Connection, Rs3 As New ADODB.Recordset
         Dim Sql, ConditionStr, OrderStr, Sql1, TField As String
         Dim I, Y, K, S, Z As Integer
-        Dim ParentRow As Integer
+        Dim ChildRow As Integer
         Dim Filt As Boolean = False
         ' ID cells get this underlined font together with blue text.
         Dim CurrFnt As New Font("Level0f", 8.25!, FontStyle.Underline)
@@ -248,18 +248,16 @@ Partial Public Class InvoicingCollection_Frm
                         Else
                             For Y = 0 To Rs2.RecordCount - 1
                                 DG_Report.Rows.Add()
-                                ' ParentRow holds the index of the new child row here, not of the
-                                ' transaction row.
-                                ParentRow = DG_Report.RowCount - 1
-                                DG_Report.Item(6, ParentRow).Style.Font = CurrFnt
-                                DG_Report.Item(6, ParentRow).Style.ForeColor = Color.Blue
-                                DG_Report.Item(6, ParentRow).Value = Rs2.Fields("Trans_ID").Value
-                                DG_Report.Item(7, ParentRow).Value = Rs2.Fields("Trans_Date").Value
-                                DG_Report.Item(8, ParentRow).Value = Rs2.Fields("SI_No").Value
-                                DG_Report.Item(9, ParentRow).Value = Rs2.Fields("Total").Value
-                                DG_Report.Item(9, ParentRow).Style.Alignment = DataGridViewContentAlignment.MiddleRight
+                                ChildRow = DG_Report.RowCount - 1
+                                DG_Report.Item(6, ChildRow).Style.Font = CurrFnt
+                                DG_Report.Item(6, ChildRow).Style.ForeColor = Color.Blue
+                                DG_Report.Item(6, ChildRow).Value = Rs2.Fields("Trans_ID").Value
+                                DG_Report.Item(7, ChildRow).Value = Rs2.Fields("Trans_Date").Value
+                                DG_Report.Item(8, ChildRow).Value = Rs2.Fields("SI_No").Value
+                                DG_Report.Item(9, ChildRow).Value = Rs2.Fields("Total").Value
+                                DG_Report.Item(9, ChildRow).Style.Alignment = DataGridViewContentAlignment.MiddleRight
                                 For Z = 0 To DG_Report.ColumnCount - 1
-                                    DG_Report.Item(Z, ParentRow).Style.BackColor = Color.GhostWhite
+                                    DG_Report.Item(Z, ChildRow).Style.BackColor = Color.GhostWhite
                                 Next
                                 ' Without this MoveNext every child row would repeat the first
                                 ' record.
@@ -441,15 +439,15 @@ Partial Public Class InvoicingCollection_Frm
                         Else
                             For Y = 0 To Rs2.RecordCount - 1
                                 DG_Report.Rows.Add()
-                                ParentRow = DG_Report.RowCount - 1
-                                DG_Report.Item(6, ParentRow).Value = Rs2.Fields("Trans_ID").Value
-                                DG_Report.Item(6, ParentRow).Style.Font = CurrFnt
-                                DG_Report.Item(6, ParentRow).Style.ForeColor = Color.Blue
-                                DG_Report.Item(7, ParentRow).Value = Rs2.Fields("Trans_Date").Value
-                                DG_Report.Item(9, ParentRow).Value = Rs2.Fields("AmtReceived").Value
-                                DG_Report.Item(9, ParentRow).Style.Alignment = DataGridViewContentAlignment.MiddleRight
+                                ChildRow = DG_Report.RowCount - 1
+                                DG_Report.Item(6, ChildRow).Value = Rs2.Fields("Trans_ID").Value
+                                DG_Report.Item(6, ChildRow).Style.Font = CurrFnt
+                                DG_Report.Item(6, ChildRow).Style.ForeColor = Color.Blue
+                                DG_Report.Item(7, ChildRow).Value = Rs2.Fields("Trans_Date").Value
+                                DG_Report.Item(9, ChildRow).Value = Rs2.Fields("AmtReceived").Value
+                                DG_Report.Item(9, ChildRow).Style.Alignment = DataGridViewContentAlignment.MiddleRight
                                 For Z = 0 To DG_Report.ColumnCount - 1
-                                    DG_Report.Item(Z, ParentRow).Style.BackColor = Color.GhostWhite
+                                    DG_Report.Item(Z, ChildRow).Style.BackColor = Color.GhostWhite
                                 Next
                                 Rs2.MoveNext()
                             Next
@@ -589,19 +587,19 @@ Partial Public Class InvoicingCollection_Frm
                         Else
                             For Y = 0 To Rs2.RecordCount - 1
                                 DG_Report.Rows.Add()
-                                ParentRow = DG_Report.RowCount - 1
-                                DG_Report.Item(7, ParentRow).Value = Rs2.Fields(0).Value
-                                DG_Report.Item(7, ParentRow).Style.Font = CurrFnt
-                                DG_Report.Item(7, ParentRow).Style.ForeColor = Color.Blue
-                                DG_Report.Item(8, ParentRow).Value = Rs2.Fields(1).Value
-                                DG_Report.Item(9, ParentRow).Value = Rs2.Fields(2).Value
-                                DG_Report.Item(10, ParentRow).Value = Rs2.Fields(3).Value
-                                DG_Report.Item(10, ParentRow).Style.Alignment = DataGridViewContentAlignment.MiddleRight
+                                ChildRow = DG_Report.RowCount - 1
+                                DG_Report.Item(7, ChildRow).Value = Rs2.Fields(0).Value
+                                DG_Report.Item(7, ChildRow).Style.Font = CurrFnt
+                                DG_Report.Item(7, ChildRow).Style.ForeColor = Color.Blue
+                                DG_Report.Item(8, ChildRow).Value = Rs2.Fields(1).Value
+                                DG_Report.Item(9, ChildRow).Value = Rs2.Fields(2).Value
+                                DG_Report.Item(10, ChildRow).Value = Rs2.Fields(3).Value
+                                DG_Report.Item(10, ChildRow).Style.Alignment = DataGridViewContentAlignment.MiddleRight
                                 ' The receipt's own row carries the sum applied over all its lines.
                                 DG_Report.Item(10, K).Value += Rs2.Fields(3).Value
                                 DG_Report.Item(10, K).Style.Alignment = DataGridViewContentAlignment.MiddleRight
                                 For Z = 0 To DG_Report.ColumnCount - 1
-                                    DG_Report.Item(Z, ParentRow).Style.BackColor = Color.GhostWhite
+                                    DG_Report.Item(Z, ChildRow).Style.BackColor = Color.GhostWhite
                                 Next
                                 Rs2.MoveNext()
                             Next
