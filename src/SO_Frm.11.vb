@@ -18,9 +18,8 @@ Partial Public Class SO_Frm
         Dim filename2 As String
         filename2 = Settings.SOFolder & "\Order - " & Me.TransID_Txt.Text & ".pdf"
         Dim path As String = filename2
-        ' Both enums default to 0, which is xlTypePDF and xlQualityStandard.
-        Dim type As Excel.XlFixedFormatType = New Excel.XlFixedFormatType
-        Dim quality As Excel.XlFixedFormatQuality = New Excel.XlFixedFormatQuality
+        Dim type As Excel.XlFixedFormatType = Excel.XlFixedFormatType.xlTypePDF
+        Dim quality As Excel.XlFixedFormatQuality = Excel.XlFixedFormatQuality.xlQualityStandard
         Dim includeDocProps As Boolean = True
         Dim ignorePrintAreas As Boolean = True
         Dim openAfterPublish As Boolean = False
