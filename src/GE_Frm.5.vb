@@ -113,7 +113,7 @@ Partial Public Class GE_Frm
                         Dr_Entry(e.ColumnIndex, e.RowIndex).Value = Nothing
                     Else
                         Dr_Entry(e.ColumnIndex, e.RowIndex).Style.ForeColor = Color.Black
-                        Dr_Entry(1, e.RowIndex).Value = ObjRs(CStr("Acc_Id")).Value
+                        Dr_Entry(1, e.RowIndex).Value = ObjRs("Acc_Id").Value
                         Dr_Entry(2, e.RowIndex).Value = "Dr"
                     End If
                     ObjRs.Close()
@@ -139,7 +139,7 @@ Partial Public Class GE_Frm
                         Dr_Entry(e.ColumnIndex, e.RowIndex).Value = Nothing
                     Else
                         Dr_Entry(e.ColumnIndex, e.RowIndex).Style.ForeColor = Color.Black
-                        Dr_Entry(0, e.RowIndex).Value = ObjRs(CStr("Account")).Value
+                        Dr_Entry(0, e.RowIndex).Value = ObjRs("Account").Value
                         Dr_Entry(2, e.RowIndex).Value = "Dr"
                     End If
                     ObjRs.Close()
