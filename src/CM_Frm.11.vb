@@ -158,7 +158,7 @@ Partial Public Class CM_Frm
             If e.KeyChar = "." Then
                 e.Handled = DG_Entry.EditingControl.Text.Contains(".")
             Else
-                e.Handled = Not (e.KeyChar = ChrW(Keys.Back) Or e.KeyChar = ChrW(13) Or e.KeyChar = ChrW(27))
+                e.Handled = Not (e.KeyChar = ChrW(Keys.Back) Or e.KeyChar = ChrW(Keys.Enter) Or e.KeyChar = ChrW(Keys.Escape))
             End If
         End If
     End Sub
