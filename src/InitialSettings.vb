@@ -638,11 +638,11 @@ errHandler:
         ' Each pass writes one field, Period1 to Period12, from the GL totals for that fiscal
         ' month.
         For Per As Integer = 1 To 12
-            Dim Var01, Var02 As Decimal
-            Dim Var1 As Decimal
-            Var1 = 0
-            Var01 = 0
-            Var02 = 0
+            Dim DebitSum, CreditSum As Decimal
+            Dim Movement As Decimal
+            Movement = 0
+            DebitSum = 0
+            CreditSum = 0
             FIELD = "Period" & Per
 
             cn1.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & FolderPath & DBFileName & ";Jet OLEDB:Database Password=DB_PASSWORD_PLACEHOLDER"
@@ -654,23 +654,23 @@ errHandler:
             rs1.Open(SQL, cn1, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
             If rs1.RecordCount > 0 Then
                 If IsDBNull(rs1.Fields(0).Value) Then
-                    Var01 = 0
+                    DebitSum = 0
                 Else
-                    Var01 = rs1.Fields(0).Value
+                    DebitSum = rs1.Fields(0).Value
                 End If
                 If IsDBNull(rs1.Fields(1).Value) Then
-                    Var02 = 0
+                    CreditSum = 0
                 Else
-                    Var02 = rs1.Fields(1).Value
+                    CreditSum = rs1.Fields(1).Value
                 End If
                 ' Asset, Expense, Cost and Tax take debit minus credit. Every other category takes
                 ' credit minus debit, including an account missing from COA, where Acc_Cat stays
                 ' Nothing. Example: debits 500 and credits 200 give 300 for an Asset and -300 for
                 ' a Liability.
                 If Acc_Cat = "Asset" Or Acc_Cat = "Expense" Or Acc_Cat = "Cost" Or Acc_Cat = "Tax" Then
-                    Var1 = Var01 - Var02
+                    Movement = DebitSum - CreditSum
                 Else
-                    Var1 = Var02 - Var01
+                    Movement = CreditSum - DebitSum
                 End If
             End If
             rs1.Close()
@@ -683,12 +683,12 @@ errHandler:
             ' Only the first matching Movements row is written. When none exists, the row is added
             ' in period 1 and found again by the later periods.
             If rs2.RecordCount > 0 Then
-                rs2.Fields(FIELD).Value = Var1
+                rs2.Fields(FIELD).Value = Movement
             Else
                 rs2.AddNew()
                 rs2.Fields("Acc_ID").Value = Acc_ID
                 rs2.Fields("FiscalYear").Value = FiscalYear
-                rs2.Fields(FIELD).Value = Var1
+                rs2.Fields(FIELD).Value = Movement
             End If
             rs2.Update()
             rs2.Close()
