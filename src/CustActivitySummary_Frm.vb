@@ -304,11 +304,11 @@ L0:
             ' Combo index 0 is fiscal month 1. Both ends count months on from fiscal month 1 in
             ' the fiscal-year text's calendar year; DateSerial carries months past 12 into the
             ' next year.
-            FromDate = DateSerial(FY, CInt(InitialSettings.FYMthsNo(1).ToString) + FromPeriod_Cbx.SelectedIndex, 1)
+            FromDate = DateSerial(FY, InitialSettings.FYMthsNo(1) + FromPeriod_Cbx.SelectedIndex, 1)
             ' Day 0 of the next month is the last day of this one. Example: with fiscal month 1 in
             ' April, To index 11 gives DateSerial(FY, 16, 0), which rolls over to 31 March of the
             ' next year.
-            ToDate = DateSerial(FY, CInt(InitialSettings.FYMthsNo(1).ToString) + ToPeriod_Cbx.SelectedIndex + 1, 0)
+            ToDate = DateSerial(FY, InitialSettings.FYMthsNo(1) + ToPeriod_Cbx.SelectedIndex + 1, 0)
         Else
             FromDate = FromDate_Dtp.Value
             ToDate = ToDate_Dtp.Value
