@@ -164,7 +164,7 @@ Partial Public Class FinancialStatements_Frm
         Exit Sub
 ' If the database no longer answers, the form is disposed instead of showing a message.
 Err_Handler:
-        If cnn.State = 1 Then cnn.Close()
+        If cnn.State = ADODB.ObjectStateEnum.adStateOpen Then cnn.Close()
         GlobalSubs.DBCheckCommunicated()
         If GlobalSubs.DBConnected = False Then
             Me.Dispose()
