@@ -285,7 +285,6 @@ Hell:
 
         DG_Report.AutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.AllCells
         Dim font1Bold As New System.Drawing.Font("OB", 8.5, FontStyle.Bold)
-        Dim font1native As New System.Drawing.Font("Trans_ID", 8.5, FontStyle.Underline)
         If Period_Rbn.Checked Then
             OBPeriodNo = FromPeriod_Cbx.SelectedIndex
             ' A fiscal month whose calendar month number is below the first fiscal month's falls

@@ -296,7 +296,6 @@ Partial Public Class FinancialStatements_Frm
             Dim yPosition As Integer = DG_Report.Top
             Dim xPosition As Integer
             Dim strFiscalYear As Integer
-            Dim strStateTotal As String
 
             For Each Row As DataGridViewRow In DG_Report.Rows
 
