@@ -1,5 +1,5 @@
 Imports ELLEVIO.My
-Imports T = ELLEVIO.Tests.EntryFormTests
+Imports EntryForms = ELLEVIO.Tests.EntryFormTests
 
 ''' <summary>The line grids of the invoice, journal and guided entry forms on Mono: the entry row
 ''' after a save in the same window, and the account typed or picked in the entry row.</summary>
@@ -12,24 +12,24 @@ Public Class EntryGridTests
 
     <Fact>
     Public Sub OrderLoadedIntoAnInvoiceWindowThatSavedOneKeepsAllItsLines()
-        Dim cust = T.NewCustomer()
-        T.SaveOrder(cust(0))
+        Dim cust = EntryForms.NewCustomer()
+        EntryForms.SaveOrder(cust(0))
         Dim shown = Ui.Run(Function()
                                ' An invoice saved and a new one cancelled, each left with the user in the entry row.
-                               Dim si = T.OpenNew(Of SI_Frm)(Function(h) h.Sales_Btm, Function(h) h.SalesInvoice_Btm)
+                               Dim si = EntryForms.OpenNew(Of SI_Frm)(Function(h) h.Sales_Btm, Function(h) h.SalesInvoice_Btm)
                                si.Customer_Cbx.SelectedIndex = si.Customer_Cbx.Items.IndexOf(cust(0))
                                TypeCell(si.DG_Entry, 0, 0, "1")
                                TypeCell(si.DG_Entry, 2, 0, "10")
                                si.DG_Entry.CurrentCell = si.DG_Entry(0, 1)
-                               T.Press(si.Validate_Btm)
-                               T.Press(si.Save_Btm)
-                               T.Press(si.New_Btm)
+                               EntryForms.Press(si.Validate_Btm)
+                               EntryForms.Press(si.Save_Btm)
+                               EntryForms.Press(si.New_Btm)
                                si.DG_Entry.CurrentCell = si.DG_Entry(0, 0)
-                               T.Press(si.Cancel_Btm, DialogResult.Yes)
-                               T.Press(MyProject.Forms.SO_Frm.CreateInv_Btm)
+                               EntryForms.Press(si.Cancel_Btm, DialogResult.Yes)
+                               EntryForms.Press(MyProject.Forms.SO_Frm.CreateInv_Btm)
                                Dim rows = si.DG_Entry.RowCount
-                               T.Press(si.Validate_Btm)
-                               T.Press(si.Save_Btm)
+                               EntryForms.Press(si.Validate_Btm)
+                               EntryForms.Press(si.Save_Btm)
                                Return {CStr(rows), si.TransID_Txt.Text}
                            End Function)
         Assert.Equal("3", shown(0))
@@ -38,16 +38,16 @@ Public Class EntryGridTests
 
     <Fact>
     Public Sub JournalEntryNewAfterASaveHasItsEntryRow()
-        Dim exp = T.NewAccount("601", "Expense", "Expense"), cash = T.NewAccount("102", "Asset", "Cash")
-        T.SaveJournal(exp(0), cash(0), "75", "70")
+        Dim exp = EntryForms.NewAccount("601", "Expense", "Expense"), cash = EntryForms.NewAccount("102", "Asset", "Cash")
+        EntryForms.SaveJournal(exp(0), cash(0), "75", "70")
         Dim row = Ui.Run(Function()
                              ' The refused entry is corrected, and Enter takes the user to the entry row.
                              Dim je = MyProject.Forms.JE_Frm
                              TypeCell(je.DG_Entry, 3, 1, "75")
                              je.DG_Entry.CurrentCell = je.DG_Entry(0, 2)
-                             T.Press(je.Validate_Btm)
-                             T.Press(je.Save_Btm)
-                             T.Press(je.New_Btm)
+                             EntryForms.Press(je.Validate_Btm)
+                             EntryForms.Press(je.Save_Btm)
+                             EntryForms.Press(je.New_Btm)
                              Return je.DG_Entry.NewRowIndex
                          End Function)
         Assert.Equal(0, row)
@@ -55,9 +55,9 @@ Public Class EntryGridTests
 
     <Fact>
     Public Sub AccountIdTypedIntoTheJournalsEntryRowIsLookedUp()
-        Dim exp = T.NewAccount("601", "Expense", "Expense")
+        Dim exp = EntryForms.NewAccount("601", "Expense", "Expense")
         Dim name = Ui.Run(Function()
-                              Dim je = T.OpenNew(Of JE_Frm)(Function(h) h.Entries_Btm, Function(h) h.Button3)
+                              Dim je = EntryForms.OpenNew(Of JE_Frm)(Function(h) h.Entries_Btm, Function(h) h.Button3)
                               TypeCell(je.DG_Entry, 1, 0, exp(1))
                               Application.DoEvents()
                               Return je.DG_Entry(0, 0).Value
@@ -67,9 +67,9 @@ Public Class EntryGridTests
 
     <Fact>
     Public Sub AccountsTypedOrPickedInTheGuidedEntrysEntryRowsAreLookedUp()
-        Dim exp = T.NewAccount("601", "Expense", "Expense"), cash = T.NewAccount("102", "Asset", "Cash")
+        Dim exp = EntryForms.NewAccount("601", "Expense", "Expense"), cash = EntryForms.NewAccount("102", "Asset", "Cash")
         Dim found = Ui.Run(Function()
-                               Dim ge = T.OpenNew(Of GE_Frm)(Function(h) h.Entries_Btm, Function(h) h.Button4)
+                               Dim ge = EntryForms.OpenNew(Of GE_Frm)(Function(h) h.Entries_Btm, Function(h) h.Button4)
                                ge.TransactionType_Cbx.SelectedItem = "Expenses Payment"
                                TypeCell(ge.Dr_Entry, 1, 0, exp(1))
                                TypeCell(ge.Cr_Entry, 0, 0, cash(0))
@@ -84,9 +84,9 @@ Public Class EntryGridTests
     <Fact>
     Public Sub AccountNamesLeftWithTabFromTheEntryRowsKeepTheirIds()
         Dim ids = Ui.Run(Function()
-                             Dim je = T.OpenNew(Of JE_Frm)(Function(h) h.Entries_Btm, Function(h) h.Button3)
+                             Dim je = EntryForms.OpenNew(Of JE_Frm)(Function(h) h.Entries_Btm, Function(h) h.Button3)
                              Dim typed = TabFromName(je.DG_Entry, "Cash on Hand", False)
-                             Dim ge = T.OpenNew(Of GE_Frm)(Function(h) h.Entries_Btm, Function(h) h.Button4)
+                             Dim ge = EntryForms.OpenNew(Of GE_Frm)(Function(h) h.Entries_Btm, Function(h) h.Button4)
                              ge.TransactionType_Cbx.SelectedItem = "Expenses Payment"
                              Return {typed, TabFromName(ge.Dr_Entry, "General Expenses", True), TabFromName(ge.Cr_Entry, "Bank Account", False)}
                          End Function)
