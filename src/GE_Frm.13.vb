@@ -65,18 +65,18 @@ Partial Public Class GE_Frm
         End If
 
         For Ln = 2 To LRow
-            Dim AccID As New DataGridViewComboBoxCell
-            Dim RefID As New DataGridViewComboBoxCell
-            Dim swapID As New DataGridViewComboBoxCell
-            Dim refDo As New DataGridViewComboBoxCell
-            Dim Contact As New DataGridViewTextBoxCell
-            Dim Account_name As New DataGridViewTextBoxCell
-            Dim Reference As New DataGridViewTextBoxCell
-            Dim amount As New DataGridViewTextBoxCell
-            Dim Desc As New DataGridViewTextBoxCell
-            Dim swap As New DataGridViewTextBoxCell
-            Dim Date1 As New DataGridViewTextBoxCell
-            Dim Amount_Dr As New DataGridViewTextBoxCell
+            Dim DrAccName As New DataGridViewComboBoxCell
+            Dim DrAccID As New DataGridViewComboBoxCell
+            Dim CrAccName As New DataGridViewComboBoxCell
+            Dim CrAccID As New DataGridViewComboBoxCell
+            Dim DrAmount As New DataGridViewTextBoxCell
+            Dim DrTax As New DataGridViewTextBoxCell
+            Dim DrLineDesc As New DataGridViewTextBoxCell
+            Dim CrAmount As New DataGridViewTextBoxCell
+            Dim CrLineDesc As New DataGridViewTextBoxCell
+            Dim DrSide As New DataGridViewTextBoxCell
+            Dim CrSide As New DataGridViewTextBoxCell
+            Dim DrTotal As New DataGridViewTextBoxCell
             Dim Dr_Entries As New DataGridViewRow
             Dim Cr_Entries As New DataGridViewRow
 
@@ -88,30 +88,30 @@ Partial Public Class GE_Frm
             If ((Ln / LRow) * 100) <= 100 Then Main_Frm.Updates_PB.Value = (Ln / LRow) * 100
             Main_Frm.Updates_PB.PerformStep()
 
-            AccID.FlatStyle = FlatStyle.Flat
-            RefID.FlatStyle = FlatStyle.Flat
-            swapID.FlatStyle = FlatStyle.Flat
-            refDo.FlatStyle = FlatStyle.Flat
-            Contact.Style.Format = "C"
-            Account_name.Style.Format = "C"
-            amount.Style.Format = "C"
-            Amount_Dr.Style.Format = "C"
+            DrAccName.FlatStyle = FlatStyle.Flat
+            DrAccID.FlatStyle = FlatStyle.Flat
+            CrAccName.FlatStyle = FlatStyle.Flat
+            CrAccID.FlatStyle = FlatStyle.Flat
+            DrAmount.Style.Format = "C"
+            DrTax.Style.Format = "C"
+            CrAmount.Style.Format = "C"
+            DrTotal.Style.Format = "C"
 
             ' The cells are added in the grid's column order. Values set on them afterwards still
             ' show, because the row holds these same cell objects.
-            Dr_Entries.Cells.Add(AccID)
-            Dr_Entries.Cells.Add(RefID)
-            Dr_Entries.Cells.Add(swap)
-            Dr_Entries.Cells.Add(Contact)
-            Dr_Entries.Cells.Add(Reference)
-            Dr_Entries.Cells.Add(Account_name)
-            Dr_Entries.Cells.Add(Amount_Dr)
+            Dr_Entries.Cells.Add(DrAccName)
+            Dr_Entries.Cells.Add(DrAccID)
+            Dr_Entries.Cells.Add(DrSide)
+            Dr_Entries.Cells.Add(DrAmount)
+            Dr_Entries.Cells.Add(DrLineDesc)
+            Dr_Entries.Cells.Add(DrTax)
+            Dr_Entries.Cells.Add(DrTotal)
 
-            Cr_Entries.Cells.Add(swapID)
-            Cr_Entries.Cells.Add(refDo)
-            Cr_Entries.Cells.Add(Date1)
-            Cr_Entries.Cells.Add(amount)
-            Cr_Entries.Cells.Add(Desc)
+            Cr_Entries.Cells.Add(CrAccName)
+            Cr_Entries.Cells.Add(CrAccID)
+            Cr_Entries.Cells.Add(CrSide)
+            Cr_Entries.Cells.Add(CrAmount)
+            Cr_Entries.Cells.Add(CrLineDesc)
             Dr_Entries.DefaultCellStyle.BackColor = Color.White
             Cr_Entries.DefaultCellStyle.BackColor = Color.White
 
@@ -123,30 +123,30 @@ Partial Public Class GE_Frm
 
                     ' A combo box cell's value has to be among its items, so the item is added
                     ' before the value is set.
-                    AccID.Items.Add(ExcelWorkbook.Worksheets(1).cells(Ln, 1).value)
-                    AccID.Value = ExcelWorkbook.Worksheets(1).cells(Ln, 1).value
-                    RefID.Items.Add(ExcelWorkbook.Worksheets(1).cells(Ln, 2).value)
-                    RefID.Value = ExcelWorkbook.Worksheets(1).cells(Ln, 2).value
-                    swap.Value = "Dr"
-                    Contact.Value = ExcelWorkbook.Worksheets(1).cells(Ln, 3).value
-                    Reference.Value = ExcelWorkbook.Worksheets(1).cells(Ln, 5).value
-                    Account_name.Value = ExcelWorkbook.Worksheets(1).cells(Ln, 6).value
+                    DrAccName.Items.Add(ExcelWorkbook.Worksheets(1).cells(Ln, 1).value)
+                    DrAccName.Value = ExcelWorkbook.Worksheets(1).cells(Ln, 1).value
+                    DrAccID.Items.Add(ExcelWorkbook.Worksheets(1).cells(Ln, 2).value)
+                    DrAccID.Value = ExcelWorkbook.Worksheets(1).cells(Ln, 2).value
+                    DrSide.Value = "Dr"
+                    DrAmount.Value = ExcelWorkbook.Worksheets(1).cells(Ln, 3).value
+                    DrLineDesc.Value = ExcelWorkbook.Worksheets(1).cells(Ln, 5).value
+                    DrTax.Value = ExcelWorkbook.Worksheets(1).cells(Ln, 6).value
                     ' The debit total is column 3 plus column 6. For example, 100 and 15 give 115.
-                    Amount_Dr.Value = Contact.Value + Account_name.Value
+                    DrTotal.Value = DrAmount.Value + DrTax.Value
 
                     Dr_Entry.Rows.Add(Dr_Entries)
 
                 Else
 
                     If IsNumeric(ExcelWorkbook.Worksheets(1).cells(Ln, 4).value) = True Then
-                        swapID.Items.Add(ExcelWorkbook.Worksheets(1).cells(Ln, 1).value)
-                        swapID.Value = ExcelWorkbook.Worksheets(1).cells(Ln, 1).value
-                        refDo.Items.Add(ExcelWorkbook.Worksheets(1).cells(Ln, 2).value)
-                        refDo.Value = ExcelWorkbook.Worksheets(1).cells(Ln, 2).value
-                        Date1.Value = "Cr"
+                        CrAccName.Items.Add(ExcelWorkbook.Worksheets(1).cells(Ln, 1).value)
+                        CrAccName.Value = ExcelWorkbook.Worksheets(1).cells(Ln, 1).value
+                        CrAccID.Items.Add(ExcelWorkbook.Worksheets(1).cells(Ln, 2).value)
+                        CrAccID.Value = ExcelWorkbook.Worksheets(1).cells(Ln, 2).value
+                        CrSide.Value = "Cr"
 
-                        amount.Value = ExcelWorkbook.Worksheets(1).cells(Ln, 4).value
-                        Desc.Value = ExcelWorkbook.Worksheets(1).cells(Ln, 5).value
+                        CrAmount.Value = ExcelWorkbook.Worksheets(1).cells(Ln, 4).value
+                        CrLineDesc.Value = ExcelWorkbook.Worksheets(1).cells(Ln, 5).value
 
                         Cr_Entry.Rows.Add(Cr_Entries)
                     End If
