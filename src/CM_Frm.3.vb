@@ -428,21 +428,21 @@ Partial Public Class CM_Frm
     End Sub
     ''' <summary>
     ''' Column 0 holds "Dr" or "Cr" and column 2 holds the amount. Any row whose first cell is not
-    ''' "Dr" counts as a credit. CrVatT collects the debit amounts and DrVatT the credit amounts.
+    ''' "Dr" counts as a credit.
     ''' Example: Dr 100, Cr 80 and a Cr row of 0 give DrTotal 20, and the zero Cr row becomes 100 -
     ''' 80 = 20, which balances the entry.
     ''' </summary>
     Private Sub PLugDiff_Btm_Click(ByVal sender As Object, ByVal e As System.EventArgs)
         On Error Resume Next
-        Dim DrTotal, DrVatT, CrVatT As Decimal
+        Dim DrTotal, CreditSum, DebitSum As Decimal
         Dim I As Integer
         For I = 0 To DG_Entry.RowCount - 1
             If DG_Entry.Item(0, I).Value = "Dr" Then
                 DrTotal = DrTotal + DG_Entry.Item(2, I).Value
-                CrVatT = CrVatT + DG_Entry.Item(2, I).Value
+                DebitSum = DebitSum + DG_Entry.Item(2, I).Value
             Else
                 DrTotal = DrTotal - DG_Entry.Item(2, I).Value
-                DrVatT = DrVatT + DG_Entry.Item(2, I).Value
+                CreditSum = CreditSum + DG_Entry.Item(2, I).Value
             End If
         Next
         Dim J As Integer
@@ -451,10 +451,10 @@ Partial Public Class CM_Frm
         If DrTotal <> 0 Then
             For J = 0 To DG_Entry.RowCount - 1
                 If DG_Entry.Item(0, J).Value = "Dr" And DG_Entry.Item(2, J).Value = 0 Then
-                    DG_Entry.Item(2, J).Value = DrVatT - CrVatT
+                    DG_Entry.Item(2, J).Value = CreditSum - DebitSum
                     Exit For
                 ElseIf DG_Entry.Item(0, J).Value = "Cr" And DG_Entry.Item(2, J).Value = 0 Then
-                    DG_Entry.Item(2, J).Value = CrVatT - DrVatT
+                    DG_Entry.Item(2, J).Value = DebitSum - CreditSum
                     Exit For
                 End If
             Next
