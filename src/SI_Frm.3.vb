@@ -424,16 +424,16 @@ Partial Public Class SI_Frm
     Private Sub DG_Entry_EditingControlShowing(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewEditingControlShowingEventArgs) Handles DG_Entry.EditingControlShowing
         On Error Resume Next
         ' For the description column the editor is a combo box, so this cast fails; On Error
-        ' Resume Next carries on with Nada left Nothing, and Nada is only used for the text
+        ' Resume Next carries on with EditBox left Nothing, and EditBox is only used for the text
         ' columns 0, 2 and 3.
-        Dim Nada As System.Windows.Forms.TextBox = CType(e.Control, System.Windows.Forms.TextBox)
+        Dim EditBox As System.Windows.Forms.TextBox = CType(e.Control, System.Windows.Forms.TextBox)
 
         If DG_Entry.CurrentCell.ColumnIndex = 0 Or DG_Entry.CurrentCell.ColumnIndex = 2 Or DG_Entry.CurrentCell.ColumnIndex = 3 Then
 
             ' The grid reuses one editing control across cells, so removing the handler first
             ' keeps at most one copy attached and each key press is filtered once.
-            RemoveHandler Nada.KeyPress, AddressOf txtEdit_KeyPress
-            AddHandler Nada.KeyPress, AddressOf txtEdit_KeyPress
+            RemoveHandler EditBox.KeyPress, AddressOf txtEdit_KeyPress
+            AddHandler EditBox.KeyPress, AddressOf txtEdit_KeyPress
         End If
 
 
