@@ -2,7 +2,6 @@ Imports ADODB
 Imports Microsoft.Office.Interop 'Office.interop.excel 'by adding Microsoft.Office.interob.excel into references you can manipulate the excel worksheet
 Imports System.IO 'by adding this you can access txt files
 
-Imports MSADO = ADODB
 
 Partial Public Class GE_Frm
     Inherits System.Windows.Forms.Form
@@ -437,15 +436,15 @@ Partial Public Class GE_Frm
         NextTrans = 0
         PreviousTrans = 0
 
-        Dim CN As MSADO.Connection
-        CN = New MSADO.Connection
-        Dim CN2 As MSADO.Connection
-        CN2 = New MSADO.Connection
+        Dim CN As ADODB.Connection
+        CN = New ADODB.Connection
+        Dim CN2 As ADODB.Connection
+        CN2 = New ADODB.Connection
 
-        Dim RS As MSADO.Recordset
-        RS = New MSADO.Recordset
-        Dim RS2 As MSADO.Recordset
-        RS2 = New MSADO.Recordset
+        Dim RS As ADODB.Recordset
+        RS = New ADODB.Recordset
+        Dim RS2 As ADODB.Recordset
+        RS2 = New ADODB.Recordset
 
         ' Navigation covers only transactions of the current fiscal year and type, in Trans_No
         ' order.
@@ -454,15 +453,15 @@ Partial Public Class GE_Frm
         CN.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & FolderPath & DBFileName & ";Jet OLEDB:Database Password=<DB_PASSWORD>"
         CN.Open()
 
-        Dim Cmd As New MSADO.Command
+        Dim Cmd As New ADODB.Command
         Cmd.ActiveConnection = CN
         Cmd.CommandText = SQL
         ' Appending "" turns a Nothing value into an empty string for the parameter.
-        Cmd.Parameters.Append(Cmd.CreateParameter("FiscalYear", MSADO.DataTypeEnum.adVarWChar, MSADO.ParameterDirectionEnum.adParamInput, 255, FiscalYear & ""))
-        Cmd.Parameters.Append(Cmd.CreateParameter("TransType", MSADO.DataTypeEnum.adVarWChar, MSADO.ParameterDirectionEnum.adParamInput, 255, TransType & ""))
+        Cmd.Parameters.Append(Cmd.CreateParameter("FiscalYear", ADODB.DataTypeEnum.adVarWChar, ADODB.ParameterDirectionEnum.adParamInput, 255, FiscalYear & ""))
+        Cmd.Parameters.Append(Cmd.CreateParameter("TransType", ADODB.DataTypeEnum.adVarWChar, ADODB.ParameterDirectionEnum.adParamInput, 255, TransType & ""))
         ' A static cursor is needed so that RecordCount is a real count and MovePrevious can be
         ' used.
-        RS.Open(Cmd, , MSADO.CursorTypeEnum.adOpenStatic, MSADO.LockTypeEnum.adLockOptimistic)
+        RS.Open(Cmd, , ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockOptimistic)
 
         ' With no matching rows, First, Last, Next and Previous stay at the zero values set at the
         ' start, and CurrTrans is not assigned here.
@@ -561,8 +560,8 @@ Partial Public Class GE_Frm
         Exit Sub
 
 Err_Handler:
-        If RS IsNot Nothing AndAlso RS.State <> MSADO.ObjectStateEnum.adStateClosed Then RS.Close()
-        If CN IsNot Nothing AndAlso CN.State <> MSADO.ObjectStateEnum.adStateClosed Then CN.Close()
+        If RS IsNot Nothing AndAlso RS.State <> ADODB.ObjectStateEnum.adStateClosed Then RS.Close()
+        If CN IsNot Nothing AndAlso CN.State <> ADODB.ObjectStateEnum.adStateClosed Then CN.Close()
         ' If the database cannot be reached the form is disposed; otherwise only a message is
         ' shown.
         DBCheckCommunicated()
