@@ -37,7 +37,7 @@ Partial Public Class GE_Frm
         End If
         ' Dates before the opening balances date are rejected before any fiscal year lookup, so
         ' the database is never opened for them.
-        If CDate(TransDate_Dtp.Value) < InitialSettings.OBFirstDay Then
+        If TransDate_Dtp.Value < InitialSettings.OBFirstDay Then
             MsgBox("No Transactions can be made prior to the opening balances date!" & vbNewLine & "Please select another date post the opening balances date.", MsgBoxStyle.OkOnly, Me.Text)
             TransDate_Dtp.Focus()
             Exit Sub

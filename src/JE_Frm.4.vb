@@ -325,7 +325,7 @@ Err_Error:
             ' the recordset positioned on it, and FiscalYear and the next-year check below rely on
             ' that.
             For G = 0 To JErst.RecordCount - 1
-                If CDate(TransDate_Dtp.Value) >= JErst.Fields("FirstDayinFY").Value And CDate(TransDate_Dtp.Value) <= JErst.Fields("LastDayinFY").Value Then
+                If TransDate_Dtp.Value >= JErst.Fields("FirstDayinFY").Value And TransDate_Dtp.Value <= JErst.Fields("LastDayinFY").Value Then
 
                     If JErst.Fields("Status").Value <> "Locked" Then
                         ' The cross-year check applies only to an entry that already has a

@@ -375,7 +375,7 @@ Partial Public Class RC_Frm
                 For id = 0 To rs.RecordCount - 1
                     ' Both ends of the fiscal year range are inclusive, so the first and last days
                     ' of a year match that year.
-                    If CDate(TransDate_Dtp.Value) >= rs.Fields("FirstDayinFY").Value And CDate(TransDate_Dtp.Value) <= rs.Fields("LastDayinFY").Value Then
+                    If TransDate_Dtp.Value >= rs.Fields("FirstDayinFY").Value And TransDate_Dtp.Value <= rs.Fields("LastDayinFY").Value Then
                         If rs.Fields("Status").Value <> "Locked" Then
                             If TransID_Txt.Text <> "" Then
                                 ' Only an existing entry (one with a TransID) is checked here; a

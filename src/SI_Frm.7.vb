@@ -61,7 +61,7 @@ Partial Public Class SI_Frm
                 ' FiscalYears are read in FY order and the first year whose range holds the date
                 ' decides. GoTo 100 leaves the loop with Recs still on that row and i1 equal to
                 ' its index.
-                If CDate(TransDate_Dtp.Value) >= Recs.Fields("FirstDayinFY").Value And CDate(TransDate_Dtp.Value) <= Recs.Fields("LastDayinFY").Value Then
+                If TransDate_Dtp.Value >= Recs.Fields("FirstDayinFY").Value And TransDate_Dtp.Value <= Recs.Fields("LastDayinFY").Value Then
                     If Recs.Fields("Status").Value <> "Locked" Then
                         If TransID_Txt.Text <> "" Then
                             ' Only an existing entry (TransID_Txt not blank) is checked with
