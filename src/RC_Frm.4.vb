@@ -13,7 +13,7 @@ Partial Public Class RC_Frm
                 ' Non-numeric text makes CDec raise an error that On Error Resume Next skips, so
                 ' TransAmount keeps its prior value.
                 TransAmount = CDec(Amount_Txt.Text)
-                Amount_Txt.Text = CStr(FormatCurrency(TransAmount, -1, TriState.True, TriState.True, TriState.True))
+                Amount_Txt.Text = FormatCurrency(TransAmount, -1, TriState.True, TriState.True, TriState.True)
                 ' AppliedAmount is kept, so a new receipt amount only changes the unapplied part.
                 ' Example: applied 80 and a new receipt of 100 leave 20 unapplied.
                 UnappliedAmount = (TransAmount - AppliedAmount)
@@ -177,9 +177,9 @@ Partial Public Class RC_Frm
                 ' This writes the amount back as a currency string, so column 7 can hold text as
                 ' well as numbers. Later sums of column 7 convert that text through late binding.
                 If IsNumeric(DG_Entry.CurrentCell.Value) Then
-                    DG_Entry.CurrentCell.Value = CStr(FormatCurrency(DG_Entry.CurrentCell.Value, -1, TriState.True, TriState.True, TriState.True))
+                    DG_Entry.CurrentCell.Value = FormatCurrency(DG_Entry.CurrentCell.Value, -1, TriState.True, TriState.True, TriState.True)
                 Else
-                    DG_Entry.CurrentCell.Value = CStr(FormatCurrency(0, -1, TriState.True, TriState.True, TriState.True))
+                    DG_Entry.CurrentCell.Value = FormatCurrency(0, -1, TriState.True, TriState.True, TriState.True)
                 End If
             End If
         End If
