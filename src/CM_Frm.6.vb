@@ -353,7 +353,7 @@ Partial Public Class CM_Frm
         Trans_Rs.Close() 'close the recordset
 
         ' Postgl
-        If Trans_Con.State = 1 Then
+        If Trans_Con.State = ADODB.ObjectStateEnum.adStateOpen Then
 
             Trans_Con.CommitTrans()
             Trans_Con.Close()
@@ -385,7 +385,7 @@ Partial Public Class CM_Frm
 
         ' if error occurs, rollback and close the connection
 CheckError:
-        If Trans_Con.State = 1 Then
+        If Trans_Con.State = ADODB.ObjectStateEnum.adStateOpen Then
 
             ' This undoes every GL, Transactions, CM and CM_Details row added since BeginTrans.
             Trans_Con.RollbackTrans()

@@ -240,8 +240,8 @@ Partial Public Class CM_Frm
 
         Exit Sub
 Err_:
-        ' State 1 is adStateOpen. The rollback undoes every table touched so far.
-        If Adocon.State = 1 Then Adocon.RollbackTrans() : Adocon.Close()
+        ' The rollback undoes every table touched so far.
+        If Adocon.State = ADODB.ObjectStateEnum.adStateOpen Then Adocon.RollbackTrans() : Adocon.Close()
         DBCheckCommunicated()
         If DBConnected = False Then
             ' When the database can't be reached, the form is disposed instead of showing a
@@ -351,7 +351,7 @@ Err_:
 
         Exit Sub
 Err_:
-        If Adocon.State = 1 Then Adocon.RollbackTrans() : Adocon.Close()
+        If Adocon.State = ADODB.ObjectStateEnum.adStateOpen Then Adocon.RollbackTrans() : Adocon.Close()
         DBCheckCommunicated()
         If DBConnected = False Then
             Me.Dispose() : GC.Collect()

@@ -479,8 +479,8 @@ Partial Public Class JE_Frm
 
         RST.Close()
 
-        ' State 1 is adStateOpen. Commit only while the connection is still open.
-        If Conn.State = 1 Then
+        ' Commit only while the connection is still open.
+        If Conn.State = ADODB.ObjectStateEnum.adStateOpen Then
             Conn.CommitTrans()
             Conn.Close()
         End If
@@ -506,7 +506,7 @@ Partial Public Class JE_Frm
 
 1:
         ' The rollback runs only if the connection is still open.
-        If Conn.State = 1 Then
+        If Conn.State = ADODB.ObjectStateEnum.adStateOpen Then
             Conn.RollbackTrans()
             Conn.Close()
         End If

@@ -185,9 +185,9 @@ Partial Public Class RC_Frm
 
 
 
-        ' State 1 means the connection is open. The GL, RC, Transactions, RC_Details and SI writes
+        ' The GL, RC, Transactions, RC_Details and SI writes
         ' are committed together as one transaction.
-        If cnn.State = 1 Then
+        If cnn.State = ADODB.ObjectStateEnum.adStateOpen Then
             cnn.CommitTrans()
             cnn.Close()
         End If
@@ -212,7 +212,7 @@ Err_Hand:
         MsgBox("One of your entries caused an error. Please check your inputs and try again!", MsgBoxStyle.OkOnly, "Error on Invoice")
         ' Rollback is attempted only while the connection is open. An error before cnn.Open() has
         ' no transaction to undo.
-        If cnn.State = 1 Then
+        If cnn.State = ADODB.ObjectStateEnum.adStateOpen Then
             cnn.RollbackTrans()
             cnn.Close()
         End If
@@ -318,7 +318,7 @@ Err_Hand:
 
         ' Every delete and invoice adjustment above is committed at once. Any earlier error rolls
         ' all of them back through Err_Hand.
-        If cnn.State = 1 Then
+        If cnn.State = ADODB.ObjectStateEnum.adStateOpen Then
             cnn.CommitTrans()
             cnn.Close()
         End If
@@ -337,7 +337,7 @@ Err_Hand:
         Exit Sub
 
 Err_Hand:
-        If cnn.State = 1 Then
+        If cnn.State = ADODB.ObjectStateEnum.adStateOpen Then
             cnn.RollbackTrans()
             cnn.Close()
         End If

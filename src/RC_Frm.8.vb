@@ -161,7 +161,7 @@ Partial Public Class RC_Frm
         Next
 
         'Commit Transaction
-        If cn.State = 1 Then
+        If cn.State = ADODB.ObjectStateEnum.adStateOpen Then
             cn.CommitTrans()
             cn.Close()
         End If
@@ -183,7 +183,7 @@ Partial Public Class RC_Frm
 myerror:
         MsgBox("One of your entries caused an error. Please check your inputs and try again!", vbOKOnly, Me.Text)
         ' The rollback runs only while the connection is still open, so before the commit.
-        If cn.State = 1 Then
+        If cn.State = ADODB.ObjectStateEnum.adStateOpen Then
             cn.RollbackTrans()
             cn.Close()
         End If

@@ -223,9 +223,9 @@ Partial Public Class SI_Frm
 
         rset.Close()
 
-        ' State 1 means open. The commit happens only while the connection that holds the
+        ' The commit happens only while the connection that holds the
         ' transaction is still open.
-        If cn.State = 1 Then
+        If cn.State = ADODB.ObjectStateEnum.adStateOpen Then
             cn.CommitTrans()
             cn.Close()
         End If
@@ -246,7 +246,7 @@ Partial Public Class SI_Frm
 Err_:
         ' Every write since BeginTrans is undone. If the database is unreachable, the form is
         ' disposed instead of showing the message.
-        If cn.State = 1 Then
+        If cn.State = ADODB.ObjectStateEnum.adStateOpen Then
             cn.RollbackTrans()
             cn.Close()
         End If
@@ -404,7 +404,7 @@ Err_:
         ' the commit.
         GetDeletedGL(FiscalYear, TransID)
 
-        If cn.State = 1 Then
+        If cn.State = ADODB.ObjectStateEnum.adStateOpen Then
             cn.CommitTrans()
             cn.Close()
         End If
@@ -424,7 +424,7 @@ Err_:
         Exit Sub
 
 Err_:
-        If cn.State = 1 Then
+        If cn.State = ADODB.ObjectStateEnum.adStateOpen Then
             cn.RollbackTrans()
             cn.Close()
         End If

@@ -164,8 +164,7 @@ Partial Public Class SO_Frm
         Next i
         rs.Close()
 
-        ' State 1 is adStateOpen.
-        If cnn.State = 1 Then
+        If cnn.State = ADODB.ObjectStateEnum.adStateOpen Then
             cnn.CommitTrans()
             cnn.Close()
         End If
@@ -187,7 +186,7 @@ Partial Public Class SO_Frm
 
 FunctionError:
         ' The rollback applies only while the connection is still open.
-        If cnn.State = 1 Then
+        If cnn.State = ADODB.ObjectStateEnum.adStateOpen Then
             cnn.RollbackTrans()
             cnn.Close()
         End If

@@ -85,7 +85,7 @@ Partial Public Class SO_Frm
         Next
         rs.Close()
 
-        If conn.State = 1 Then
+        If conn.State = ADODB.ObjectStateEnum.adStateOpen Then
             conn.CommitTrans()
             conn.Close()
         End If
@@ -99,9 +99,9 @@ Partial Public Class SO_Frm
         InfoAll = Main_Frm.Status_Lbl.Text
         Exit Sub
 err_:
-        ' State 1 is an open connection; rolling back here undoes any header or order update made
+        ' Rolling back here undoes any header or order update made
         ' before the failure.
-        If conn.State = 1 Then
+        If conn.State = ADODB.ObjectStateEnum.adStateOpen Then
             conn.RollbackTrans()
             conn.Close()
         End If
@@ -215,7 +215,7 @@ err_:
         cmd.CommandText = "Delete from SO_Details where SO_Details.Trans_Id='" & Replace(TransID, "'", "''") & "'"
         cmd.Execute()
 
-        If conn.State = 1 Then
+        If conn.State = ADODB.ObjectStateEnum.adStateOpen Then
             conn.CommitTrans()
             conn.Close()
         End If
@@ -229,7 +229,7 @@ err_:
         MsgBox("Order Deleled successfully!")
         Exit Sub
 err_:
-        If conn.State = 1 Then
+        If conn.State = ADODB.ObjectStateEnum.adStateOpen Then
             conn.RollbackTrans()
             conn.Close()
         End If
