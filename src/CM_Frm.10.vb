@@ -9,7 +9,6 @@ Partial Public Class CM_Frm
         Dim WorkbookOpened As Boolean = False
         Dim template_file_name As String = LocalFolderPath & "\Credit Memo Template.xls"
         Dim Pdf_File As String = SIFolder & "\Credit Memo - " & TransID_Txt.Text & ".pdf"
-        Dim Export_File As String = Pdf_File
         Dim XLQualityStandard As Microsoft.Office.Interop.Excel.XlFixedFormatType = Microsoft.Office.Interop.Excel.XlFixedFormatType.xlTypePDF
         Dim XlFixedQuality As Microsoft.Office.Interop.Excel.XlFixedFormatQuality = Microsoft.Office.Interop.Excel.XlFixedFormatQuality.xlQualityStandard
         Dim BoolOpenAfterPublish As Boolean = True

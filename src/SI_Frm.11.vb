@@ -19,7 +19,6 @@ Partial Public Class SI_Frm
         ' file.
         Dim SaveAsPDFFilePath As String = Settings.SIFolder & "\Invoice - " & TransID_Txt.Text & ".pdf"
 
-        Dim str As String = SaveAsPDFFilePath
         Dim fileFormat As Excel.XlFixedFormatType = Excel.XlFixedFormatType.xlTypePDF
         Dim ExcelQuality As Excel.XlFixedFormatQuality = Excel.XlFixedFormatQuality.xlQualityStandard
         Dim OpenAfterPublish As Boolean = True

@@ -17,7 +17,6 @@ Partial Public Class SO_Frm
         Dim filename = GlobalSubs.LocalFolderPath & "\Sales Order Template.xls"
         Dim filename2 As String
         filename2 = Settings.SOFolder & "\Order - " & Me.TransID_Txt.Text & ".pdf"
-        Dim path As String = filename2
         Dim type As Excel.XlFixedFormatType = Excel.XlFixedFormatType.xlTypePDF
         Dim quality As Excel.XlFixedFormatQuality = Excel.XlFixedFormatQuality.xlQualityStandard
         Dim includeDocProps As Boolean = True

@@ -144,7 +144,6 @@ Partial Public Class SO_Frm
         Dim filePath As String = Settings.SOFolder & "\" & "Order - " &
                  TransID_Txt.Text & ".pdf"
 
-        Dim fileName As String = filePath
         Dim fileFormat As Microsoft.Office.Interop.Excel.XlFixedFormatType
         Dim quality As Microsoft.Office.Interop.Excel.XlFixedFormatQuality
         Dim includeDocProps, ignorePrintAreas, openAfterPublish, exported As Boolean
