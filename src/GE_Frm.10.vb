@@ -300,7 +300,7 @@ Partial Public Class GE_Frm
         If Char.IsDigit(e.KeyChar) = False Then
             ' Backspace, Enter and Esc are let through so editing and the KeyDown Enter search
             ' still work.
-            If e.KeyChar = Chr(8) Or e.KeyChar = Chr(Keys.Enter) Then
+            If e.KeyChar = Chr(Keys.Back) Or e.KeyChar = Chr(Keys.Enter) Then
                 e.Handled = False
             ElseIf e.KeyChar = Chr(27) Then
                 e.Handled = False

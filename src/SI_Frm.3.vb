@@ -461,7 +461,7 @@ Partial Public Class SI_Frm
                 Else
                     ' Backspace and Enter pass through so the user can correct a value and commit
                     ' the edit.
-                    If e.KeyChar = Microsoft.VisualBasic.ChrW(Keys.Back) Or e.KeyChar = ChrW(13) Then
+                    If e.KeyChar = Microsoft.VisualBasic.ChrW(Keys.Back) Or e.KeyChar = ChrW(Keys.Enter) Then
                         e.Handled = False
                     Else
                         ' Escape passes through so an edit can still be cancelled from a number
