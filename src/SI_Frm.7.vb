@@ -19,7 +19,6 @@ Partial Public Class SI_Frm
         Dim Recs As New Recordset
         Dim Sql As String
         Dim i As Integer
-        Dim DummyVar As String = ""
         Dim QtyZero As Integer = 0
         Dim PriceZero As Decimal = 0
 
@@ -182,7 +181,7 @@ Partial Public Class SI_Frm
             ' DBNull is turned into an empty string so the string comparisons below can test it.
             If IsDBNull(DG_Entry(1, i).Value) Then
 
-                DG_Entry(1, i).Value = DummyVar
+                DG_Entry(1, i).Value = ""
 
             End If
 
