@@ -507,8 +507,8 @@ ErrHandler:
 
     Private Sub Ok_Btm_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Ok_Btm.Click
         On Error Resume Next
-        Dim TitoCentro As Decimal
-        Dim ivtaparasupagar As Decimal
+        Dim GrossAmount As Decimal
+        Dim NetAmount As Decimal
         Dim rowcount As Integer
         Dim debitrow As Integer
         Dim creditrow As Integer
@@ -530,14 +530,14 @@ ErrHandler:
                     GE_Frm.Dr_Entry.Item(1, debitrow).Value = Acc_Entry.Item(1, rowcount).Value
                     GE_Frm.Dr_Entry.Item(6, debitrow).Value = Math.Abs(Acc_Entry.Item(2, rowcount).Value)
 
-                    TitoCentro = CDec(GE_Frm.Dr_Entry.Item(6, debitrow).Value)
+                    GrossAmount = CDec(GE_Frm.Dr_Entry.Item(6, debitrow).Value)
                     ' Splits the gross amount into net and tax, assuming the gross already
                     ' includes tax at InitialSettings.TaxRate percent. For example, 113.00 at a
                     ' 13% rate gives a net of 113 / 1.13 = 100.00 in column 3 and tax of 13.00 in
                     ' column 5, with the gross kept in column 6.
-                    ivtaparasupagar = TitoCentro / (1 + (InitialSettings.TaxRate / 100))
-                    GE_Frm.Dr_Entry.Item(3, debitrow).Value = ivtaparasupagar
-                    GE_Frm.Dr_Entry.Item(5, debitrow).Value = TitoCentro - ivtaparasupagar
+                    NetAmount = GrossAmount / (1 + (InitialSettings.TaxRate / 100))
+                    GE_Frm.Dr_Entry.Item(3, debitrow).Value = NetAmount
+                    GE_Frm.Dr_Entry.Item(5, debitrow).Value = GrossAmount - NetAmount
                     GE_Frm.Dr_Entry.Item(2, debitrow).Value = "Dr"
 
                     GE_Frm.Dr_Entry.CancelEdit()
