@@ -401,13 +401,13 @@ FunctionError:
         CustomerID_Txt.BackColor = Color.White
 
         TaxOverride_Chx.Enabled = True
-        ' The tax box is editable either way. Only its colour shows whether the override is on.
+        ' The tax box can be typed in only while the override is on.
         If TaxOverride_Chx.Checked Then
             Tax_Txt.BackColor = Color.White
             Tax_Txt.ReadOnly = False
         Else
             Tax_Txt.BackColor = Color.WhiteSmoke
-            Tax_Txt.ReadOnly = False
+            Tax_Txt.ReadOnly = True
         End If
 
         Job_Txt.ReadOnly = False
