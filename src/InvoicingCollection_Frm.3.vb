@@ -426,8 +426,8 @@ Err_Renamed:
 
     Private Sub DG_Report_CellMouseDown(sender As Object, e As DataGridViewCellMouseEventArgs) Handles DG_Report.CellMouseDown
         On Error Resume Next
-        ' This test uses columns 1 and 6 whatever the report type is.
-        If (e.ColumnIndex = 1 Or e.ColumnIndex = 6) And e.RowIndex >= 0 Then
+        ' This test uses the link columns of the current report type, like CellMouseMove.
+        If (e.ColumnIndex = 1 Or (e.ColumnIndex = 6 And Type_Cbx.Text <> "Receipts") Or (e.ColumnIndex = 7 And Type_Cbx.Text = "Receipts")) And e.RowIndex >= 0 Then
             If DG_Report.Item(e.ColumnIndex, e.RowIndex).Value <> "" Then
                 DG_Report.Cursor = Cursors.Hand
             End If
