@@ -283,10 +283,6 @@ ErrHandler:
         CloseUploadBook(UploadBook)
     End Sub
 
-    Private Sub CloseUploadBook(ByVal Book As Excel.Workbook)
-        On Error Resume Next
-        If Book IsNot Nothing Then Book.Close(False)
-    End Sub
     Sub PopulateAccGrid()
         On Error Resume Next
         Dim Amt As Decimal

@@ -34,6 +34,12 @@ Public Class ExcelSubs
 
     End Sub
 
+    ''' <summary>Closes an upload workbook without saving; Nothing is left alone.</summary>
+    Public Shared Sub CloseUploadBook(ByVal Book As Microsoft.Office.Interop.Excel.Workbook)
+        On Error Resume Next
+        If Book IsNot Nothing Then Book.Close(False)
+    End Sub
+
     ''' <summary>Puts a report grid into a new workbook: bold headers in row 1, then the rows as the
     ''' grid shows them; Caption titles the error message.</summary>
     Public Shared Sub ExportGridToExcel(ByVal DG_Report As DataGridView, ByVal Caption As String)

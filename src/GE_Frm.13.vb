@@ -179,11 +179,6 @@ Catch_Err:
         Exit Sub
     End Sub
 
-    Private Sub CloseUploadBook(ByVal Book As Microsoft.Office.Interop.Excel.Workbook)
-        On Error Resume Next
-        If Book IsNot Nothing Then Book.Close(False)
-    End Sub
-
     Private Sub Cr_Entry_CellContentClick(sender As Object, e As System.Windows.Forms.DataGridViewCellEventArgs) Handles Cr_Entry.CellContentClick
 
     End Sub

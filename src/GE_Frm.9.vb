@@ -19,10 +19,6 @@ Partial Public Class GE_Frm
         rs.Open(cmd, , CursorTypeEnum.adOpenStatic, LockTypeEnum.adLockOptimistic)
     End Sub
 
-    Private Shared Sub CloseIfOpen(ByVal conn As Connection)
-        If conn IsNot Nothing AndAlso conn.State <> ObjectStateEnum.adStateClosed Then conn.Close()
-    End Sub
-
     ''' <summary>
     ''' Loads the header, the GE details and the GL lines of one transaction into the form,
     ''' read-only. Each table is read on its own connection, which is opened and closed here.

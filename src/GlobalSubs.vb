@@ -161,6 +161,20 @@ Public Class GlobalSubs
         End If
     End Sub
 
+    ''' <summary>Closes a recordset or connection that is open; one that is Nothing or closed is left alone.</summary>
+    Public Shared Sub CloseIfOpen(rs As ADODB.Recordset)
+        Try
+            If rs IsNot Nothing AndAlso rs.State <> ADODB.ObjectStateEnum.adStateClosed Then rs.Close()
+        Catch
+        End Try
+    End Sub
+    Public Shared Sub CloseIfOpen(Conn As ADODB.Connection)
+        Try
+            If Conn IsNot Nothing AndAlso Conn.State <> ADODB.ObjectStateEnum.adStateClosed Then Conn.Close()
+        Catch
+        End Try
+    End Sub
+
     ''' <summary>
     ''' Returns True only when the date falls inside a fiscal year whose Status is exactly "Locked".
     ''' </summary>

@@ -147,11 +147,6 @@ Err:    If Err.Number = 0 Then
         CloseUploadBook(uploadBook)
     End Sub
 
-    Private Sub CloseUploadBook(ByVal book As Excel.Workbook)
-        On Error Resume Next
-        If book IsNot Nothing Then book.Close(False)
-    End Sub
-
     Private Sub DG_Entry_CellContentClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DG_Entry.CellContentClick
 
     End Sub

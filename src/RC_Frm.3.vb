@@ -218,18 +218,6 @@ Lbl_Err:
             Exit Sub
         End If
     End Sub
-    Private Sub CloseIfOpen(rs As ADODB.Recordset)
-        Try
-            If rs IsNot Nothing AndAlso rs.State <> ADODB.ObjectStateEnum.adStateClosed Then rs.Close()
-        Catch
-        End Try
-    End Sub
-    Private Sub CloseIfOpen(Conn As ADODB.Connection)
-        Try
-            If Conn IsNot Nothing AndAlso Conn.State <> ADODB.ObjectStateEnum.adStateClosed Then Conn.Close()
-        Catch
-        End Try
-    End Sub
     ''' <summary>
     ''' Opens rs with every value bound as a Unicode text parameter in the given order. A Nothing
     ''' value becomes an empty string, and the size is kept at 1 or more because ADO rejects a zero
