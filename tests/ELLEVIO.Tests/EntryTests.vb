@@ -21,17 +21,38 @@ Public Class EntryTests
         box.SelectedIndex = box.Items.IndexOf(item)
     End Sub
 
+    ''' <summary>New invoice for the customer, opened from the home screen.</summary>
+    Private Shared Function NewInvoice(ByVal customer As String) As SI_Frm
+        MyProject.Forms.MainC_Frm.Sales_Btm.PerformClick()
+        MyProject.Forms.MainC_Frm.SalesInvoice_Btm.PerformClick()
+        Dim si = MyProject.Forms.SI_Frm
+        si.New_Btm.PerformClick()
+        Pick(si.Customer_Cbx, customer)
+        Return si
+    End Function
+
+    ''' <summary>New credit memo for the customer, opened from the home screen.</summary>
+    Private Shared Function NewMemo(ByVal customer As String) As CM_Frm
+        MyProject.Forms.MainC_Frm.Entries_Btm.PerformClick()
+        MyProject.Forms.MainC_Frm.CreditMemo_Btm2.PerformClick()
+        Dim cm = MyProject.Forms.CM_Frm
+        cm.New_Btm.PerformClick()
+        Pick(cm.Customer_Cbx, customer)
+        Return cm
+    End Function
+
+    ''' <summary>Types a sales line: Qty, then Unit Price, then the item text.</summary>
+    Private Shared Sub TypeLine(ByVal grid As DataGridView, ByVal row As Integer, ByVal qty As String, ByVal price As String, ByVal item As String)
+        TypeCell(grid, 0, row, qty)
+        TypeCell(grid, 2, row, price)
+        TypeCell(grid, 1, row, item)
+    End Sub
+
     ''' <summary>Enters and saves an invoice of Qty at Price for the customer from the home screen.</summary>
     Private Shared Function SaveInvoice(ByVal customer As String, ByVal qty As String, ByVal price As String) As String
         Return Ui.Run(Function()
-                          MyProject.Forms.MainC_Frm.Sales_Btm.PerformClick()
-                          MyProject.Forms.MainC_Frm.SalesInvoice_Btm.PerformClick()
-                          Dim si = MyProject.Forms.SI_Frm
-                          si.New_Btm.PerformClick()
-                          Pick(si.Customer_Cbx, customer)
-                          TypeCell(si.DG_Entry, 0, 0, qty)
-                          TypeCell(si.DG_Entry, 2, 0, price)
-                          TypeCell(si.DG_Entry, 1, 0, "Widget")
+                          Dim si = NewInvoice(customer)
+                          TypeLine(si.DG_Entry, 0, qty, price, "Widget")
                           si.Validate_Btm.PerformClick()
                           si.Save_Btm.PerformClick()
                           Return si.TransID_Txt.Text
@@ -77,15 +98,9 @@ Public Class EntryTests
         Prepare(10D)
         Dim first = EntryFormTests.NewCustomer(), second = EntryFormTests.NewCustomer()
         Dim id = Ui.Run(Function()
-                            MyProject.Forms.MainC_Frm.Sales_Btm.PerformClick()
-                            MyProject.Forms.MainC_Frm.SalesInvoice_Btm.PerformClick()
-                            Dim si = MyProject.Forms.SI_Frm
-                            si.New_Btm.PerformClick()
-                            Pick(si.Customer_Cbx, first(0))
+                            Dim si = NewInvoice(first(0))
                             Pick(si.Customer_Cbx, second(0))
-                            TypeCell(si.DG_Entry, 0, 0, "2")
-                            TypeCell(si.DG_Entry, 2, 0, "50")
-                            TypeCell(si.DG_Entry, 1, 0, "Widget")
+                            TypeLine(si.DG_Entry, 0, "2", "50", "Widget")
                             si.Validate_Btm.PerformClick()
                             si.Save_Btm.PerformClick()
                             Return si.TransID_Txt.Text
@@ -99,17 +114,9 @@ Public Class EntryTests
         Dim customer = EntryFormTests.NewCustomer()(0)
         Dim count = Ui.Messages.Count
         Dim saveable = Ui.Run(Function()
-                                  MyProject.Forms.MainC_Frm.Sales_Btm.PerformClick()
-                                  MyProject.Forms.MainC_Frm.SalesInvoice_Btm.PerformClick()
-                                  Dim si = MyProject.Forms.SI_Frm
-                                  si.New_Btm.PerformClick()
-                                  Pick(si.Customer_Cbx, customer)
-                                  TypeCell(si.DG_Entry, 0, 0, "2")
-                                  TypeCell(si.DG_Entry, 2, 0, "50")
-                                  TypeCell(si.DG_Entry, 1, 0, "Widget")
-                                  TypeCell(si.DG_Entry, 0, 1, "0")
-                                  TypeCell(si.DG_Entry, 2, 1, "5")
-                                  TypeCell(si.DG_Entry, 1, 1, "Gadget")
+                                  Dim si = NewInvoice(customer)
+                                  TypeLine(si.DG_Entry, 0, "2", "50", "Widget")
+                                  TypeLine(si.DG_Entry, 1, "0", "5", "Gadget")
                                   si.Validate_Btm.PerformClick()
                                   Return si.Save_Btm.Enabled
                               End Function)
@@ -241,11 +248,7 @@ Public Class EntryTests
         Prepare(8D)
         Dim cust = EntryFormTests.NewCustomer(), customer = cust(0), acc = cust(1)
         Dim shown = Ui.Run(Function()
-                               MyProject.Forms.MainC_Frm.Entries_Btm.PerformClick()
-                               MyProject.Forms.MainC_Frm.CreditMemo_Btm2.PerformClick()
-                               Dim cm = MyProject.Forms.CM_Frm
-                               cm.New_Btm.PerformClick()
-                               Pick(cm.Customer_Cbx, customer)
+                               Dim cm = NewMemo(customer)
                                TypeCell(cm.DG_Entry, 0, 0, "3")
                                TypeCell(cm.DG_Entry, 2, 0, "12.5")
                                Dim line = cm.DG_Entry(3, 0).Value
@@ -269,15 +272,9 @@ Public Class EntryTests
         Prepare(8D)
         Dim customer = EntryFormTests.NewCustomer()(0)
         Dim id = Ui.Run(Function()
-                            MyProject.Forms.MainC_Frm.Entries_Btm.PerformClick()
-                            MyProject.Forms.MainC_Frm.CreditMemo_Btm2.PerformClick()
-                            Dim cm = MyProject.Forms.CM_Frm
-                            cm.New_Btm.PerformClick()
-                            Pick(cm.Customer_Cbx, customer)
+                            Dim cm = NewMemo(customer)
                             cm.Job_Txt.Text = "Job 7"
-                            TypeCell(cm.DG_Entry, 0, 0, "3")
-                            TypeCell(cm.DG_Entry, 2, 0, "12.5")
-                            TypeCell(cm.DG_Entry, 1, 0, "Returned widget")
+                            TypeLine(cm.DG_Entry, 0, "3", "12.5", "Returned widget")
                             cm.Validate_Btm.PerformClick()
                             cm.Save_Btm.PerformClick()
                             Return cm.TransID_Txt.Text
@@ -305,14 +302,8 @@ Public Class EntryTests
         Dim count = Ui.Messages.Count
         Ui.Answer = DialogResult.Yes
         Dim shown = Ui.Run(Function()
-                               MyProject.Forms.MainC_Frm.Entries_Btm.PerformClick()
-                               MyProject.Forms.MainC_Frm.CreditMemo_Btm2.PerformClick()
-                               Dim cm = MyProject.Forms.CM_Frm
-                               cm.New_Btm.PerformClick()
-                               Pick(cm.Customer_Cbx, customer)
-                               TypeCell(cm.DG_Entry, 0, 0, "3")
-                               TypeCell(cm.DG_Entry, 2, 0, "n/a")
-                               TypeCell(cm.DG_Entry, 1, 0, "Returned widget")
+                               Dim cm = NewMemo(customer)
+                               TypeLine(cm.DG_Entry, 0, "3", "n/a", "Returned widget")
                                cm.Validate_Btm.PerformClick()
                                Dim s = String.Join("|", cm.DG_Entry(2, 0).Value, cm.DG_Entry(3, 0).Value, cm.Save_Btm.Enabled)
                                cm.Cancel_Btm.PerformClick()
@@ -327,15 +318,9 @@ Public Class EntryTests
         Prepare(8D)
         Dim first = EntryFormTests.NewCustomer(), second = EntryFormTests.NewCustomer()
         Dim id = Ui.Run(Function()
-                            MyProject.Forms.MainC_Frm.Entries_Btm.PerformClick()
-                            MyProject.Forms.MainC_Frm.CreditMemo_Btm2.PerformClick()
-                            Dim cm = MyProject.Forms.CM_Frm
-                            cm.New_Btm.PerformClick()
-                            Pick(cm.Customer_Cbx, first(0))
+                            Dim cm = NewMemo(first(0))
                             Pick(cm.Customer_Cbx, second(0))
-                            TypeCell(cm.DG_Entry, 0, 0, "3")
-                            TypeCell(cm.DG_Entry, 2, 0, "12.5")
-                            TypeCell(cm.DG_Entry, 1, 0, "Returned widget")
+                            TypeLine(cm.DG_Entry, 0, "3", "12.5", "Returned widget")
                             cm.Validate_Btm.PerformClick()
                             cm.Save_Btm.PerformClick()
                             Return cm.TransID_Txt.Text
