@@ -491,7 +491,10 @@ Public Class Printing
                 ChartToPrint.Printing.PrintPaint(e.Graphics, ChartRect)
                 Exit Sub
             Else
-                If EntryType = "GUIDED ENTRY" Then EntryDrSide(e.Graphics)
+                If EntryType = "GUIDED ENTRY" Then
+                    ' A page that goes on with the credit grid is headed with the credit side.
+                    If GridToPrint Is GE_Frm.Cr_Entry Then EntryCrSide(e.Graphics) Else EntryDrSide(e.Graphics)
+                End If
                 '.................................................................................................
                 'Only draw header on the beginning of every print job
 
@@ -584,7 +587,7 @@ Public Class Printing
                             LastColInPage = GridToPrint.ColumnCount - 1
                             e.HasMorePages = False
                             e.HasMorePages = True
-                            FirstRowInPage = NRows + 1
+                            FirstRowInPage = NRows
                             Return
                         End If
                     End If
@@ -602,9 +605,12 @@ Public Class Printing
         End If
         FirstRowInPage = 0 : FirstColInPage = 0 : LastColInPage = 0
         e.HasMorePages = False
+        ' The credit grid has gone on from an earlier page and is now done.
+        If EntryType = "GUIDED ENTRY" AndAlso GridToPrint Is GE_Frm.Cr_Entry Then EntryType = "" : ReportName = "" : GridToPrint = GE_Frm.Dr_Entry
 
         If EntryType = "GUIDED ENTRY" Then
             GridToPrint = GE_Frm.Cr_Entry
+            LastColInPage = GridToPrint.ColumnCount - 1
             EntryCrSide(e.Graphics)
             If FirstRowInPage = 0 Then
                 DrawGridViewHeader(e.Graphics)
@@ -683,7 +689,7 @@ Public Class Printing
                         LastColInPage = GridToPrint.ColumnCount - 1
                         e.HasMorePages = False
                         e.HasMorePages = True
-                        FirstRowInPage = NRows + 1
+                        FirstRowInPage = NRows
                         Return
                     End If
                 End If
@@ -702,6 +708,12 @@ Public Class Printing
             e.HasMorePages = False
             EntryType = ""
             ReportName = ""
+            GridToPrint = GE_Frm.Dr_Entry
         End If
+    End Sub
+
+    Private Shared Sub PrintDoc_BeginPrint(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintEventArgs) Handles PrintDoc.BeginPrint
+        ' Every job, a print from the preview window too, numbers its pages from 1.
+        PageNo = 0
     End Sub
 End Class
