@@ -97,8 +97,9 @@ Partial Public Class SI_Frm
         Dim DBConnection As New ADODB.Connection
         Dim DBRecordset As New ADODB.Recordset
 
-        ' Navigation to the sales order is allowed only outside edit mode and only after the
-        ' invoice has an ID. This matches when SalesOrder_Txt shows the hand cursor.
+        ' Navigation to the sales order is allowed only outside edit mode, only after the invoice
+        ' has an ID, and only when it names an order. This matches when SalesOrder_Txt shows the
+        ' hand cursor.
         If Not EditMode And TransID_Txt.Text <> "" Then
             If SalesOrder_Txt.Text <> "" Then
 
@@ -134,16 +135,15 @@ Partial Public Class SI_Frm
                 DBRecordset.Close()
                 DBConnection.Close()
 
+                SO_Frm.MdiParent = Main_Frm
+                SO_Frm.Show()
+                SO_Frm.Activate()
+                SO_Frm.TransNo = _SOTransNo
+                SO_Frm.FiscalYear = _SOFiscalYear
+                SO_Frm.TransType = "SO"
+                SO_Frm.FindEntry()
+                Settings.Back1 = "SI_Frm"
             End If
-
-            SO_Frm.MdiParent = Main_Frm
-            SO_Frm.Show()
-            SO_Frm.Activate()
-            SO_Frm.TransNo = _SOTransNo
-            SO_Frm.FiscalYear = _SOFiscalYear
-            SO_Frm.TransType = "SO"
-            SO_Frm.FindEntry()
-            Settings.Back1 = "SI_Frm"
 
         End If
 
