@@ -341,7 +341,8 @@ NextEntry:
         Dim SQL As String
 
         ' Editing the name looks up its ID, and editing the ID looks up its name. A value not
-        ' found in COA is cleared and its cell is turned red.
+        ' found in COA is cleared with the other of the two, its cell is turned red and the row is
+        ' unchecked.
         If e.ColumnIndex = 4 Then
             If DG_Entry.CurrentCell.Value <> "" Then
                 SQL = "select * from COA where COA.Account ='" & ReplaceApost(DG_Entry.CurrentCell.Value) & "' and COA.type = 'Account'"
@@ -351,17 +352,19 @@ NextEntry:
                 If Rs.RecordCount = 0 Then
                     DG_Entry.CurrentCell.Style.ForeColor = Color.Red
                     DG_Entry.CurrentCell.Value = Nothing
+                    DG_Entry.Item(5, e.RowIndex).Value = Nothing
+                    DG_Entry.Item(0, e.RowIndex).Value = False
                 Else
                     DG_Entry.CurrentCell.Style.ForeColor = Color.Black
                     DG_Entry.Rows(DG_Entry.CurrentCell.RowIndex).Cells(5).Value = Rs.Fields("Acc_Id").Value
+                    DG_Entry.Item(4, e.RowIndex).Style.BackColor = Color.White
+                    DG_Entry.Item(4, e.RowIndex).Style.ForeColor = Color.Black
+                    DG_Entry.Item(5, e.RowIndex).Style.BackColor = Color.White
+                    DG_Entry.Item(5, e.RowIndex).Style.ForeColor = Color.Black
+                    DG_Entry.Item(0, e.RowIndex).Value = True
                 End If
                 Rs.Close()
                 Conn.Close()
-                DG_Entry.Item(4, e.RowIndex).Style.BackColor = Color.White
-                DG_Entry.Item(4, e.RowIndex).Style.ForeColor = Color.Black
-                DG_Entry.Item(5, e.RowIndex).Style.BackColor = Color.White
-                DG_Entry.Item(5, e.RowIndex).Style.ForeColor = Color.Black
-                DG_Entry.Item(0, e.RowIndex).Value = True
             Else
                 DG_Entry.Item(4, e.RowIndex).Value = Nothing
                 DG_Entry.Item(5, e.RowIndex).Value = Nothing
@@ -382,17 +385,19 @@ NextEntry:
                 If Rs.RecordCount = 0 Then
                     DG_Entry.CurrentCell.Style.ForeColor = Color.Red
                     DG_Entry.CurrentCell.Value = Nothing
+                    DG_Entry.Item(4, e.RowIndex).Value = Nothing
+                    DG_Entry.Item(0, e.RowIndex).Value = False
                 Else
                     DG_Entry.CurrentCell.Style.ForeColor = Color.Black
                     DG_Entry.Rows(DG_Entry.CurrentCell.RowIndex).Cells(4).Value = Rs.Fields("Account").Value
+                    DG_Entry.Item(4, e.RowIndex).Style.BackColor = Color.White
+                    DG_Entry.Item(4, e.RowIndex).Style.ForeColor = Color.Black
+                    DG_Entry.Item(5, e.RowIndex).Style.BackColor = Color.White
+                    DG_Entry.Item(5, e.RowIndex).Style.ForeColor = Color.Black
+                    DG_Entry.Item(0, e.RowIndex).Value = True
                 End If
                 Rs.Close()
                 Conn.Close()
-                DG_Entry.Item(4, e.RowIndex).Style.BackColor = Color.White
-                DG_Entry.Item(4, e.RowIndex).Style.ForeColor = Color.Black
-                DG_Entry.Item(5, e.RowIndex).Style.BackColor = Color.White
-                DG_Entry.Item(5, e.RowIndex).Style.ForeColor = Color.Black
-                DG_Entry.Item(0, e.RowIndex).Value = True
             Else
                 DG_Entry.Item(4, e.RowIndex).Style.BackColor = Color.Black
                 DG_Entry.Item(4, e.RowIndex).Style.ForeColor = Color.White
