@@ -143,14 +143,16 @@ Partial Public Class Main_Frm
             Dim Read_Restart_Web_Request As HttpWebRequest = HttpWebRequest.Create(VersionTxtFileLink)
             Dim Read_Restart_Web_Response As HttpWebResponse = Read_Restart_Web_Request.GetResponse
             Dim Read_Restart_Stream_Reader As New System.IO.StreamReader(Read_Restart_Web_Response.GetResponseStream)
-            ' The server text is used as is, with VersionTypeID added. ProductVersion must contain
-            ' the whole combined string, or the program sends the user to download and exits.
-            Dim Current_Version As String = Read_Restart_Stream_Reader.ReadToEnd & VersionTypeID
+            ' The server text is trimmed, with VersionTypeID added. ProductVersion must contain the
+            ' whole combined string, or be newer than it, or the program sends the user to download
+            ' and exits.
+            Dim Current_Version As String = Read_Restart_Stream_Reader.ReadToEnd.Trim & VersionTypeID
             Read_Restart_Stream_Reader.Close()
             Read_Restart_Web_Response.Close()
             Dim Client_Version As String = Application.ProductVersion
             If Current_Version = "" Then Exit Sub
-            If Client_Version.Contains(Current_Version) = False And DBConnected = True Then
+            Dim Online_Version As Version = Nothing, Installed_Version As Version = Nothing
+            If Client_Version.Contains(Current_Version) = False And Not (Version.TryParse(Current_Version, Online_Version) AndAlso Version.TryParse(Client_Version, Installed_Version) AndAlso Installed_Version > Online_Version) And DBConnected = True Then
                 MsgBox("ELLEVIO needs to make some updates. Please download and install the latest version from our Website", MsgBoxStyle.OkOnly, "ELLEVIO")
                 Process.Start(URL & "/ellevio-download.html")
                 CloseForVerUpdate = True

@@ -11,13 +11,14 @@ Public Class VersionUpdate_Frm
         Dim Request As HttpWebRequest = HttpWebRequest.Create(VersionTxtFileLink)
         Dim Response As HttpWebResponse = Request.GetResponse()
         Dim Reader As System.IO.StreamReader = New StreamReader(Response.GetResponseStream())
-        OnlineVerTxt = Reader.ReadToEnd() & VersionTypeID
+        OnlineVerTxt = Reader.ReadToEnd().Trim() & VersionTypeID
         Response.Close()
         InstalledVerTxt = Application.ProductVersion
-        ' The downloaded text is used untrimmed, with VersionTypeID appended, and must appear
-        ' somewhere inside the installed product version; any other result is treated as an update
-        ' being available.
-        If InstalledVerTxt.Contains(OnlineVerTxt) Then
+        ' The downloaded text is trimmed, VersionTypeID is appended, and it must appear somewhere
+        ' inside the installed product version, or read as a version older than the installed one;
+        ' any other result is treated as an update being available.
+        Dim OnlineVer As Version = Nothing, InstalledVer As Version = Nothing
+        If InstalledVerTxt.Contains(OnlineVerTxt) OrElse (Version.TryParse(OnlineVerTxt, OnlineVer) AndAlso Version.TryParse(InstalledVerTxt, InstalledVer) AndAlso InstalledVer > OnlineVer) Then
             Status_Lbl.Text = "No updates were found! This version of ELLEVIO is up-to-date."
             CancelOk_Btm.Text = "Ok"
             VersionChanges_Lbl.Visible = False
