@@ -276,9 +276,9 @@ Partial Public Class GE_Frm
         ' Only body cells of column 7 get the icon; the header row (index -1) paints normally.
         If e.ColumnIndex = 7 AndAlso e.RowIndex >= 0 Then
             e.Paint(e.CellBounds, DataGridViewPaintParts.All)
-            Dim IconBmp As Bitmap = My.Resources.run16x16
-            Dim cellIcon As Icon = Drawing.Icon.FromHandle(IconBmp.GetHicon)
-            e.Graphics.DrawIcon(cellIcon, e.CellBounds.Left + 3, e.CellBounds.Top + 3)
+            Using IconBmp As Bitmap = My.Resources.run16x16
+                e.Graphics.DrawImage(IconBmp, e.CellBounds.Left + 3, e.CellBounds.Top + 3, IconBmp.Width, IconBmp.Height)
+            End Using
 
             ' Marks the cell as painted so the default drawing does not cover the icon.
             e.Handled = True
