@@ -307,7 +307,7 @@ Hell:
             ' 31 December.
             ToDate = DateSerial(ToFYNo, InitialSettings.FYMthsNo(ToPeriod_Cbx.SelectedIndex + 1).ToString + 1, 0)
         Else
-            OBPeriodNo = InitialSettings.FYMthsNo(DateAndTime.Month(FromDate_Dtp.Value)).ToString - 1
+            OBPeriodNo = InitialSettings.FYMthsNoToIndex(DateAndTime.Month(FromDate_Dtp.Value)) - 1
             If FromDate_Dtp.Value.Month < InitialSettings.FYMthsNo(1) Then
                 FYNo = FiscalYear + 1
             Else

@@ -61,8 +61,8 @@ Public Class FinancialSummary_Frm
             Dim Itm As Integer
 
             For Itm = 1 To 12
-                ' Months are listed in fiscal order, FYMthsName(1) to FYMthsName(12). Run maps the
-                ' chosen index back through FYMthsNo, so both arrays must stay in the same order.
+                ' Months are listed in fiscal order, FYMthsName(1) to FYMthsName(12). Run reads the
+                ' period column of the chosen index plus one, so the list must stay in that order.
                 Month_Cbx.Items.Add(FYMthsName(Itm).ToString)
             Next
             ' On a DropDownList combo, setting Text selects the item with that text. If CurrentMth
@@ -122,8 +122,9 @@ Public Class FinancialSummary_Frm
 
         Dim CurrentP As String
         ' The selected month is mapped to its period column. Month_Cbx index 0 is FYMthsName(1),
-        ' so 1 is added. With no month selected, SelectedIndex is -1 and FYMthsNo(0) is used.
-        CurrentP = SQLStr & ".Period" & FYMthsNo(Month_Cbx.SelectedIndex + 1).ToString
+        ' the first fiscal month, so 1 is added. With no month selected, SelectedIndex is -1 and
+        ' Period0, which Balances does not have, is used.
+        CurrentP = SQLStr & ".Period" & (Month_Cbx.SelectedIndex + 1).ToString
 
         cnAdoConnection.ConnectionString =
          "Provider=Microsoft.Jet.OLEDB.4.0;" & "Data Source=" & FolderPath & DBFileName & ";" &
@@ -372,7 +373,7 @@ ErrorHandler:
         Dim CurrentP As String
         ' Same period-column mapping as in Run. The detail list and the totals must read the same
         ' column, or the two will disagree.
-        CurrentP = SQLStr & ".Period" & FYMthsNo(Month_Cbx.SelectedIndex + 1).ToString
+        CurrentP = SQLStr & ".Period" & (Month_Cbx.SelectedIndex + 1).ToString
 
         ' Rows are cleared first so the previous total's children are gone even when the new query
         ' returns no rows.
