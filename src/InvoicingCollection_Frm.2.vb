@@ -363,12 +363,23 @@ Partial Public Class InvoicingCollection_Frm
             If Filt = True Then
                 Select Case WCOperator_Cbx.Text
                     Case "Contains"
-                        ConditionStr = ConditionStr & " and SI." & TField & " like '%" & ReplaceApost(WCCriteria_Txt.Text) & "%'"
+                        If TField = "CustomerAcc_ID" Then
+                            ' As for orders, the customer is matched by account name through COA.
+                            ConditionStr = ConditionStr & " and SI." & TField & " in (Select Acc_ID from COA where COA.Account like '%" & ReplaceApost(WCCriteria_Txt.Text) & "%')"
+                        Else
+                            ConditionStr = ConditionStr & " and SI." & TField & " like '%" & ReplaceApost(WCCriteria_Txt.Text) & "%'"
+                        End If
                     Case "Doesn't contain"
-                        ConditionStr = ConditionStr & " and SI." & TField & " not like '%" & ReplaceApost(WCCriteria_Txt.Text) & "%'"
+                        If TField = "CustomerAcc_ID" Then
+                            ConditionStr = ConditionStr & " and SI." & TField & " not in (Select Acc_ID from COA where COA.Account like '%" & ReplaceApost(WCCriteria_Txt.Text) & "%')"
+                        Else
+                            ConditionStr = ConditionStr & " and SI." & TField & " not like '%" & ReplaceApost(WCCriteria_Txt.Text) & "%'"
+                        End If
                     Case Else
                         If TField = "Total" Or TField = "Trans_No" Then
                             ConditionStr = ConditionStr & " and SI." & TField & " " & Condition & " " & Val(WCCriteria_Txt.Text).ToString(Globalization.CultureInfo.InvariantCulture) & ""
+                        ElseIf TField = "CustomerAcc_ID" Then
+                            ConditionStr = ConditionStr & " and SI." & TField & " " & Condition & " '" & GetAcc_ID(WCCriteria_Txt.Text) & "'"
                         Else
                             ConditionStr = ConditionStr & " and SI." & TField & " " & Condition & " '" & ReplaceApost(WCCriteria_Txt.Text) & "'"
                         End If
@@ -511,7 +522,7 @@ Partial Public Class InvoicingCollection_Frm
             End If
 
             If DueDate_Rbn.Checked = True Then
-                ConditionStr = " Where RC.Due_Date >= #" & Format(FromDate_Dtp.Value, "yyyy/MM/dd") & "# and RC.Trans_Date <= #" & Format(ToDate_Dtp.Value, "yyyy/MM/dd") & "# "
+                ConditionStr = " Where RC.Due_Date >= #" & Format(FromDate_Dtp.Value, "yyyy/MM/dd") & "# and RC.Due_Date <= #" & Format(ToDate_Dtp.Value, "yyyy/MM/dd") & "# "
             End If
 
             If NoDate_Rbn.Checked = True Then
@@ -528,12 +539,23 @@ Partial Public Class InvoicingCollection_Frm
             If Filt = True Then
                 Select Case WCOperator_Cbx.Text
                     Case "Contains"
-                        ConditionStr = ConditionStr & " and RC." & TField & " like '%" & ReplaceApost(WCCriteria_Txt.Text) & "%'"
+                        If TField = "CustomerAcc_ID" Then
+                            ' As for orders, the customer is matched by account name through COA.
+                            ConditionStr = ConditionStr & " and RC." & TField & " in (Select Acc_ID from COA where COA.Account like '%" & ReplaceApost(WCCriteria_Txt.Text) & "%')"
+                        Else
+                            ConditionStr = ConditionStr & " and RC." & TField & " like '%" & ReplaceApost(WCCriteria_Txt.Text) & "%'"
+                        End If
                     Case "Doesn't contain"
-                        ConditionStr = ConditionStr & " and RC." & TField & " not like '%" & ReplaceApost(WCCriteria_Txt.Text) & "%'"
+                        If TField = "CustomerAcc_ID" Then
+                            ConditionStr = ConditionStr & " and RC." & TField & " not in (Select Acc_ID from COA where COA.Account like '%" & ReplaceApost(WCCriteria_Txt.Text) & "%')"
+                        Else
+                            ConditionStr = ConditionStr & " and RC." & TField & " not like '%" & ReplaceApost(WCCriteria_Txt.Text) & "%'"
+                        End If
                     Case Else
                         If TField = "Amount" Or TField = "Trans_No" Then
                             ConditionStr = ConditionStr & " and RC." & TField & " " & Condition & " " & Val(WCCriteria_Txt.Text).ToString(Globalization.CultureInfo.InvariantCulture) & ""
+                        ElseIf TField = "CustomerAcc_ID" Then
+                            ConditionStr = ConditionStr & " and RC." & TField & " " & Condition & " '" & GetAcc_ID(WCCriteria_Txt.Text) & "'"
                         Else
                             ConditionStr = ConditionStr & " and RC." & TField & " " & Condition & " '" & ReplaceApost(WCCriteria_Txt.Text) & "'"
                         End If
