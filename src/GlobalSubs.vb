@@ -295,6 +295,7 @@ L0:
             APP.RollbackTrans()
             APP.Close()
         End If
+        MsgBox("The balances of account " & Acc_ID & " for fiscal year " & FiscalYear & " could not be updated: " & Err.Description, MsgBoxStyle.OkOnly, "ELLEVIO")
     End Sub
 
     Public Shared Function GetAccountCat(ByVal Acc_ID As String) As String
@@ -413,7 +414,7 @@ L0:
             App2.RollbackTrans()
             App2.Close()
         End If
-
+        MsgBox("The balances of transaction " & Trans_ID & " could not be updated: " & Err.Description, MsgBoxStyle.OkOnly, "ELLEVIO")
     End Sub
 
     Public Shared Function GetDocNo(ByVal TransType As String) As String
