@@ -328,7 +328,7 @@ Hell:
         '*******************************************************************
         'Get OP Cash
         '*******************************************************************
-        SqlStr = "select * from GL where instr(GL.Acc_ID,'" & Replace(CashDic(CashAccounts_Cbx.SelectedIndex), "'", "''") & "') =1  and GL.Fiscal_Year = '" & Replace(FiscalYear, "'", "''") & "' and GL.Trans_Date >= #" & Format(PeriodDate, "yyyy/MM/dd") & "# and GL.Trans_Date < #" & Format(TransDate, "yyyy/MM/dd") & "# order by GL.Trans_Date, GL.Trans_ID, GL.Line_Position"
+        SqlStr = "select * from GL where instr(GL.Acc_ID,'" & Replace(CashDic(CashAccounts_Cbx.SelectedIndex), "'", "''") & "') =1  and GL.Fiscal_Year = '" & Replace(FiscalYear, "'", "''") & "' and GL.Trans_Date >= #" & PeriodDate.ToString("yyyy/MM/dd", Globalization.CultureInfo.InvariantCulture) & "# and GL.Trans_Date < #" & TransDate.ToString("yyyy/MM/dd", Globalization.CultureInfo.InvariantCulture) & "# order by GL.Trans_Date, GL.Trans_ID, GL.Line_Position"
         ' The query just built takes cash lines from PeriodDate up to, but not including,
         ' TransDate. In date mode that runs from the first of FromDate's month to the day before
         ' FromDate. For example, a FromDate of 17 March gives 1–16 March, so movement inside the
@@ -407,7 +407,7 @@ Hell:
         '*******************************************************************
         'Get IN Flow from Cash Receipts
         '*******************************************************************
-        SqlStr = "select * from GL where instr(GL.Acc_ID,'" & Replace(CashDic(CashAccounts_Cbx.SelectedIndex), "'", "''") & "') =1  and GL.Trans_Date >= #" & Format(FromDate, "yyyy/MM/dd") & "# and GL.Trans_Date <= #" & Format(ToDate, "yyyy/MM/dd") & "# order by GL.Trans_Date, GL.Trans_ID, GL.Line_Position"
+        SqlStr = "select * from GL where instr(GL.Acc_ID,'" & Replace(CashDic(CashAccounts_Cbx.SelectedIndex), "'", "''") & "') =1  and GL.Trans_Date >= #" & FromDate.ToString("yyyy/MM/dd", Globalization.CultureInfo.InvariantCulture) & "# and GL.Trans_Date <= #" & ToDate.ToString("yyyy/MM/dd", Globalization.CultureInfo.InvariantCulture) & "# order by GL.Trans_Date, GL.Trans_ID, GL.Line_Position"
         CashCon.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & FolderPath & DBFileName & ";Jet OLEDB:Database Password=YOUR_DB_PASSWORD"
         CashCon.Open()
         CashRs.Open(SqlStr, CashCon, CursorTypeEnum.adOpenStatic, LockTypeEnum.adLockOptimistic)
@@ -515,7 +515,7 @@ Hell:
         DG_Report.Rows(DG_Report.RowCount - 1).DefaultCellStyle.BackColor = Color.LightPink
 
 
-        SqlStr = "select B.Trans_Type, Sum(A.Debit), Sum(A.Credit) from GL A Left Join GE B ON A.Trans_ID = B.Trans_ID where instr(A.Acc_ID,'" & Replace(CashDic(CashAccounts_Cbx.SelectedIndex), "'", "''") & "') =1  and A.Trans_Type = 'GE' and A.Trans_Date >= #" & Format(FromDate, "yyyy/MM/dd") & "# and A.Trans_Date <= #" & Format(ToDate, "yyyy/MM/dd") & "#  group by B.Trans_Type"
+        SqlStr = "select B.Trans_Type, Sum(A.Debit), Sum(A.Credit) from GL A Left Join GE B ON A.Trans_ID = B.Trans_ID where instr(A.Acc_ID,'" & Replace(CashDic(CashAccounts_Cbx.SelectedIndex), "'", "''") & "') =1  and A.Trans_Type = 'GE' and A.Trans_Date >= #" & FromDate.ToString("yyyy/MM/dd", Globalization.CultureInfo.InvariantCulture) & "# and A.Trans_Date <= #" & ToDate.ToString("yyyy/MM/dd", Globalization.CultureInfo.InvariantCulture) & "#  group by B.Trans_Type"
         ' The query just built sums GE cash lines per B.Trans_Type taken from the GE table. The
         ' left join keeps a cash line whose GE record is missing, and such a line lands in a group
         ' whose type is Null.
@@ -541,7 +541,7 @@ Hell:
                     ' One extra query per expense type fills the detail rows. It runs on CashCon2
                     ' while CashRs stays open on CashCon. The & "" turns a Null type into an empty
                     ' string before quoting.
-                    SqlStr = "select A.Trans_ID, A.Trans_Date, A.Debit, A.Credit from GL A Left Join GE B ON A.Trans_ID = B.Trans_ID where instr(A.Acc_ID,'" & Replace(CashDic(CashAccounts_Cbx.SelectedIndex), "'", "''") & "') =1  and A.Trans_Type = 'GE' and A.Trans_Date >= #" & Format(FromDate, "yyyy/MM/dd") & "# and A.Trans_Date <= #" & Format(ToDate, "yyyy/MM/dd") & "#  and B.Trans_Type = '" & Replace(CashRs.Fields(0).Value & "", "'", "''") & "'"
+                    SqlStr = "select A.Trans_ID, A.Trans_Date, A.Debit, A.Credit from GL A Left Join GE B ON A.Trans_ID = B.Trans_ID where instr(A.Acc_ID,'" & Replace(CashDic(CashAccounts_Cbx.SelectedIndex), "'", "''") & "') =1  and A.Trans_Type = 'GE' and A.Trans_Date >= #" & FromDate.ToString("yyyy/MM/dd", Globalization.CultureInfo.InvariantCulture) & "# and A.Trans_Date <= #" & ToDate.ToString("yyyy/MM/dd", Globalization.CultureInfo.InvariantCulture) & "#  and B.Trans_Type = '" & Replace(CashRs.Fields(0).Value & "", "'", "''") & "'"
                     CashCon2.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & FolderPath & DBFileName & ";Jet OLEDB:Database Password=YOUR_DB_PASSWORD"
                     CashCon2.Open()
                     CashRs2.Open(SqlStr, CashCon2, CursorTypeEnum.adOpenStatic, LockTypeEnum.adLockOptimistic)
@@ -573,7 +573,7 @@ Hell:
         '*******************************************************************
         'Get OUT Flow from C Payment
         '*******************************************************************
-        SqlStr = "select * from GL where instr(GL.Acc_ID,'" & Replace(CashDic(CashAccounts_Cbx.SelectedIndex), "'", "''") & "') =1  and GL.Trans_Date >= #" & Format(FromDate, "yyyy/MM/dd") & "# and GL.Trans_Date <= #" & Format(ToDate, "yyyy/MM/dd") & "# order by GL.Trans_Date, GL.Trans_ID, GL.Line_Position"
+        SqlStr = "select * from GL where instr(GL.Acc_ID,'" & Replace(CashDic(CashAccounts_Cbx.SelectedIndex), "'", "''") & "') =1  and GL.Trans_Date >= #" & FromDate.ToString("yyyy/MM/dd", Globalization.CultureInfo.InvariantCulture) & "# and GL.Trans_Date <= #" & ToDate.ToString("yyyy/MM/dd", Globalization.CultureInfo.InvariantCulture) & "# order by GL.Trans_Date, GL.Trans_ID, GL.Line_Position"
         CashCon.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & FolderPath & DBFileName & ";Jet OLEDB:Database Password=YOUR_DB_PASSWORD"
         CashCon.Open()
         CashRs.Open(SqlStr, CashCon, CursorTypeEnum.adOpenStatic, LockTypeEnum.adLockOptimistic)

@@ -350,7 +350,7 @@ L0:
                 ' account's Acc_ID, not only exact matches. Dates go in as #yyyy/MM/dd#, so Jet
                 ' reads them the same under any locale, and the time of day is dropped. Between
                 ' includes both ends.
-                Str1 = "select Sum(Total), count(*), max(Trans_Date) from SO where SO.Trans_Date Between #" & Format(FromDate, "yyyy/MM/dd") & "# and #" & Format(ToDate, "yyyy/MM/dd") _
+                Str1 = "select Sum(Total), count(*), max(Trans_Date) from SO where SO.Trans_Date Between #" & FromDate.ToString("yyyy/MM/dd", Globalization.CultureInfo.InvariantCulture) & "# and #" & ToDate.ToString("yyyy/MM/dd", Globalization.CultureInfo.InvariantCulture) _
                     & "# and instr(SO.CustomerAcc_ID, '" & SqlText(RS1.Fields("Acc_ID").Value) & "') = 1"
                 RS2.Open(Str1, CN2, 3, 3)
                 ' Sum over no matching rows is NULL, but count(*) still returns one row. So the
@@ -367,7 +367,7 @@ L0:
                 End If
                 RS2.Close()
 
-                Str1 = "select Sum(Total), count(*), max(Trans_Date) from SI where SI.Trans_Date Between #" & Format(FromDate, "yyyy/MM/dd") & "# and #" & Format(ToDate, "yyyy/MM/dd") _
+                Str1 = "select Sum(Total), count(*), max(Trans_Date) from SI where SI.Trans_Date Between #" & FromDate.ToString("yyyy/MM/dd", Globalization.CultureInfo.InvariantCulture) & "# and #" & ToDate.ToString("yyyy/MM/dd", Globalization.CultureInfo.InvariantCulture) _
                    & "# and instr(SI.CustomerAcc_ID, '" & SqlText(RS1.Fields("Acc_ID").Value) & "') = 1"
                 RS2.Open(Str1, CN2, 3, 3)
                 If Not IsDBNull(RS2.Fields(0).Value) Then
@@ -386,7 +386,7 @@ L0:
                 ' latest in-range invoice date. Several invoices on that day yield only the
                 ' biggest. The outer query needs no range of its own because the date it matches
                 ' already lies in range.
-                Str1 = "select max(SI.Total) from SI where SI.Trans_Date = (select max(B.Trans_Date) from SI B where B.Trans_Date Between #" & Format(FromDate, "yyyy/MM/dd") & "# and #" & Format(ToDate, "yyyy/MM/dd") _
+                Str1 = "select max(SI.Total) from SI where SI.Trans_Date = (select max(B.Trans_Date) from SI B where B.Trans_Date Between #" & FromDate.ToString("yyyy/MM/dd", Globalization.CultureInfo.InvariantCulture) & "# and #" & ToDate.ToString("yyyy/MM/dd", Globalization.CultureInfo.InvariantCulture) _
                    & "# and instr(B.CustomerAcc_ID, '" & SqlText(RS1.Fields("Acc_ID").Value) & "') = 1)" _
                    & " and instr(SI.CustomerAcc_ID, '" & SqlText(RS1.Fields("Acc_ID").Value) & "') = 1"
                 RS2.Open(Str1, CN2, 3, 3)
@@ -398,7 +398,7 @@ L0:
                 End If
                 RS2.Close()
 
-                Str1 = "select Sum(Amount), max(Trans_Date) from RC where RC.Trans_Date Between #" & Format(FromDate, "yyyy/MM/dd") & "# and #" & Format(ToDate, "yyyy/MM/dd") _
+                Str1 = "select Sum(Amount), max(Trans_Date) from RC where RC.Trans_Date Between #" & FromDate.ToString("yyyy/MM/dd", Globalization.CultureInfo.InvariantCulture) & "# and #" & ToDate.ToString("yyyy/MM/dd", Globalization.CultureInfo.InvariantCulture) _
                   & "# and instr(RC.CustomerAcc_ID, '" & SqlText(RS1.Fields("Acc_ID").Value) & "') = 1"
 
                 RS2.Open(Str1, CN2, 3, 3)
@@ -413,7 +413,7 @@ L0:
 
                 ' The same rule as the last invoice amount: the largest receipt on the latest
                 ' in-range receipt date.
-                Str1 = "select max(RC.Amount) from RC where RC.Trans_Date = (select max(B.Trans_Date) from RC B where B.Trans_Date Between #" & Format(FromDate, "yyyy/MM/dd") & "# and #" & Format(ToDate, "yyyy/MM/dd") _
+                Str1 = "select max(RC.Amount) from RC where RC.Trans_Date = (select max(B.Trans_Date) from RC B where B.Trans_Date Between #" & FromDate.ToString("yyyy/MM/dd", Globalization.CultureInfo.InvariantCulture) & "# and #" & ToDate.ToString("yyyy/MM/dd", Globalization.CultureInfo.InvariantCulture) _
                   & "# and instr(B.CustomerAcc_ID, '" & SqlText(RS1.Fields("Acc_ID").Value) & "') = 1)" _
                   & " and instr(RC.CustomerAcc_ID, '" & SqlText(RS1.Fields("Acc_ID").Value) & "') = 1"
 

@@ -688,8 +688,8 @@ L0:
         Dim APP As New ADODB.Connection, oCmd As New Command, rs As New Recordset, strsql As String
         ' The #yyyy/MM/dd# literal keeps the Jet date comparison independent of regional date
         ' settings. Both bounds are inclusive here.
-        strsql = "select * from FiscalYears where FiscalYears.FirstDayinFY <=# " & Format(TransDate, "yyyy/MM/dd") &
-                 "# and FiscalYears.LastDayinFY >=#" & Format(TransDate, "yyyy/MM/dd") & "#"
+        strsql = "select * from FiscalYears where FiscalYears.FirstDayinFY <=# " & TransDate.ToString("yyyy/MM/dd", Globalization.CultureInfo.InvariantCulture) &
+                 "# and FiscalYears.LastDayinFY >=#" & TransDate.ToString("yyyy/MM/dd", Globalization.CultureInfo.InvariantCulture) & "#"
         APP.ConnectionString = ("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & FolderPath & DBFileName & ";Jet OLEDB:Database Password=DB_PASSWORD")
         APP.Open()
         rs.Open(strsql, APP, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)

@@ -126,11 +126,11 @@ Partial Public Class InvoicingCollection_Frm
             If TransDate_Rbn.Checked = True Then
                 ' Jet reads #yyyy/MM/dd# literals the same way whatever the Windows date settings
                 ' are. Both bounds are inclusive.
-                ConditionStr = " Where SO.Trans_Date >= #" & Format(FromDate_Dtp.Value, "yyyy/MM/dd") & "# and SO.Trans_Date <= #" & Format(ToDate_Dtp.Value, "yyyy/MM/dd") & "# "
+                ConditionStr = " Where SO.Trans_Date >= #" & FromDate_Dtp.Value.ToString("yyyy/MM/dd", Globalization.CultureInfo.InvariantCulture) & "# and SO.Trans_Date <= #" & ToDate_Dtp.Value.ToString("yyyy/MM/dd", Globalization.CultureInfo.InvariantCulture) & "# "
             End If
 
             If DueDate_Rbn.Checked = True Then
-                ConditionStr = " Where SO.Due_Date >= #" & Format(FromDate_Dtp.Value, "yyyy/MM/dd") & "# and SO.Due_Date <= #" & Format(ToDate_Dtp.Value, "yyyy/MM/dd") & "# "
+                ConditionStr = " Where SO.Due_Date >= #" & FromDate_Dtp.Value.ToString("yyyy/MM/dd", Globalization.CultureInfo.InvariantCulture) & "# and SO.Due_Date <= #" & ToDate_Dtp.Value.ToString("yyyy/MM/dd", Globalization.CultureInfo.InvariantCulture) & "# "
             End If
 
             If NoDate_Rbn.Checked = True Then
@@ -321,11 +321,11 @@ Partial Public Class InvoicingCollection_Frm
 
             'Filtering by date
             If TransDate_Rbn.Checked = True Then
-                ConditionStr = " Where SI.Trans_Date >= #" & Format(FromDate_Dtp.Value, "yyyy/MM/dd") & "# and SI.Trans_Date <= #" & Format(ToDate_Dtp.Value, "yyyy/MM/dd") & "# "
+                ConditionStr = " Where SI.Trans_Date >= #" & FromDate_Dtp.Value.ToString("yyyy/MM/dd", Globalization.CultureInfo.InvariantCulture) & "# and SI.Trans_Date <= #" & ToDate_Dtp.Value.ToString("yyyy/MM/dd", Globalization.CultureInfo.InvariantCulture) & "# "
             End If
 
             If DueDate_Rbn.Checked = True Then
-                ConditionStr = " Where SI.Due_Date >= #" & Format(FromDate_Dtp.Value, "yyyy/MM/dd") & "# and SI.Due_Date <= #" & Format(ToDate_Dtp.Value, "yyyy/MM/dd") & "# "
+                ConditionStr = " Where SI.Due_Date >= #" & FromDate_Dtp.Value.ToString("yyyy/MM/dd", Globalization.CultureInfo.InvariantCulture) & "# and SI.Due_Date <= #" & ToDate_Dtp.Value.ToString("yyyy/MM/dd", Globalization.CultureInfo.InvariantCulture) & "# "
             End If
 
             If NoDate_Rbn.Checked = True Then
@@ -343,9 +343,9 @@ Partial Public Class InvoicingCollection_Frm
                         ' comparing the due date with today as the grid labels an Open invoice
                         ' below, so one due today is Outstanding. Any other status text adds no
                         ' clause at all.
-                        ConditionStr = ConditionStr & " and SI.Due_Date >= #" & Format(Today, "yyyy/MM/dd") & "# and SI.Status not in ('Paid', 'Partially Paid') "
+                        ConditionStr = ConditionStr & " and SI.Due_Date >= #" & Today.ToString("yyyy/MM/dd", Globalization.CultureInfo.InvariantCulture) & "# and SI.Status not in ('Paid', 'Partially Paid') "
                     ElseIf Status_Cbx.Text = "Overdue" Then
-                        ConditionStr = ConditionStr & " and SI.Due_Date < #" & Format(Today, "yyyy/MM/dd") & "# and SI.Status not in ('Paid', 'Partially Paid') "
+                        ConditionStr = ConditionStr & " and SI.Due_Date < #" & Today.ToString("yyyy/MM/dd", Globalization.CultureInfo.InvariantCulture) & "# and SI.Status not in ('Paid', 'Partially Paid') "
                     End If
                 Else
                     ConditionStr = ConditionStr & " and SI.Status = '" & ReplaceApost(Status_Cbx.Text) & "'"
@@ -518,11 +518,11 @@ Partial Public Class InvoicingCollection_Frm
 
             'Filtering by date
             If TransDate_Rbn.Checked = True Then
-                ConditionStr = " Where RC.Trans_Date >= #" & Format(FromDate_Dtp.Value, "yyyy/MM/dd") & "# and RC.Trans_Date <= #" & Format(ToDate_Dtp.Value, "yyyy/MM/dd") & "# "
+                ConditionStr = " Where RC.Trans_Date >= #" & FromDate_Dtp.Value.ToString("yyyy/MM/dd", Globalization.CultureInfo.InvariantCulture) & "# and RC.Trans_Date <= #" & ToDate_Dtp.Value.ToString("yyyy/MM/dd", Globalization.CultureInfo.InvariantCulture) & "# "
             End If
 
             If DueDate_Rbn.Checked = True Then
-                ConditionStr = " Where RC.Due_Date >= #" & Format(FromDate_Dtp.Value, "yyyy/MM/dd") & "# and RC.Due_Date <= #" & Format(ToDate_Dtp.Value, "yyyy/MM/dd") & "# "
+                ConditionStr = " Where RC.Due_Date >= #" & FromDate_Dtp.Value.ToString("yyyy/MM/dd", Globalization.CultureInfo.InvariantCulture) & "# and RC.Due_Date <= #" & ToDate_Dtp.Value.ToString("yyyy/MM/dd", Globalization.CultureInfo.InvariantCulture) & "# "
             End If
 
             If NoDate_Rbn.Checked = True Then

@@ -398,7 +398,7 @@ Public Class SalesAnalysis_Frm
                         ' The same prefix rule applies to SI.SalesAcc_ID, so a parent row's sum
                         ' already includes the amounts of its sub-accounts.
                         strReportSQL = "select Sum(Subtotal) from SI where SI.Trans_Date Between " _
-                                    & "#" & Format(FromDate1, "yyyy/MM/dd") & "# and #" & Format(ToDate1, "yyyy/MM/dd") & "#" _
+                                    & "#" & FromDate1.ToString("yyyy/MM/dd", Globalization.CultureInfo.InvariantCulture) & "# and #" & ToDate1.ToString("yyyy/MM/dd", Globalization.CultureInfo.InvariantCulture) & "#" _
                                     & " and instr(SI.SalesAcc_ID, '" & RecordsetObject.Fields("Acc_ID").Value & "') = 1"
                         RecordsetObject2.Open(strReportSQL, ConnectionObject2, CursorType:=adodb.CursorTypeEnum.adOpenStatic,
                                               LockType:=adodb.LockTypeEnum.adLockOptimistic)
@@ -480,7 +480,7 @@ Public Class SalesAnalysis_Frm
             ' Results are grouped by the chosen column and sorted by sum descending. The top-N
             ' cut-off and the pie's first-six slices both depend on this order.
             strSQL = "select SI." & ReportByCol & " , Sum(Subtotal) from SI where SI.Trans_Date Between " _
-                     & "#" & Format(FromDate1, "yyyy/MM/dd") & "# and #" & Format(ToDate1, "yyyy/MM/dd") & "#" _
+                     & "#" & FromDate1.ToString("yyyy/MM/dd", Globalization.CultureInfo.InvariantCulture) & "# and #" & ToDate1.ToString("yyyy/MM/dd", Globalization.CultureInfo.InvariantCulture) & "#" _
                      & " and instr(SI.SalesAcc_ID, '" & SalesAccDic(SalesAcc_Cbx.SelectedIndex) _
                      & "') = 1 group by " & ReportByCol & " order by sum(Subtotal) desc"
             RecordsetObject.Open(strSQL, ConnectionObject, CursorType:=adodb.CursorTypeEnum.adOpenStatic,
@@ -528,7 +528,7 @@ Public Class SalesAnalysis_Frm
                             ToDate2 = DateSerial(FiscalYr1, (FYMthNameToMthNo.Item(DG_Report.Columns(n).HeaderText) + 1), 0)
                             ' A null group value (the Unassigned row) takes the rows whose column is null.
                             strReportSQL = "select  Sum(Subtotal) from SI where SI.Trans_Date Between " _
-                                        & "#" & Format(FromDate2, "yyyy/MM/dd") & "# and #" & Format(ToDate2, "yyyy/MM/dd") & "#" _
+                                        & "#" & FromDate2.ToString("yyyy/MM/dd", Globalization.CultureInfo.InvariantCulture) & "# and #" & ToDate2.ToString("yyyy/MM/dd", Globalization.CultureInfo.InvariantCulture) & "#" _
                                         & " and instr(SI.SalesAcc_ID, '" & SalesAccDic(SalesAcc_Cbx.SelectedIndex) _
                                         & "') = 1 and " & If(IsDBNull(RecordsetObject.Fields(0).Value), "SI." & ReportByCol & " Is Null", "SI." & ReportByCol & " ='" & ReplaceApost(RecordsetObject.Fields(0).Value) & "'")
                             RecordsetObject2.Open(strReportSQL, ConnectionObject2, CursorType:=adodb.CursorTypeEnum.adOpenStatic,
