@@ -553,6 +553,7 @@ Public Class EntryFormTests
         Using fs = IO.File.Create(file)
             book.Write(fs)
         End Using
+        Dim typedOver As String() = Nothing
         Ui.OnDialog = Function(f)
                           Dim cc = CType(f, CreditCard_Frm)
                           ' Worked from the dialog's own loop, where its file dialog can open.
@@ -569,6 +570,10 @@ Public Class EntryFormTests
                                              Press(cc.Upload_Btm)
                                              TypeCell(cc.DG_Entry, 4, 0, shop(0))
                                              Press(cc.Apply_Btm)
+                                             ' A name not in the chart typed over a mapped row unmaps it, so the totals leave it out.
+                                             TypeCell(cc.DG_Entry, 4, 0, "No such account")
+                                             typedOver = {CStr(cc.DG_Entry(0, 0).Value), "" & cc.DG_Entry(5, 0).Value, String.Join(" ", cc.Acc_Entry.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells(1).Value & "=" & CDec(r.Cells(2).Value)))}
+                                             TypeCell(cc.DG_Entry, 4, 0, shop(0))
                                              Press(cc.Save_Btm)
                                              Press(cc.Ok_Btm)
                                          End Sub)
@@ -584,6 +589,7 @@ Public Class EntryFormTests
                             Press(ge.Save_Btm)
                             Return ge.TransID_Txt.Text
                         End Function)
+        Assert.Equal({"False", "", shop(1) & "=-60 " & fuel(1) & "=-25"}, typedOver)
         Assert.Equal({card(1) & " 0 125", shop(1) & " 100 0", fuel(1) & " 25 0"}.OrderBy(Function(l) l), GL(id).Where(Function(l) Not l.StartsWith("2030003") AndAlso Not l.StartsWith("3010001")).OrderBy(Function(l) l))
         Assert.Equal(shop(1), Data.Value("select Expense_ID from Payee_Expense_Mapping where Payee = ?", payees(0)))
         Assert.Equal({100D, 25D, 125D}, {Balance(shop(1)), Balance(fuel(1)), Balance(card(1))})
