@@ -328,6 +328,29 @@ Public Class EntryTests
         Assert.Equal("C" & second(1), CStr(Data.Value("select Customer_ID from CM where Trans_ID = ?", id)))
     End Sub
 
+    <Fact>
+    Public Sub SalesInvoiceWithoutAnOrderLeavesTheOrderInProgressOnDoubleClick()
+        Prepare(0D)
+        Dim customer = EntryFormTests.NewCustomer()(0)
+        Ui.Run(Sub()
+                   MyProject.Forms.MainC_Frm.Sales_Btm.PerformClick()
+                   MyProject.Forms.MainC_Frm.SalesOrder_Btm.PerformClick()
+                   Dim so = MyProject.Forms.SO_Frm
+                   so.New_Btm.PerformClick()
+                   Pick(so.Customer_Cbx, customer)
+                   so.TransDesc_Txt.Text = "Order in progress"
+                   TypeLine(so.DG_Entry, 0, "3", "20", "Widget")
+               End Sub)
+        SaveInvoice(customer, "2", "50")
+        Dim order = Ui.Run(Function()
+                               Dim si = MyProject.Forms.SI_Frm
+                               GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(si.SalesOrder_Txt, {EventArgs.Empty})
+                               Dim so = MyProject.Forms.SO_Frm
+                               Return String.Join("|", so.EditMode, so.TransDesc_Txt.Text, so.DG_Entry(0, 0).Value)
+                           End Function)
+        Assert.Equal("True|Order in progress|3", order)
+    End Sub
+
     ''' <summary>The invoicing and collection report opened from the home screen, after work on it.</summary>
     Private Shared Function OnInvoicingCollection(Of T)(ByVal work As Func(Of InvoicingCollection_Frm, T)) As T
         Return Ui.Run(Function()
