@@ -427,6 +427,56 @@ Public Class EntryTests
         Assert.Equal("|Job " & acc & "/|Rep " & acc, lists)
     End Sub
 
+    ''' <summary>The IDs listed in the report's rows, without child and totals rows.</summary>
+    Private Shared Function ListedIDs(ByVal ic As InvoicingCollection_Frm) As String
+        Return String.Join(",", ic.DG_Report.Rows.Cast(Of DataGridViewRow).Where(Function(r) CStr(r.Cells(1).Value) <> "").Select(Function(r) r.Cells(1).Value))
+    End Function
+
+    <Fact>
+    Public Sub InvoicingCollectionReceiptsByDueDateListThoseDueInTheRange()
+        Prepare(0D)
+        Dim cust = EntryFormTests.NewCustomer(), customer = cust(0), acc = cust(1)
+        Dim y = Today.Year
+        ' Due in March but entered in April, and due in April but entered in March.
+        For Each rc In {"DueIn|3|4", "DueAfter|4|3"}
+            Dim f = rc.Split("|"c)
+            Data.Execute("insert into RC (Trans_ID, RC_No, Fiscal_Year, Trans_Date, RC_Date, Due_Date, CustomerAcc_ID, Status, Amount) values (?, '1', ?, ?, ?, ?, ?, 'Unapplied', 50)", acc & "-" & f(0), CStr(y), New Date(y, CInt(f(2)), 15).ToString("yyyy-MM-dd 00:00:00"), New Date(y, CInt(f(2)), 15).ToString("yyyy-MM-dd 00:00:00"), New Date(y, CInt(f(1)), 15).ToString("yyyy-MM-dd 00:00:00"), acc)
+        Next
+        Dim listed = OnInvoicingCollection(Function(ic)
+                                               ic.Type_Cbx.SelectedItem = "Receipts"
+                                               ic.Customer_Cbx.Text = customer
+                                               ic.DueDate_Rbn.Checked = True
+                                               ic.FromDate_Dtp.Value = New Date(y, 3, 1)
+                                               ic.ToDate_Dtp.Value = New Date(y, 3, 31)
+                                               Return ListedIDs(ic)
+                                           End Function)
+        Assert.Equal(acc & "-DueIn", listed)
+    End Sub
+
+    <Fact>
+    Public Sub InvoicingCollectionCustomerFilterMatchesTheCustomersName()
+        Prepare(0D)
+        Dim first = EntryFormTests.NewCustomer(), second = EntryFormTests.NewCustomer()
+        Dim day = Today.ToString("yyyy-MM-dd 00:00:00")
+        For Each c In {first, second}
+            Data.Execute("insert into SI (Trans_ID, SI_No, Fiscal_Year, Trans_Date, SI_Date, Due_Date, CustomerAcc_ID, Status, Total, AmtPaid) values (?, '1', ?, ?, ?, ?, ?, 'Open', 100, 0)", c(1) & "-SI", CStr(Today.Year), day, day, day, c(1))
+            Data.Execute("insert into RC (Trans_ID, RC_No, Fiscal_Year, Trans_Date, RC_Date, CustomerAcc_ID, Status, Amount) values (?, '1', ?, ?, ?, ?, 'Unapplied', 50)", c(1) & "-RC", CStr(Today.Year), day, day, c(1))
+        Next
+        ' Part of the first customer's name, then the second's whole name, for invoices and receipts.
+        Dim listed = OnInvoicingCollection(Function(ic)
+                                               Dim filter = Function(type As String, op As String, text As String)
+                                                                ic.Type_Cbx.SelectedItem = type
+                                                                ic.WildCard_Cbx.SelectedItem = "Customer"
+                                                                ic.WCOperator_Cbx.SelectedItem = op
+                                                                ic.WCCriteria_Txt.Text = text
+                                                                Return ListedIDs(ic)
+                                                            End Function
+                                               Return {filter("Invoices", "Contains", first(0).Substring(9)), filter("Invoices", "Is", second(0)),
+                                                       filter("Receipts", "Contains", first(0).Substring(9)), filter("Receipts", "Is", second(0))}
+                                           End Function)
+        Assert.Equal({first(1) & "-SI", second(1) & "-SI", first(1) & "-RC", second(1) & "-RC"}, listed)
+    End Sub
+
     <Fact>
     Public Sub HomeButtonsOpenTheirForms()
         Program.Start()
