@@ -39,6 +39,20 @@ Public Class DatabaseTests
                               End Sub)
     End Sub
 
+    <Fact>
+    Public Sub BalancesThatCannotBeUpdatedAreReported()
+        Program.OnNewDatabase(Sub()
+                                  Dim fy = CStr(Today.Year), count = Ui.Messages.Count
+                                  ' A fiscal year that is no number, and a GL line without its date.
+                                  Ui.Run(Sub() GlobalSubs.CalcMovBal("FY one", "1020001"))
+                                  Data.Execute("insert into GL (Acc_ID, Trans_Type, Trans_ID, Fiscal_Year, TransMonth, Debit, Credit, DrCr, Line_Position) values ('1020001', 'JE', 'JE-NoDate', ?, 1, 10, 0, 'Dr', 1)", fy)
+                                  Ui.Run(Sub() GlobalSubs.FromGLtoBalances(fy, "JE-NoDate"))
+                                  Dim said = Ui.Messages.Skip(count).ToList()
+                                  Assert.Contains(said, Function(m) m.Contains("The balances of account 1020001 for fiscal year FY one could not be updated"))
+                                  Assert.Contains(said, Function(m) m.Contains("The balances of transaction JE-NoDate could not be updated"))
+                              End Sub)
+    End Sub
+
     ''' <summary>A sale for cash in fiscal month TransMonth, posted to Movements and Balances.</summary>
     Private Sub Post(ByVal fy As String, ByVal transId As String, ByVal month As Integer, ByVal amount As Decimal)
         Dim day = New Date(Today.Year, month, 10).ToString("yyyy-MM-dd 00:00:00")
