@@ -196,8 +196,8 @@ Public Class EntryFormTests
     End Sub
 
     ''' <summary>Runs work on a new copy of the shipped database, named in the connection-string file
-    ''' as the program reads it (starting an entry reads the file again).</summary>
-    Private Shared Sub OnNewDatabase(ByVal work As Action)
+    ''' as the program reads it (opening an entry or a report form reads the file again).</summary>
+    Public Shared Sub OnNewDatabase(ByVal work As Action)
         Dim conn = Path.Combine(Ui.Run(Function() GlobalSubs.LocalFolderPath), "ConnString.txt")
         Try
             File.WriteAllText(conn, Program.NewDataFolder() & vbNewLine)

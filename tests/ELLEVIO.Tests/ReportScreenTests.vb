@@ -20,11 +20,12 @@ Public Class ReportScreenTests
     End Function
 
     ''' <summary>The GL lines of one transaction ({Acc_ID, debit, credit} each) as the entry forms
-    ''' save them, then the balances their save brings up to date.</summary>
+    ''' save them, TransMonth the date's month in the fiscal year, then the balances their save
+    ''' brings up to date.</summary>
     Private Shared Sub Post(ByVal id As String, ByVal d As Date, ByVal type As String, ParamArray lines()() As Object)
         For i = 0 To lines.Length - 1
             Data.Execute("insert into GL (Acc_ID, Trans_Type, Trans_ID, Trans_Date, Fiscal_Year, TransMonth, Debit, Credit, Line_Desc, Line_Position, DrCr) values (?, ?, ?, ?, ?, ?, ?, ?, 'line', ?, ?)",
-                         lines(i)(0), type, id, d.ToString("yyyy-MM-dd 00:00:00"), FY, CStr(d.Month), CStr(lines(i)(1)), CStr(lines(i)(2)), CStr(i), If(lines(i)(1) > 0, "Dr", "Cr"))
+                         lines(i)(0), type, id, d.ToString("yyyy-MM-dd 00:00:00"), FY, CStr(Ui.Run(Function() InitialSettings.FYMthsNoToIndex(d.Month))), CStr(lines(i)(1)), CStr(lines(i)(2)), CStr(i), If(lines(i)(1) > 0, "Dr", "Cr"))
         Next
         Ui.Run(Sub() GlobalSubs.FromGLtoBalances(FY, id))
     End Sub
@@ -218,33 +219,92 @@ Public Class ReportScreenTests
                      {r(0), CStr(CDec(r(2))), CStr(r(3)), CStr(CDec(r(5))), CStr(r(6)), CStr(CDate(r(7))), CStr(CDec(r(8))), CStr(CDec(r(9))), CStr(CDate(r(10))), CStr(CDec(r(11)))})
     End Sub
 
+    ''' <summary>Runs work on a new database whose fiscal year FY runs from April to March, as the
+    ''' fiscal-year settings save it.</summary>
+    Private Shared Sub OnAprilYear(ByVal work As Action)
+        EntryFormTests.OnNewDatabase(Sub()
+                                         Dim names = {"Jan", "Feb", "Mar", "Apr", "May", "Jun", "Jul", "Aug", "Sep", "Oct", "Nov", "Dec"}
+                                         For i = 1 To 12
+                                             Data.Execute("update TimePeriod set MthNo = ?, Mth = ? where [Index] = ?", CStr((i + 2) Mod 12 + 1), names((i + 2) Mod 12), CStr(i))
+                                         Next
+                                         Data.Execute("insert into FiscalYears (FY, Status, FirstDayinFY, LastDayinFY, OB_CF, OB_Refresh) values (?, 'Open', ?, ?, 'N', 'N')", FY, Y & "-04-01 00:00:00", (Y + 1) & "-03-31 00:00:00")
+                                         Data.Execute("update InitialSettings set FYSet = 1, OBMth = 'Apr', OBYear = ?, OBFirstDay = ?", FY, Y & "-04-01 00:00:00")
+                                         Ui.Run(Sub() InitialSettings.GetInitialSettings())
+                                         work()
+                                     End Sub)
+    End Sub
+
     <Fact>
     Public Sub CustomerActivitySummaryOfAnAprilYearRunsIntoTheNextCalendarYear()
         Program.Start()
         Dim r As Object() = Nothing
-        Program.OnNewDatabase(Sub()
-                                  ' A fiscal year from April to March, as the fiscal-year settings save it.
-                                  Dim names = {"Jan", "Feb", "Mar", "Apr", "May", "Jun", "Jul", "Aug", "Sep", "Oct", "Nov", "Dec"}
-                                  For i = 1 To 12
-                                      Data.Execute("update TimePeriod set MthNo = ?, Mth = ? where [Index] = ?", CStr((i + 2) Mod 12 + 1), names((i + 2) Mod 12), CStr(i))
-                                  Next
-                                  Data.Execute("insert into FiscalYears (FY, Status, FirstDayinFY, LastDayinFY, OB_CF, OB_Refresh) values (?, 'Open', ?, ?, 'N', 'N')", FY, Y & "-04-01 00:00:00", (Y + 1) & "-03-31 00:00:00")
-                                  Data.Execute("update InitialSettings set FYSet = 1, OBMth = 'Apr', OBYear = ?, OBFirstDay = ?", FY, Y & "-04-01 00:00:00")
-                                  Ui.Run(Sub() InitialSettings.GetInitialSettings())
-                                  Dim cust = NewAccount("1010001", "Customer")
-                                  Invoice(cust, New Date(Y, 5, 1), 100, 0)
-                                  Invoice(cust, New Date(Y + 1, 2, 1), 200, 0)
-                                  r = Ui.Run(Function()
-                                                 Program.Main.CustActivitySum_Btm.PerformClick()
-                                                 Dim f = MyProject.Forms.CustActivitySummary_Frm
-                                                 f.Customer_Cbx.Text = GlobalSubs.GetAccount(cust)
-                                                 Dim cells = f.DG_Report.Rows(0).Cells.Cast(Of DataGridViewCell).Select(Function(c) c.Value).ToArray()
-                                                 f.Close()
-                                                 Return cells
-                                             End Function)
-                              End Sub)
+        OnAprilYear(Sub()
+                        Dim cust = NewAccount("1010001", "Customer")
+                        Invoice(cust, New Date(Y, 5, 1), 100, 0)
+                        Invoice(cust, New Date(Y + 1, 2, 1), 200, 0)
+                        r = Ui.Run(Function()
+                                       Program.Main.CustActivitySum_Btm.PerformClick()
+                                       Dim f = MyProject.Forms.CustActivitySummary_Frm
+                                       f.Customer_Cbx.Text = GlobalSubs.GetAccount(cust)
+                                       Dim cells = f.DG_Report.Rows(0).Cells.Cast(Of DataGridViewCell).Select(Function(c) c.Value).ToArray()
+                                       f.Close()
+                                       Return cells
+                                   End Function)
+                    End Sub)
         ' April to March takes both invoices, the last one in February of the next calendar year.
         Assert.Equal({"330", "2", CStr(New Date(Y + 1, 2, 1))}, {CStr(CDec(r(5))), CStr(r(6)), CStr(CDate(r(7)))})
+    End Sub
+
+    ''' <summary>A new cash account of an April year with cash in on 10 April (100), 5 May (40) and
+    ''' 5 June (30), out on 10 July (60) and in again on 10 September (500); its Acc_ID.</summary>
+    Private Shared Function AprilYearCash() As String
+        Dim cash = NewAccount("102", "Cash")
+        Dim moves As New Dictionary(Of Date, Decimal) From {{New Date(Y, 4, 10), 100}, {New Date(Y, 5, 5), 40}, {New Date(Y, 6, 5), 30}, {New Date(Y, 7, 10), -60}, {New Date(Y, 9, 10), 500}}
+        For Each m In moves
+            Post(FY & "-JE-T" & Guid.NewGuid().ToString("N").Substring(0, 8), m.Key, "JE", {cash, Math.Max(m.Value, 0), Math.Max(-m.Value, 0)}, {"6010001", Math.Max(-m.Value, 0), Math.Max(m.Value, 0)})
+        Next
+        Return cash
+    End Function
+
+    <Fact>
+    Public Sub CashBalanceFromADateOfAnAprilYearOpensWithTheCashBeforeIt()
+        Program.Start()
+        Dim opening As Object() = Nothing
+        OnAprilYear(Sub()
+                        Dim cash = AprilYearCash()
+                        opening = Ui.Run(Function()
+                                             Program.Main.CashBalance_Btm.PerformClick()
+                                             Dim f = MyProject.Forms.CashBalance_Frm
+                                             f.CashAccounts_Cbx.SelectedIndex = f.CashDic.First(Function(k) k.Value = cash).Key
+                                             f.Date_Rbn.Checked = True
+                                             f.FromDate_Dtp.Value = New Date(Y, 6, 15)
+                                             f.Run_Btm.PerformClick()
+                                             Dim cells = {f.DG_Report(0, 0).Value, f.DG_Report(4, 0).Value}
+                                             f.Close()
+                                             Return cells
+                                         End Function)
+                    End Sub)
+        ' May's month-end balance (fiscal month 2) plus the June cash before the 15th.
+        Assert.Equal({"Opening Balance as of " & New Date(Y, 6, 15), 170D}, {opening(0), CDec(opening(1))})
+    End Sub
+
+    <Fact>
+    Public Sub FinancialSummaryOfAnAprilYearShowsTheChosenMonthsAssets()
+        Program.Start()
+        Dim assets As Decimal
+        OnAprilYear(Sub()
+                        AprilYearCash()
+                        assets = Ui.Run(Function()
+                                            Program.Main.FinancialSummary_Btm.PerformClick()
+                                            Dim f = MyProject.Forms.FinancialSummary_Frm
+                                            f.Month_Cbx.Text = "Jun"
+                                            Dim a = CDec(f.AssetsAmt_Lbl.Text)
+                                            f.Close()
+                                            Return a
+                                        End Function)
+                    End Sub)
+        ' The cash at the end of June, fiscal month 3: neither July's outflow nor September's inflow.
+        Assert.Equal(170D, assets)
     End Sub
 
     ''' <summary>Assets, equity, sales, expenses and net profit at the year's last month, as the
