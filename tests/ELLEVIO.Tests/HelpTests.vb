@@ -97,7 +97,10 @@ Public Class HelpTests
     <Fact>
     Public Sub VersionCheckFindsTheInstalledVersionUpToDate()
         Program.Start()
-        Assert.Contains("up-to-date", VersionCheckSays(Ui.Run(Function() Application.ProductVersion)))
+        Dim installed = Ui.Run(Function() Application.ProductVersion)
+        Assert.Contains("up-to-date", VersionCheckSays(installed))
+        ' A version file saved with a line break at its end.
+        Assert.Contains("up-to-date", VersionCheckSays(installed & vbCrLf))
     End Sub
 
     <Fact>
