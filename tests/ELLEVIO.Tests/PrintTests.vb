@@ -58,6 +58,43 @@ Public Class PrintTests
         Return lines
     End Function
 
+    ''' <summary>Renders the document as PreviewPages does; gives back the cells of grids whose text
+    ''' the print took, as "grid row:column" in the order printed, and the number of pages.</summary>
+    Private Function CellsPrinted(ByVal f As Form, ByRef pages As Integer, ByVal ParamArray grids() As DataGridView) As List(Of String)
+        Dim cells As New List(Of String)
+        Dim record As DataGridViewCellFormattingEventHandler = Sub(s, e) cells.Add(CType(s, Control).Name & " " & e.RowIndex & ":" & e.ColumnIndex)
+        ' Only while the job runs: the grids on screen take the same texts to paint themselves.
+        Dim watch As PrintEventHandler = Sub(s, e) Array.ForEach(grids, Sub(g) AddHandler g.CellFormatting, record)
+        Dim unwatch As PrintEventHandler = Sub(s, e) Array.ForEach(grids, Sub(g) RemoveHandler g.CellFormatting, record)
+        AddHandler Printing.PrintDoc.BeginPrint, watch
+        AddHandler Printing.PrintDoc.EndPrint, unwatch
+        Try
+            pages = PreviewPages(f).Length
+        Finally
+            RemoveHandler Printing.PrintDoc.BeginPrint, watch
+            RemoveHandler Printing.PrintDoc.EndPrint, unwatch
+        End Try
+        Return cells
+    End Function
+
+    ''' <summary>The cells of grids shown and holding a value, as CellsPrinted gives them.</summary>
+    Private Function CellsWithValues(ByVal ParamArray grids() As DataGridView) As List(Of String)
+        Return (From g In grids, r In g.Rows.Cast(Of DataGridViewRow), c In r.Cells.Cast(Of DataGridViewCell)
+                Where c.Visible AndAlso c.Value IsNot Nothing AndAlso Not IsDBNull(c.Value)
+                Select g.Name & " " & c.RowIndex & ":" & c.ColumnIndex).ToList()
+    End Function
+
+    ''' <summary>Customers named name1..nameN, each with an open invoice of 100 times its number
+    ''' dated today, so that the AR Aging filtered by name has a row for each; their name.</summary>
+    Private Function NewCustomers(ByVal count As Integer) As String
+        Dim name = "PrintCust" & Guid.NewGuid().ToString("N").Substring(0, 6)
+        For i = 1 To count
+            Dim id = Data.NewAccount(name & i, "1010001", "Customer")
+            Data.Execute("insert into SI (Trans_ID, SI_Date, CustomerAcc_ID, Total, AmtPaid) values (?, ?, ?, ?, 0)", name & i, Today.ToString("yyyy-MM-dd 00:00:00"), id, CStr(100 * i))
+        Next
+        Return name
+    End Function
+
     <Fact>
     Public Sub ReportFormsOpenWithTheirLines()
         Program.Start()
@@ -106,11 +143,7 @@ Public Class PrintTests
     <Fact>
     Public Sub ReportPrintPreviewHasTheRowsOnItsPages()
         Program.Start()
-        Dim name = "PrintCust" & Guid.NewGuid().ToString("N").Substring(0, 6)
-        For i = 1 To 3
-            Dim id = Data.NewAccount(name & i, "1010001", "Customer")
-            Data.Execute("insert into SI (Trans_ID, SI_Date, CustomerAcc_ID, Total, AmtPaid) values (?, ?, ?, ?, 0)", name & i, Today.ToString("yyyy-MM-dd 00:00:00"), id, CStr(100 * i))
-        Next
+        Dim name = NewCustomers(3)
         Dim pages As PreviewPageInfo() = Nothing
         Ui.OnDialog = Function(f)
                           If TypeOf f IsNot PrintPreviewDialog Then Return False
@@ -191,6 +224,32 @@ Public Class PrintTests
         End Try
         Assert.Equal(2, pages.Count)
         Assert.True(pages(0) = pages(1))
+    End Sub
+
+    ''' <summary>A report longer than a page: the row that does not fit at the foot of a page heads
+    ''' the next one, so that every row is printed, and once.</summary>
+    <Fact>
+    Public Sub ReportOverPagesPrintsEachRowOnce()
+        Program.Start()
+        Dim name = NewCustomers(40)
+        Dim pages = 0
+        Dim printed As List(Of String) = Nothing
+        Ui.OnDialog = Function(f)
+                          printed = CellsPrinted(f, pages, Global.ELLEVIO.My.MyProject.Forms.ARAging_Frm.DG_Report)
+                          Return True
+                      End Function
+        Dim cells = Ui.Run(Function()
+                               Program.Main.ARAging_Btm.PerformClick()
+                               Dim report = Global.ELLEVIO.My.MyProject.Forms.ARAging_Frm
+                               report.Customer_Txt.Text = name
+                               report.Run_Btm.PerformClick()
+                               report.Print_Btm.PerformClick()
+                               Dim shown = CellsWithValues(report.DG_Report)
+                               report.Close()
+                               Return shown
+                           End Function)
+        Assert.True(pages >= 2)
+        Assert.Equal(cells, printed)
     End Sub
 
     <Fact>
