@@ -252,6 +252,44 @@ Public Class PrintTests
         Assert.Equal(cells, printed)
     End Sub
 
+    ''' <summary>A guided entry printed with one debit line more each time, so that its credit lines
+    ''' come at the foot of the first page, go on to the second, then start it: each line of either
+    ''' side is printed once, all its cells.</summary>
+    <Fact>
+    Public Sub GuidedEntryOverPagesPrintsEachLineOnce()
+        Program.Start()
+        Data.OpenCalendarYear()
+        Dim lines = 0
+        Dim expected As New List(Of String), printed As New List(Of String)
+        Ui.OnDialog = Function(f)
+                          Dim ge = Global.ELLEVIO.My.MyProject.Forms.GE_Frm
+                          printed.AddRange(CellsPrinted(f, 0, ge.Dr_Entry, ge.Cr_Entry).Select(Function(c) lines & " debit lines, " & c))
+                          Return False
+                      End Function
+        Ui.Run(Sub()
+                   Dim ge = EntryFormTests.OpenNew(Of GE_Frm)(Function(h) h.Entries_Btm, Function(h) h.Button4)
+                   ge.TransDesc_Txt.Text = "Printed over pages"
+                   For i = 1 To 3
+                       Dim r = ge.Cr_Entry.Rows.Add()
+                       ge.Cr_Entry(0, r).Value = "Cash on Hand" : ge.Cr_Entry(1, r).Value = "1020001" : ge.Cr_Entry(2, r).Value = "Cr"
+                       ge.Cr_Entry(3, r).Value = CDec(i) : ge.Cr_Entry(4, r).Value = "credit " & i
+                   Next
+                   ' About 25 debit lines fill the first page; from 20 to 34 the credit side comes
+                   ' under them, goes on to the next page, then starts it.
+                   For lines = 1 To 34
+                       Dim r = ge.Dr_Entry.Rows.Add()
+                       ge.Dr_Entry(0, r).Value = "General Expenses" : ge.Dr_Entry(1, r).Value = "6010001" : ge.Dr_Entry(2, r).Value = "Dr"
+                       ge.Dr_Entry(3, r).Value = CDec(lines) : ge.Dr_Entry(4, r).Value = "debit " & lines : ge.Dr_Entry(6, r).Value = CDec(lines)
+                       If lines >= 20 Then
+                           expected.AddRange(CellsWithValues(ge.Dr_Entry, ge.Cr_Entry).Select(Function(c) lines & " debit lines, " & c))
+                           ge.Print_Btm.PerformClick()
+                       End If
+                   Next
+                   EntryFormTests.Press(ge.Cancel_Btm, DialogResult.Yes)
+               End Sub)
+        Assert.Equal(expected, printed)
+    End Sub
+
     <Fact>
     Public Sub PageSetupMarginsAndOrientationTurnThePreviewPage()
         Program.Start()
