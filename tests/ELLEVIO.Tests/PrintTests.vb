@@ -290,6 +290,37 @@ Public Class PrintTests
         Assert.Equal(expected, printed)
     End Sub
 
+    ''' <summary>Printed from the preview window once the preview has drawn its pages, the job
+    ''' numbers its pages from 1 again.</summary>
+    <Fact>
+    Public Sub PrintFromThePreviewNumbersItsPagesFromOne()
+        Program.Start()
+        Dim name = NewCustomers(1)
+        Dim numbers As New List(Of Integer)
+        Dim number As PrintPageEventHandler = Sub(s, e) numbers.Add(Printing.PageNo)
+        Ui.OnDialog = Function(f)
+                          ' Its pages are drawn by the next tick; its print button prints its document again, as PreviewPages does.
+                          If f.Tag Is Nothing Then f.Tag = "drawn" : Return False
+                          AddHandler Printing.PrintDoc.PrintPage, number
+                          Try
+                              PreviewPages(f)
+                          Finally
+                              RemoveHandler Printing.PrintDoc.PrintPage, number
+                          End Try
+                          Return True
+                      End Function
+        Ui.Run(Sub()
+                   Program.Main.ARAging_Btm.PerformClick()
+                   Dim report = Global.ELLEVIO.My.MyProject.Forms.ARAging_Frm
+                   report.Customer_Txt.Text = name
+                   report.Run_Btm.PerformClick()
+                   report.PrintPreview_Btm.PerformClick()
+                   report.Close()
+               End Sub)
+        Assert.NotEmpty(numbers)
+        Assert.Equal(Enumerable.Range(1, numbers.Count), numbers)
+    End Sub
+
     <Fact>
     Public Sub PageSetupMarginsAndOrientationTurnThePreviewPage()
         Program.Start()
