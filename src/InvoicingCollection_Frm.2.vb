@@ -163,18 +163,7 @@ Partial Public Class InvoicingCollection_Frm
             'Filtering by FilterCriteria
             If Filt = True Then
                 If TField = "CustomerAcc_ID" Then
-                    Select Case WCOperator_Cbx.Text
-                        Case "Contains"
-                            ' Contains and Doesn't contain match the customer by account name
-                            ' through COA rather than by ID.
-                            ConditionStr = ConditionStr & " and SO." & TField & " in (Select Acc_ID from COA where COA.Account like '%" & ReplaceApost(WCCriteria_Txt.Text) & "%')"
-                        Case "Doesn't contain"
-                            ConditionStr = ConditionStr & " and SO." & TField & " not in (Select Acc_ID from COA where COA.Account like '%" & ReplaceApost(WCCriteria_Txt.Text) & "%')"
-                        Case Else
-                            ' The remaining operators compare the stored account ID with the ID
-                            ' that GetAcc_ID returns for the typed text.
-                            ConditionStr = ConditionStr & " and SO." & TField & " " & Condition & " '" & GetAcc_ID(WCCriteria_Txt.Text) & "'"
-                    End Select
+                    ConditionStr = ConditionStr & CustomerCondition("SO", Condition)
                 Else
                     Select Case WCOperator_Cbx.Text
                         Case "Contains"
@@ -360,26 +349,17 @@ Partial Public Class InvoicingCollection_Frm
                 ConditionStr = ConditionStr & " and SI.Salesperson = '" & ReplaceApost(Salesperson_Cbx.Text) & "'"
             End If
             'Filtering by FilterCriteria
-            If Filt = True Then
+            If Filt = True And TField = "CustomerAcc_ID" Then
+                ConditionStr = ConditionStr & CustomerCondition("SI", Condition)
+            ElseIf Filt = True Then
                 Select Case WCOperator_Cbx.Text
                     Case "Contains"
-                        If TField = "CustomerAcc_ID" Then
-                            ' As for orders, the customer is matched by account name through COA.
-                            ConditionStr = ConditionStr & " and SI." & TField & " in (Select Acc_ID from COA where COA.Account like '%" & ReplaceApost(WCCriteria_Txt.Text) & "%')"
-                        Else
-                            ConditionStr = ConditionStr & " and SI." & TField & " like '%" & ReplaceApost(WCCriteria_Txt.Text) & "%'"
-                        End If
+                        ConditionStr = ConditionStr & " and SI." & TField & " like '%" & ReplaceApost(WCCriteria_Txt.Text) & "%'"
                     Case "Doesn't contain"
-                        If TField = "CustomerAcc_ID" Then
-                            ConditionStr = ConditionStr & " and SI." & TField & " not in (Select Acc_ID from COA where COA.Account like '%" & ReplaceApost(WCCriteria_Txt.Text) & "%')"
-                        Else
-                            ConditionStr = ConditionStr & " and SI." & TField & " not like '%" & ReplaceApost(WCCriteria_Txt.Text) & "%'"
-                        End If
+                        ConditionStr = ConditionStr & " and SI." & TField & " not like '%" & ReplaceApost(WCCriteria_Txt.Text) & "%'"
                     Case Else
                         If TField = "Total" Or TField = "Trans_No" Then
                             ConditionStr = ConditionStr & " and SI." & TField & " " & Condition & " " & Val(WCCriteria_Txt.Text).ToString(Globalization.CultureInfo.InvariantCulture) & ""
-                        ElseIf TField = "CustomerAcc_ID" Then
-                            ConditionStr = ConditionStr & " and SI." & TField & " " & Condition & " '" & GetAcc_ID(WCCriteria_Txt.Text) & "'"
                         Else
                             ConditionStr = ConditionStr & " and SI." & TField & " " & Condition & " '" & ReplaceApost(WCCriteria_Txt.Text) & "'"
                         End If
@@ -536,26 +516,17 @@ Partial Public Class InvoicingCollection_Frm
                 ConditionStr = ConditionStr & " and RC.Status = '" & ReplaceApost(Status_Cbx.Text) & "'"
             End If
             'Filtering by FilterCriteria
-            If Filt = True Then
+            If Filt = True And TField = "CustomerAcc_ID" Then
+                ConditionStr = ConditionStr & CustomerCondition("RC", Condition)
+            ElseIf Filt = True Then
                 Select Case WCOperator_Cbx.Text
                     Case "Contains"
-                        If TField = "CustomerAcc_ID" Then
-                            ' As for orders, the customer is matched by account name through COA.
-                            ConditionStr = ConditionStr & " and RC." & TField & " in (Select Acc_ID from COA where COA.Account like '%" & ReplaceApost(WCCriteria_Txt.Text) & "%')"
-                        Else
-                            ConditionStr = ConditionStr & " and RC." & TField & " like '%" & ReplaceApost(WCCriteria_Txt.Text) & "%'"
-                        End If
+                        ConditionStr = ConditionStr & " and RC." & TField & " like '%" & ReplaceApost(WCCriteria_Txt.Text) & "%'"
                     Case "Doesn't contain"
-                        If TField = "CustomerAcc_ID" Then
-                            ConditionStr = ConditionStr & " and RC." & TField & " not in (Select Acc_ID from COA where COA.Account like '%" & ReplaceApost(WCCriteria_Txt.Text) & "%')"
-                        Else
-                            ConditionStr = ConditionStr & " and RC." & TField & " not like '%" & ReplaceApost(WCCriteria_Txt.Text) & "%'"
-                        End If
+                        ConditionStr = ConditionStr & " and RC." & TField & " not like '%" & ReplaceApost(WCCriteria_Txt.Text) & "%'"
                     Case Else
                         If TField = "Amount" Or TField = "Trans_No" Then
                             ConditionStr = ConditionStr & " and RC." & TField & " " & Condition & " " & Val(WCCriteria_Txt.Text).ToString(Globalization.CultureInfo.InvariantCulture) & ""
-                        ElseIf TField = "CustomerAcc_ID" Then
-                            ConditionStr = ConditionStr & " and RC." & TField & " " & Condition & " '" & GetAcc_ID(WCCriteria_Txt.Text) & "'"
                         Else
                             ConditionStr = ConditionStr & " and RC." & TField & " " & Condition & " '" & ReplaceApost(WCCriteria_Txt.Text) & "'"
                         End If
@@ -673,4 +644,21 @@ Err_:
             MsgBox("An error has occurred. Please try again later!", MsgBoxStyle.OkOnly, Me.Text)
         End If
     End Sub
+
+    ''' <summary>
+    ''' The wildcard filter's clause on the customer of the orders, invoices or receipts table named
+    ''' Table. Contains and Doesn't contain match the customer by account name through COA rather
+    ''' than by ID. The remaining operators compare the stored account ID, by the SQL operator
+    ''' Condition, with the ID that GetAcc_ID returns for the typed text.
+    ''' </summary>
+    Private Function CustomerCondition(ByVal Table As String, ByVal Condition As String) As String
+        Select Case WCOperator_Cbx.Text
+            Case "Contains"
+                Return " and " & Table & ".CustomerAcc_ID in (Select Acc_ID from COA where COA.Account like '%" & ReplaceApost(WCCriteria_Txt.Text) & "%')"
+            Case "Doesn't contain"
+                Return " and " & Table & ".CustomerAcc_ID not in (Select Acc_ID from COA where COA.Account like '%" & ReplaceApost(WCCriteria_Txt.Text) & "%')"
+            Case Else
+                Return " and " & Table & ".CustomerAcc_ID " & Condition & " '" & GetAcc_ID(WCCriteria_Txt.Text) & "'"
+        End Select
+    End Function
 End Class
