@@ -31,6 +31,16 @@ Public Class EntryTests
         Return si
     End Function
 
+    ''' <summary>New sales order for the customer, opened from the home screen.</summary>
+    Private Shared Function NewOrder(ByVal customer As String) As SO_Frm
+        MyProject.Forms.MainC_Frm.Sales_Btm.PerformClick()
+        MyProject.Forms.MainC_Frm.SalesOrder_Btm.PerformClick()
+        Dim so = MyProject.Forms.SO_Frm
+        so.New_Btm.PerformClick()
+        Pick(so.Customer_Cbx, customer)
+        Return so
+    End Function
+
     ''' <summary>New credit memo for the customer, opened from the home screen.</summary>
     Private Shared Function NewMemo(ByVal customer As String) As CM_Frm
         MyProject.Forms.MainC_Frm.Entries_Btm.PerformClick()
@@ -333,11 +343,7 @@ Public Class EntryTests
         Prepare(0D)
         Dim customer = EntryFormTests.NewCustomer()(0)
         Ui.Run(Sub()
-                   MyProject.Forms.MainC_Frm.Sales_Btm.PerformClick()
-                   MyProject.Forms.MainC_Frm.SalesOrder_Btm.PerformClick()
-                   Dim so = MyProject.Forms.SO_Frm
-                   so.New_Btm.PerformClick()
-                   Pick(so.Customer_Cbx, customer)
+                   Dim so = NewOrder(customer)
                    so.TransDesc_Txt.Text = "Order in progress"
                    TypeLine(so.DG_Entry, 0, "3", "20", "Widget")
                End Sub)
@@ -535,14 +541,8 @@ Public Class EntryTests
         If Not File.Exists(template) Then File.Copy(Path.Combine(Path.GetDirectoryName(GetType(EntryTests).Assembly.Location), "Sales Order Template.xls"), template)
         Dim since = Now.AddSeconds(-1)
         Ui.Run(Sub()
-                   MyProject.Forms.MainC_Frm.Sales_Btm.PerformClick()
-                   MyProject.Forms.MainC_Frm.SalesOrder_Btm.PerformClick()
-                   Dim so = MyProject.Forms.SO_Frm
-                   so.New_Btm.PerformClick()
-                   Pick(so.Customer_Cbx, customer)
-                   TypeCell(so.DG_Entry, 0, 0, "1")
-                   TypeCell(so.DG_Entry, 2, 0, "20")
-                   TypeCell(so.DG_Entry, 1, 0, "Widget")
+                   Dim so = NewOrder(customer)
+                   TypeLine(so.DG_Entry, 0, "1", "20", "Widget")
                    so.Validate_Btm.PerformClick()
                    so.Save_Btm.PerformClick()
                    so.ExportToExcel_Btm.PerformClick()

@@ -95,6 +95,16 @@ Public Class PrintTests
         Return name
     End Function
 
+    ''' <summary>AR Aging opened from the main window and run, with name in its customer box (left
+    ''' empty when name is Nothing).</summary>
+    Private Function RunARAging(ByVal name As String) As ARAging_Frm
+        Program.Main.ARAging_Btm.PerformClick()
+        Dim report = Global.ELLEVIO.My.MyProject.Forms.ARAging_Frm
+        If name IsNot Nothing Then report.Customer_Txt.Text = name
+        report.Run_Btm.PerformClick()
+        Return report
+    End Function
+
     <Fact>
     Public Sub ReportFormsOpenWithTheirLines()
         Program.Start()
@@ -151,10 +161,7 @@ Public Class PrintTests
                           Return Not f.Visible
                       End Function
         Dim rows = Ui.Run(Function()
-                              Program.Main.ARAging_Btm.PerformClick()
-                              Dim report = Global.ELLEVIO.My.MyProject.Forms.ARAging_Frm
-                              report.Customer_Txt.Text = name
-                              report.Run_Btm.PerformClick()
+                              Dim report = RunARAging(name)
                               report.PrintPreview_Btm.PerformClick()
                               Dim count = report.DG_Report.RowCount
                               report.Close()
@@ -182,9 +189,7 @@ Public Class PrintTests
                           Return False
                       End Function
         Ui.Run(Sub()
-                   Program.Main.ARAging_Btm.PerformClick()
-                   Dim report = Global.ELLEVIO.My.MyProject.Forms.ARAging_Frm
-                   report.Run_Btm.PerformClick()
+                   Dim report = RunARAging(Nothing)
                    report.PrintPreview_Btm.PerformClick()
                    report.Print_Btm.PerformClick()
                    report.Close()
@@ -239,10 +244,7 @@ Public Class PrintTests
                           Return True
                       End Function
         Dim cells = Ui.Run(Function()
-                               Program.Main.ARAging_Btm.PerformClick()
-                               Dim report = Global.ELLEVIO.My.MyProject.Forms.ARAging_Frm
-                               report.Customer_Txt.Text = name
-                               report.Run_Btm.PerformClick()
+                               Dim report = RunARAging(name)
                                report.Print_Btm.PerformClick()
                                Dim shown = CellsWithValues(report.DG_Report)
                                report.Close()
@@ -310,10 +312,7 @@ Public Class PrintTests
                           Return True
                       End Function
         Ui.Run(Sub()
-                   Program.Main.ARAging_Btm.PerformClick()
-                   Dim report = Global.ELLEVIO.My.MyProject.Forms.ARAging_Frm
-                   report.Customer_Txt.Text = name
-                   report.Run_Btm.PerformClick()
+                   Dim report = RunARAging(name)
                    report.PrintPreview_Btm.PerformClick()
                    report.Close()
                End Sub)
@@ -343,10 +342,9 @@ Public Class PrintTests
                       End Function
         Try
             Ui.Run(Sub()
-                       Program.Main.ARAging_Btm.PerformClick()
-                       Global.ELLEVIO.My.MyProject.Forms.ARAging_Frm.Run_Btm.PerformClick()
-                       Global.ELLEVIO.My.MyProject.Forms.ARAging_Frm.PageSetup_Btm.PerformClick()
-                       Global.ELLEVIO.My.MyProject.Forms.ARAging_Frm.Close()
+                       Dim report = RunARAging(Nothing)
+                       report.PageSetup_Btm.PerformClick()
+                       report.Close()
                    End Sub)
         Finally
             Ui.Run(Sub()
