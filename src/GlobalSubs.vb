@@ -667,6 +667,16 @@ L0:
         End If
     End Sub
 
+    ''' <summary>
+    ''' True when the installed version text holds the published one, or when both read as
+    ''' versions and the installed one is the newer. The start and the version-update dialog both
+    ''' decide by it.
+    ''' </summary>
+    Public Shared Function VersionUpToDate(ByVal Installed As String, ByVal Online As String) As Boolean
+        Dim OnlineVer As Version = Nothing, InstalledVer As Version = Nothing
+        Return Installed.Contains(Online) OrElse (Version.TryParse(Online, OnlineVer) AndAlso Version.TryParse(Installed, InstalledVer) AndAlso InstalledVer > OnlineVer)
+    End Function
+
     Public Shared Function GetAccount(ByVal Acc_ID As String) As String
         On Error Resume Next
         Dim APP As New ADODB.Connection, rs As New Recordset, strsql As String

@@ -151,8 +151,7 @@ Partial Public Class Main_Frm
             Read_Restart_Web_Response.Close()
             Dim Client_Version As String = Application.ProductVersion
             If Current_Version = "" Then Exit Sub
-            Dim Online_Version As Version = Nothing, Installed_Version As Version = Nothing
-            If Client_Version.Contains(Current_Version) = False And Not (Version.TryParse(Current_Version, Online_Version) AndAlso Version.TryParse(Client_Version, Installed_Version) AndAlso Installed_Version > Online_Version) And DBConnected = True Then
+            If VersionUpToDate(Client_Version, Current_Version) = False And DBConnected = True Then
                 MsgBox("ELLEVIO needs to make some updates. Please download and install the latest version from our Website", MsgBoxStyle.OkOnly, "ELLEVIO")
                 Process.Start(URL & "/ellevio-download.html")
                 CloseForVerUpdate = True

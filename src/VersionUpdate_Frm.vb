@@ -17,8 +17,7 @@ Public Class VersionUpdate_Frm
         ' The downloaded text is trimmed, VersionTypeID is appended, and it must appear somewhere
         ' inside the installed product version, or read as a version older than the installed one;
         ' any other result is treated as an update being available.
-        Dim OnlineVer As Version = Nothing, InstalledVer As Version = Nothing
-        If InstalledVerTxt.Contains(OnlineVerTxt) OrElse (Version.TryParse(OnlineVerTxt, OnlineVer) AndAlso Version.TryParse(InstalledVerTxt, InstalledVer) AndAlso InstalledVer > OnlineVer) Then
+        If VersionUpToDate(InstalledVerTxt, OnlineVerTxt) Then
             Status_Lbl.Text = "No updates were found! This version of ELLEVIO is up-to-date."
             CancelOk_Btm.Text = "Ok"
             VersionChanges_Lbl.Visible = False
